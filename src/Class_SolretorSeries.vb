@@ -1,0 +1,213 @@
+Imports System.Data.SqlClient
+''' <summary>
+''' Production-order series in Tbl_Series_OF. Each insert, update and delete also writes a row to
+''' Tbl_Notificacoes in a second, separate statement. No transaction joins the two.
+''' </summary>
+Public Class Class_SolretorSeries
+
+    Private cn As New SqlConnection(Class_SolretorGlobais.conexao)
+    Private command As New SqlCommand
+
+    ''' <summary>
+    ''' Runs the given text unchanged on its own connection. The locals hide the fields that have
+    ''' the same names.
+    ''' </summary>
+    Private Sub ExecuteQuery(query As String)
+        Dim cn As New SqlConnection(Class_SolretorGlobais.conexao)
+        Dim command As New SqlCommand
+
+        cn.Open()
+        Try
+            command.Connection = cn
+            command.CommandText = query
+            command.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+        Finally
+            cn.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds a series and then logs it. Errors appear in a message box and are not rethrown, so the
+    ''' caller cannot tell whether the row was saved.
+    ''' </summary>
+    Public Shared Sub InsertQuery(codigo As String, descricao As String)
+        Dim cn = New SqlConnection(Class_SolretorGlobais.conexao)
+        Dim command = New SqlCommand()
+
+        ' This is opened outside the Try, so a connection failure goes to the caller and the
+        ' notification is skipped too.
+        cn.Open()
+
+        Try
+            command.Connection = cn
+
+            command.CommandText = "INSERT INTO Tbl_Series_OF (strCodOF, strDescricaoOF) values (@codigo, @descricao)"
+
+            command.Parameters.Add("@codigo", SqlDbType.VarChar).Value = codigo
+            command.Parameters.Add("@descricao", SqlDbType.VarChar).Value = descricao
+
+            command.ExecuteNonQuery()
+
+        Catch ex As Exception
+            MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+        Finally
+            cn.Close()
+        End Try
+
+        '' Grava Notificação
+
+        cn.Open()
+
+        Try
+            command.Connection = cn
+
+            ' dtmDate comes from the client clock, put into the text as "yyyy-MM-dd HH:mm:ss" with
+            ' a 24-hour clock.
+            command.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, " &
+                                  "strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, " &
+                                  "@descricaoNoti, 'Gestão de Embalamentos', 'Novo tipo de embalamento adicionado', " &
+                                  "@utilizadorNoti, '" + Format(Now(), "yyyy-MM-dd HH:mm:ss") + "')"
+
+            ' The insert's parameters are still on this command, so these names must differ from
+            ' @codigo and @descricao.
+            command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
+            command.Parameters.Add("@descricaoNoti", SqlDbType.VarChar).Value = descricao
+            ' Nothing becomes an empty string, so the parameter always has a value.
+            command.Parameters.Add("@utilizadorNoti", SqlDbType.VarChar).Value = If(Class_SolretorGlobais.GlobalUtilizador, "")
+
+            command.ExecuteNonQuery()
+
+        Catch ex As Exception
+            MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+        Finally
+            cn.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Matches on intId, so strCodOF may change. The notification records the new values.
+    ''' </summary>
+    Public Shared Sub UpdateQuery(id As Integer, codigo As String, descricao As String)
+        Dim cn = New SqlConnection(Class_SolretorGlobais.conexao)
+        Dim command = New SqlCommand()
+
+        cn.Open()
+
+        Try
+            command.Connection = cn
+
+            command.CommandText = "UPDATE Tbl_Series_OF SET strCodOF = @codigo, strDescricaoOF = @descricao WHERE intId = @id"
+
+            command.Parameters.Add("@id", SqlDbType.Int).Value = id
+            command.Parameters.Add("@codigo", SqlDbType.VarChar).Value = codigo
+            command.Parameters.Add("@descricao", SqlDbType.VarChar).Value = descricao
+
+            command.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+        Finally
+            cn.Close()
+        End Try
+
+        '' Grava Notificação
+
+        cn.Open()
+
+        Try
+            command.Connection = cn
+
+            command.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, " &
+                                  "strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, " &
+                                  "@descricaoNoti, 'Gestão de Embalamentos', 'Atualização de tipo de embalamento', " &
+                                  "@utilizadorNoti, '" + Format(Now(), "yyyy-MM-dd HH:mm:ss") + "')"
+
+            command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
+            command.Parameters.Add("@descricaoNoti", SqlDbType.VarChar).Value = descricao
+            command.Parameters.Add("@utilizadorNoti", SqlDbType.VarChar).Value = If(Class_SolretorGlobais.GlobalUtilizador, "")
+
+            command.ExecuteNonQuery()
+
+        Catch ex As Exception
+            MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+        Finally
+            cn.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' strCodOF and strDescricaoOF are renamed to Código and Descrição, the same columns the other
+    ''' lists use. On error the table comes back empty or only partly filled.
+    ''' </summary>
+    Public Shared Function SelectQuery() As DataTable
+        Dim output As New DataTable
+        Dim cn As New SqlConnection(Class_SolretorGlobais.conexao)
+        Dim command As New SqlCommand()
+        command.Connection = cn
+        command.CommandText = "Select intId AS ID, strCodOF AS Código, strDescricaoOF AS Descrição FROM Tbl_Series_OF"
+        Dim da As SqlDataAdapter
+
+        Try
+            da = New SqlDataAdapter(command)
+            output.Locale = System.Globalization.CultureInfo.InvariantCulture
+            da.Fill(output)
+        Catch ex As Exception
+            MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+        End Try
+
+        Return output
+    End Function
+
+    ''' <summary>
+    ''' Deletes by strCodOF, not by id, so all rows sharing the code are removed. descricao is used
+    ''' only in the notification.
+    ''' </summary>
+    Public Shared Sub DeleteQuery(codigo As String, descricao As String)
+        Dim cn = New SqlConnection(Class_SolretorGlobais.conexao)
+        Dim command = New SqlCommand()
+
+        cn.Open()
+
+        Try
+            command.Connection = cn
+
+            command.CommandText = "DELETE FROM Tbl_Series_OF WHERE strCodOF = @codigo"
+
+            ' Nothing is sent as an empty string, which then matches rows whose code is empty.
+            command.Parameters.Add("@codigo", SqlDbType.VarChar).Value = If(codigo, "")
+
+            command.ExecuteNonQuery()
+        Catch ex As Exception
+            MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+        Finally
+            cn.Close()
+        End Try
+
+        '' Grava Notificação
+
+        cn.Open()
+
+        Try
+            command.Connection = cn
+
+            command.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, " &
+                                  "strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, " &
+                                  "@descricaoNoti, 'Gestão de Embalamentos', " &
+                                  "'Remoção de tipo de embalamento', @utilizadorNoti, '" +
+                                  Format(Now(), "yyyy-MM-dd HH:mm:ss") + "')"
+
+            command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
+            command.Parameters.Add("@descricaoNoti", SqlDbType.VarChar).Value = descricao
+            command.Parameters.Add("@utilizadorNoti", SqlDbType.VarChar).Value = If(Class_SolretorGlobais.GlobalUtilizador, "")
+
+            command.ExecuteNonQuery()
+
+        Catch ex As Exception
+            MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+        Finally
+            cn.Close()
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,413 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FormEquipamentos
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FormEquipamentos))
+        Me.lblCodigo = New System.Windows.Forms.Label()
+        Me.lblDescricao = New System.Windows.Forms.Label()
+        Me.lblId = New System.Windows.Forms.Label()
+        Me.GridControl1 = New DevExpress.XtraGrid.GridControl()
+        Me.GridView1 = New DevExpress.XtraGrid.Views.Grid.GridView()
+        Me.sbAtualizar = New DevExpress.XtraEditors.SimpleButton()
+        Me.sbNovaLinha = New DevExpress.XtraEditors.SimpleButton()
+        Me.lblTitle = New DevExpress.XtraEditors.LabelControl()
+        Me.sbFechar = New DevExpress.XtraEditors.SimpleButton()
+        Me.txtCodigo = New System.Windows.Forms.TextBox()
+        Me.txtDescricao = New System.Windows.Forms.TextBox()
+        Me.sbGravar = New DevExpress.XtraEditors.SimpleButton()
+        Me.txtId = New System.Windows.Forms.TextBox()
+        Me.sbEliminar = New DevExpress.XtraEditors.SimpleButton()
+        Me.scc = New DevExpress.XtraEditors.SplitContainerControl()
+        Me.gbInfo = New DevExpress.XtraEditors.GroupControl()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.bwDicionario = New System.ComponentModel.BackgroundWorker()
+        CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.GridView1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.scc, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.scc.SuspendLayout()
+        CType(Me.gbInfo, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.gbInfo.SuspendLayout()
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'lblCodigo
+        '
+        Me.lblCodigo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblCodigo.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.lblCodigo.Location = New System.Drawing.Point(3, 33)
+        Me.lblCodigo.Name = "lblCodigo"
+        Me.lblCodigo.Size = New System.Drawing.Size(96, 33)
+        Me.lblCodigo.TabIndex = 39
+        Me.lblCodigo.Text = "Código"
+        Me.lblCodigo.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'lblDescricao
+        '
+        Me.lblDescricao.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblDescricao.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.lblDescricao.Location = New System.Drawing.Point(3, 66)
+        Me.lblDescricao.Name = "lblDescricao"
+        Me.lblDescricao.Size = New System.Drawing.Size(96, 34)
+        Me.lblDescricao.TabIndex = 41
+        Me.lblDescricao.Text = "Descrição"
+        Me.lblDescricao.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'lblId
+        '
+        Me.lblId.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblId.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.lblId.Location = New System.Drawing.Point(3, 0)
+        Me.lblId.Name = "lblId"
+        Me.lblId.Size = New System.Drawing.Size(96, 33)
+        Me.lblId.TabIndex = 37
+        Me.lblId.Text = "ID"
+        Me.lblId.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'GridControl1
+        '
+        Me.GridControl1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GridControl1.Location = New System.Drawing.Point(0, 0)
+        Me.GridControl1.MainView = Me.GridView1
+        Me.GridControl1.Name = "GridControl1"
+        Me.GridControl1.Size = New System.Drawing.Size(393, 397)
+        Me.GridControl1.TabIndex = 0
+        Me.GridControl1.TabStop = False
+        Me.GridControl1.ViewCollection.AddRange(New DevExpress.XtraGrid.Views.Base.BaseView() {Me.GridView1})
+        '
+        'GridView1
+        '
+        Me.GridView1.Appearance.ColumnFilterButton.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.ColumnFilterButton.Options.UseFont = True
+        Me.GridView1.Appearance.ColumnFilterButtonActive.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.ColumnFilterButtonActive.Options.UseFont = True
+        Me.GridView1.Appearance.CustomizationFormHint.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.CustomizationFormHint.Options.UseFont = True
+        Me.GridView1.Appearance.DetailTip.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.DetailTip.Options.UseFont = True
+        Me.GridView1.Appearance.Empty.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.Empty.Options.UseFont = True
+        Me.GridView1.Appearance.EvenRow.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.EvenRow.Options.UseFont = True
+        Me.GridView1.Appearance.FilterCloseButton.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.FilterCloseButton.Options.UseFont = True
+        Me.GridView1.Appearance.FilterPanel.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.FilterPanel.Options.UseFont = True
+        Me.GridView1.Appearance.FixedLine.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.FixedLine.Options.UseFont = True
+        Me.GridView1.Appearance.FocusedCell.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.FocusedCell.Options.UseFont = True
+        Me.GridView1.Appearance.FocusedRow.Font = New System.Drawing.Font("Century Gothic", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.GridView1.Appearance.FocusedRow.FontStyleDelta = System.Drawing.FontStyle.Bold
+        Me.GridView1.Appearance.FocusedRow.Options.UseFont = True
+        Me.GridView1.Appearance.FooterPanel.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.FooterPanel.Options.UseFont = True
+        Me.GridView1.Appearance.GroupButton.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.GroupButton.Options.UseFont = True
+        Me.GridView1.Appearance.GroupFooter.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.GroupFooter.Options.UseFont = True
+        Me.GridView1.Appearance.GroupPanel.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.GroupPanel.Options.UseFont = True
+        Me.GridView1.Appearance.GroupRow.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.GroupRow.Options.UseFont = True
+        Me.GridView1.Appearance.HeaderPanel.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.HeaderPanel.Options.UseFont = True
+        Me.GridView1.Appearance.HideSelectionRow.Font = New System.Drawing.Font("Century Gothic", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.GridView1.Appearance.HideSelectionRow.FontStyleDelta = System.Drawing.FontStyle.Bold
+        Me.GridView1.Appearance.HideSelectionRow.Options.UseFont = True
+        Me.GridView1.Appearance.HorzLine.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.HorzLine.Options.UseFont = True
+        Me.GridView1.Appearance.OddRow.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.OddRow.Options.UseFont = True
+        Me.GridView1.Appearance.Preview.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.Preview.Options.UseFont = True
+        Me.GridView1.Appearance.Row.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.Row.Options.UseFont = True
+        Me.GridView1.Appearance.RowSeparator.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.RowSeparator.Options.UseFont = True
+        Me.GridView1.Appearance.SelectedRow.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.SelectedRow.Options.UseFont = True
+        Me.GridView1.Appearance.TopNewRow.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.TopNewRow.Options.UseFont = True
+        Me.GridView1.Appearance.VertLine.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.VertLine.Options.UseFont = True
+        Me.GridView1.Appearance.ViewCaption.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.GridView1.Appearance.ViewCaption.Options.UseFont = True
+        Me.GridView1.FocusRectStyle = DevExpress.XtraGrid.Views.Grid.DrawFocusRectStyle.RowFullFocus
+        Me.GridView1.GridControl = Me.GridControl1
+        Me.GridView1.Name = "GridView1"
+        Me.GridView1.OptionsBehavior.AllowAddRows = DevExpress.Utils.DefaultBoolean.[False]
+        Me.GridView1.OptionsBehavior.AllowDeleteRows = DevExpress.Utils.DefaultBoolean.[False]
+        Me.GridView1.OptionsBehavior.Editable = False
+        Me.GridView1.OptionsBehavior.ReadOnly = True
+        Me.GridView1.OptionsCustomization.AllowColumnMoving = False
+        Me.GridView1.OptionsCustomization.AllowFilter = False
+        Me.GridView1.OptionsCustomization.AllowGroup = False
+        Me.GridView1.OptionsCustomization.AllowQuickHideColumns = False
+        Me.GridView1.OptionsFind.AllowFindPanel = False
+        Me.GridView1.OptionsMenu.EnableColumnMenu = False
+        Me.GridView1.OptionsMenu.EnableFooterMenu = False
+        Me.GridView1.OptionsMenu.EnableGroupPanelMenu = False
+        Me.GridView1.OptionsMenu.ShowAutoFilterRowItem = False
+        Me.GridView1.OptionsSelection.EnableAppearanceFocusedCell = False
+        Me.GridView1.OptionsView.ColumnAutoWidth = False
+        Me.GridView1.OptionsView.ColumnHeaderAutoHeight = DevExpress.Utils.DefaultBoolean.[True]
+        Me.GridView1.OptionsView.EnableAppearanceEvenRow = True
+        Me.GridView1.OptionsView.ShowAutoFilterRow = True
+        Me.GridView1.OptionsView.ShowFilterPanelMode = DevExpress.XtraGrid.Views.Base.ShowFilterPanelMode.Never
+        Me.GridView1.OptionsView.ShowGroupPanel = False
+        Me.GridView1.OptionsView.ShowIndicator = False
+        '
+        'sbAtualizar
+        '
+        Me.sbAtualizar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.sbAtualizar.Appearance.Font = New System.Drawing.Font("Century Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.sbAtualizar.Appearance.Options.UseFont = True
+        Me.sbAtualizar.ImageOptions.Image = CType(resources.GetObject("sbAtualizar.ImageOptions.Image"), System.Drawing.Image)
+        Me.sbAtualizar.Location = New System.Drawing.Point(197, 403)
+        Me.sbAtualizar.Name = "sbAtualizar"
+        Me.sbAtualizar.Size = New System.Drawing.Size(95, 31)
+        Me.sbAtualizar.TabIndex = 7
+        Me.sbAtualizar.Text = "Atualizar"
+        '
+        'sbNovaLinha
+        '
+        Me.sbNovaLinha.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.sbNovaLinha.Appearance.Font = New System.Drawing.Font("Century Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.sbNovaLinha.Appearance.Options.UseFont = True
+        Me.sbNovaLinha.ImageOptions.Image = CType(resources.GetObject("sbNovaLinha.ImageOptions.Image"), System.Drawing.Image)
+        Me.sbNovaLinha.Location = New System.Drawing.Point(0, 403)
+        Me.sbNovaLinha.Name = "sbNovaLinha"
+        Me.sbNovaLinha.Size = New System.Drawing.Size(95, 31)
+        Me.sbNovaLinha.TabIndex = 4
+        Me.sbNovaLinha.Text = "Novo"
+        '
+        'lblTitle
+        '
+        Me.lblTitle.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lblTitle.Appearance.Font = New System.Drawing.Font("Century Gothic", 15.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblTitle.Appearance.ForeColor = System.Drawing.Color.Black
+        Me.lblTitle.Appearance.Options.UseFont = True
+        Me.lblTitle.Appearance.Options.UseForeColor = True
+        Me.lblTitle.Appearance.Options.UseTextOptions = True
+        Me.lblTitle.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Near
+        Me.lblTitle.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Center
+        Me.lblTitle.Location = New System.Drawing.Point(12, 12)
+        Me.lblTitle.Name = "lblTitle"
+        Me.lblTitle.Size = New System.Drawing.Size(257, 25)
+        Me.lblTitle.TabIndex = 32
+        Me.lblTitle.Text = "Gestão de Equipamentos"
+        '
+        'sbFechar
+        '
+        Me.sbFechar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.sbFechar.Appearance.Font = New System.Drawing.Font("Century Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.sbFechar.Appearance.Options.UseFont = True
+        Me.sbFechar.ImageOptions.Image = CType(resources.GetObject("sbFechar.ImageOptions.Image"), System.Drawing.Image)
+        Me.sbFechar.ImageOptions.ImageToTextAlignment = DevExpress.XtraEditors.ImageAlignToText.RightCenter
+        Me.sbFechar.ImageOptions.ImageToTextIndent = 5
+        Me.sbFechar.ImageOptions.Location = DevExpress.XtraEditors.ImageLocation.MiddleRight
+        Me.sbFechar.Location = New System.Drawing.Point(298, 403)
+        Me.sbFechar.Name = "sbFechar"
+        Me.sbFechar.Size = New System.Drawing.Size(95, 31)
+        Me.sbFechar.TabIndex = 8
+        Me.sbFechar.Text = "Fechar"
+        '
+        'txtCodigo
+        '
+        Me.txtCodigo.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtCodigo.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtCodigo.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.txtCodigo.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.txtCodigo.Location = New System.Drawing.Point(105, 36)
+        Me.txtCodigo.MaxLength = 10
+        Me.txtCodigo.Name = "txtCodigo"
+        Me.txtCodigo.Size = New System.Drawing.Size(263, 23)
+        Me.txtCodigo.TabIndex = 1
+        '
+        'txtDescricao
+        '
+        Me.txtDescricao.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtDescricao.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtDescricao.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.txtDescricao.Location = New System.Drawing.Point(105, 69)
+        Me.txtDescricao.MaxLength = 150
+        Me.txtDescricao.Name = "txtDescricao"
+        Me.txtDescricao.Size = New System.Drawing.Size(263, 23)
+        Me.txtDescricao.TabIndex = 2
+        '
+        'sbGravar
+        '
+        Me.sbGravar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.sbGravar.Appearance.Font = New System.Drawing.Font("Century Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.sbGravar.Appearance.Options.UseFont = True
+        Me.sbGravar.ImageOptions.Image = CType(resources.GetObject("sbGravar.ImageOptions.Image"), System.Drawing.Image)
+        Me.sbGravar.Location = New System.Drawing.Point(101, 403)
+        Me.sbGravar.Name = "sbGravar"
+        Me.sbGravar.Size = New System.Drawing.Size(95, 31)
+        Me.sbGravar.TabIndex = 3
+        Me.sbGravar.Text = "Gravar"
+        '
+        'txtId
+        '
+        Me.txtId.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtId.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtId.Enabled = False
+        Me.txtId.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.txtId.Location = New System.Drawing.Point(105, 3)
+        Me.txtId.Name = "txtId"
+        Me.txtId.Size = New System.Drawing.Size(263, 23)
+        Me.txtId.TabIndex = 0
+        '
+        'sbEliminar
+        '
+        Me.sbEliminar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.sbEliminar.Appearance.Font = New System.Drawing.Font("Century Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.sbEliminar.Appearance.Options.UseFont = True
+        Me.sbEliminar.ImageOptions.Image = CType(resources.GetObject("sbEliminar.ImageOptions.Image"), System.Drawing.Image)
+        Me.sbEliminar.Location = New System.Drawing.Point(0, 403)
+        Me.sbEliminar.Name = "sbEliminar"
+        Me.sbEliminar.Size = New System.Drawing.Size(95, 31)
+        Me.sbEliminar.TabIndex = 6
+        Me.sbEliminar.Text = "Eliminar"
+        '
+        'scc
+        '
+        Me.scc.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.scc.Location = New System.Drawing.Point(12, 46)
+        Me.scc.Name = "scc"
+        '
+        'scc.Panel1
+        '
+        Me.scc.Panel1.Controls.Add(Me.gbInfo)
+        Me.scc.Panel1.Controls.Add(Me.sbGravar)
+        Me.scc.Panel1.Controls.Add(Me.sbNovaLinha)
+        Me.scc.Panel1.MinSize = 311
+        Me.scc.Panel1.Text = "Panel1"
+        '
+        'scc.Panel2
+        '
+        Me.scc.Panel2.Controls.Add(Me.sbFechar)
+        Me.scc.Panel2.Controls.Add(Me.GridControl1)
+        Me.scc.Panel2.Controls.Add(Me.sbAtualizar)
+        Me.scc.Panel2.Controls.Add(Me.sbEliminar)
+        Me.scc.Panel2.Text = "Panel2"
+        Me.scc.Size = New System.Drawing.Size(778, 442)
+        Me.scc.SplitterPosition = 375
+        Me.scc.TabIndex = 42
+        Me.scc.Text = "SplitContainerControl1"
+        '
+        'gbInfo
+        '
+        Me.gbInfo.Appearance.BorderColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.gbInfo.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.gbInfo.Appearance.Options.UseBorderColor = True
+        Me.gbInfo.Appearance.Options.UseFont = True
+        Me.gbInfo.AppearanceCaption.Font = New System.Drawing.Font("Century Gothic", 9.75!)
+        Me.gbInfo.AppearanceCaption.Options.UseFont = True
+        Me.gbInfo.Controls.Add(Me.TableLayoutPanel1)
+        Me.gbInfo.Dock = System.Windows.Forms.DockStyle.Top
+        Me.gbInfo.Location = New System.Drawing.Point(0, 0)
+        Me.gbInfo.Name = "gbInfo"
+        Me.gbInfo.Size = New System.Drawing.Size(375, 129)
+        Me.gbInfo.TabIndex = 0
+        Me.gbInfo.Text = "Informações do Equipamento"
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 102.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.lblId, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.lblCodigo, 0, 1)
+        Me.TableLayoutPanel1.Controls.Add(Me.txtDescricao, 1, 2)
+        Me.TableLayoutPanel1.Controls.Add(Me.txtCodigo, 1, 1)
+        Me.TableLayoutPanel1.Controls.Add(Me.txtId, 1, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.lblDescricao, 0, 2)
+        Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(2, 27)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 3
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(371, 100)
+        Me.TableLayoutPanel1.TabIndex = 0
+        '
+        'bwDicionario
+        '
+        '
+        'FormEquipamentos
+        '
+        Me.Appearance.BackColor = System.Drawing.Color.White
+        Me.Appearance.Options.UseBackColor = True
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.CausesValidation = False
+        Me.ClientSize = New System.Drawing.Size(800, 500)
+        Me.Controls.Add(Me.lblTitle)
+        Me.Controls.Add(Me.scc)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.LookAndFeel.SkinName = "The Bezier"
+        Me.LookAndFeel.UseDefaultLookAndFeel = False
+        Me.MinimumSize = New System.Drawing.Size(800, 500)
+        Me.Name = "FormEquipamentos"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Gestão de Equipamentos"
+        CType(Me.GridControl1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.GridView1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.scc, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.scc.ResumeLayout(False)
+        CType(Me.gbInfo, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.gbInfo.ResumeLayout(False)
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.TableLayoutPanel1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents GridControl1 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents sbAtualizar As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents sbNovaLinha As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents sbFechar As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents lblTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents sbGravar As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents txtId As System.Windows.Forms.TextBox
+    Friend WithEvents txtCodigo As System.Windows.Forms.TextBox
+    Friend WithEvents txtDescricao As System.Windows.Forms.TextBox
+    Friend WithEvents lblCodigo As System.Windows.Forms.Label
+    Friend WithEvents lblDescricao As System.Windows.Forms.Label
+    Friend WithEvents lblId As System.Windows.Forms.Label
+    Friend WithEvents sbEliminar As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents scc As DevExpress.XtraEditors.SplitContainerControl
+    Friend WithEvents gbInfo As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents bwDicionario As System.ComponentModel.BackgroundWorker
+End Class

@@ -1,0 +1,54 @@
+Partial Class FormMapas
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents SplitContainerControl1 As DevExpress.XtraEditors.SplitContainerControl
+    Friend WithEvents gcMapa As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gc_gvMapa As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents pnlButtons As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents DockManager1 As DevExpress.XtraBars.Docking.DockManager
+    Friend WithEvents dpCriarMapa As DevExpress.XtraBars.Docking.DockPanel
+    Friend WithEvents dp_cpCriarMapa As DevExpress.XtraBars.Docking.ControlContainer
+    Friend WithEvents LayoutControl1 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents txtNomeMapa As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lblNomeMapa As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents btnCriar As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents glueViews As DevExpress.XtraEditors.GridLookUpEdit
+    Friend WithEvents gluevViews As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents glueFamilia As DevExpress.XtraEditors.GridLookUpEdit
+    Friend WithEvents gluevFamilia As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents lblFamilia As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents lblView As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents tlMapas As DevExpress.XtraTreeList.TreeList
+    Friend WithEvents gbCaminhoMapa As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents chkMostrarTodos As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents gcFiltros As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gc_gvFiltros As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents SplitContainerControl2 As DevExpress.XtraEditors.SplitContainerControl
+    Friend WithEvents lcFiltros As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents lcgFiltros1 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents gcFiltros1 As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents btnAplicarFiltros As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LayoutControlItem5 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents glueColunaData As DevExpress.XtraEditors.GridLookUpEdit
+    Friend WithEvents gluevColunaData As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents dtpDataFim As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents dtpDataInicio As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents lblDataInicio As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents lblDataFim As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents lblColunaData As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents gcColunasIdentificadoras As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gc_gvColunasIdentificadoras As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents gcPerfis As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gc_gvPerfis As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents txtIdMapa As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lblIdMapa As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents GridLookUpEdit1 As DevExpress.XtraEditors.GridLookUpEdit
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents lblView1 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents bwGridMapa As System.ComponentModel.BackgroundWorker
+    Friend WithEvents bwTreeMapas As System.ComponentModel.BackgroundWorker
+    Friend WithEvents bwGridColunasIdent As System.ComponentModel.BackgroundWorker
+    Friend WithEvents bwGridFiltros As System.ComponentModel.BackgroundWorker
+End Class
