@@ -925,7 +925,7 @@ Public Class Class_SolretorMaquina
 		End Try
 		Return output
 	End Function
-	Public Shared Function GetLocalizacao(maquina As String, Optional conn As SqlConnection = Nothing, Optional trans As SqlTransaction = Nothing) As String
+	Public Shared Function GetLocalizacao(maquina As String, conn As SqlConnection, trans As SqlTransaction) As String
 		Dim output As String = String.Empty
 		Dim connIn = New SqlConnection(Class_SolretorGlobais.conexao)
 		Dim cmd As New SqlCommand

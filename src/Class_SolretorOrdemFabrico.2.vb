@@ -114,7 +114,7 @@ Partial Public Class Class_SolretorOrdemFabrico
     ''' eliminar True marks the order annulled and False clears the mark. Both directions stamp the
     ''' annulment date and user.
     ''' </summary>
-    Private Function Annul(eliminar As Boolean, Optional conn As SqlConnection = Nothing, Optional trans As SqlTransaction = Nothing) As Boolean Implements ISolretorDocumento.delete
+    Private Function delete(eliminar As Boolean, Optional conn As SqlConnection = Nothing, Optional trans As SqlTransaction = Nothing) As Boolean Implements ISolretorDocumento.delete
         Dim ret As Boolean = False
         Dim connection As New SqlConnection(Class_SolretorGlobais.conexao)
         Dim command As New SqlCommand
@@ -288,7 +288,7 @@ Partial Public Class Class_SolretorOrdemFabrico
     ''' Returns String.Empty on any error or when strHash is NULL, because DBNull cannot convert to
     ''' String. Returns Nothing when no row has this ID.
     ''' </summary>
-    Public Shared Function getHash(ID As Integer) As String
+    Public Overloads Shared Function getHash(ID As Integer) As String
         Dim ret As String = String.Empty
         Dim connection As New SqlConnection(Class_SolretorGlobais.conexao)
         Dim command As New SqlCommand

@@ -172,9 +172,9 @@ Partial Public Class Class_SolretorOrdemFabrico
             cmd.Connection = cn
 
             cmd.CommandText = "SELECT TOP 1 [Hash]" & vbCrLf &
-                              "FROM (SELECT TOP 1 strHash AS [Hash], dtmDataFim FROM Mov_OrdensFabrico_Cab WHERE strMaquina = @Maquina AND dtmDataFim > @Data ORDER BY dtmDataFim ASC" & vbCrLf &
+                              "FROM (SELECT * FROM (SELECT TOP 1 strHash AS [Hash], dtmDataFim FROM Mov_OrdensFabrico_Cab WHERE strMaquina = @Maquina AND dtmDataFim > @Data ORDER BY dtmDataFim ASC) AS T_Ordens" & vbCrLf &
                               "UNION" & vbCrLf &
-                              "SELECT TOP 1 strHashOF AS [Hash], dtmDataFim FROM Mov_OrdensFabrico_Interrupcoes WHERE (SELECT strMaquina FROM Mov_OrdensFabrico_Cab WHERE Mov_OrdensFabrico_Cab.strHash = strHashOF) = @Maquina AND dtmDataFim > @Data ORDER BY dtmDataFim ASC) AS T_Maquinas"
+                              "SELECT * FROM (SELECT TOP 1 strHashOF AS [Hash], dtmDataFim FROM Mov_OrdensFabrico_Interrupcoes WHERE (SELECT strMaquina FROM Mov_OrdensFabrico_Cab WHERE Mov_OrdensFabrico_Cab.strHash = strHashOF) = @Maquina AND dtmDataFim > @Data ORDER BY dtmDataFim ASC) AS T_Interrupcoes) AS T_Maquinas ORDER BY dtmDataFim ASC"
             cmd.Parameters.Add("@Maquina", SqlDbType.NVarChar).Value = maquina
             ' SqlDbType.Date drops the time part, so the comparison is against midnight of that
             ' day. An order ending later that same day still qualifies.

@@ -369,7 +369,7 @@ Partial Public Class Class_SolretorOrdemMontagem
     ''' <summary>
     ''' Returns Nothing when no row has this intId, and String.Empty when the query fails.
     ''' </summary>
-    Public Shared Function getHash(ID As Integer) As String
+    Public Overloads Shared Function getHash(ID As Integer) As String
         Dim res As String = String.Empty
         Dim myConnection As New SqlClient.SqlConnection(Class_SolretorGlobais.conexao)
         Dim myCommand As New SqlClient.SqlCommand

@@ -345,9 +345,9 @@ Partial Public Class Class_SolretorOrdemMontagem
             ' interruptions. An interruption counts as the machine's through the machine of its
             ' parent order.
             comm.CommandText = "SELECT TOP 1 [Hash]" & vbCrLf &
-                               "FROM (SELECT TOP 1 strHash AS [Hash], dtmDataFim FROM Mov_OrdensMontagem_Cab WHERE strMaquina = @Maquina AND dtmDataFim > @Data ORDER BY dtmDataFim ASC" & vbCrLf &
+                               "FROM (SELECT * FROM (SELECT TOP 1 strHash AS [Hash], dtmDataFim FROM Mov_OrdensMontagem_Cab WHERE strMaquina = @Maquina AND dtmDataFim > @Data ORDER BY dtmDataFim ASC) AS T_Ordens" & vbCrLf &
                                "UNION" & vbCrLf &
-                               "SELECT TOP 1 strHashOM AS [Hash], dtmDataFim FROM Mov_OrdensMontagem_Interrupcoes WHERE (SELECT strMaquina FROM Mov_OrdensMontagem_Cab WHERE Mov_OrdensMontagem_Cab.strHash = strHashOM) = @Maquina AND dtmDataFim > @Data ORDER BY dtmDataFim ASC) AS T_Linhas"
+                               "SELECT * FROM (SELECT TOP 1 strHashOM AS [Hash], dtmDataFim FROM Mov_OrdensMontagem_Interrupcoes WHERE (SELECT strMaquina FROM Mov_OrdensMontagem_Cab WHERE Mov_OrdensMontagem_Cab.strHash = strHashOM) = @Maquina AND dtmDataFim > @Data ORDER BY dtmDataFim ASC) AS T_Interrupcoes) AS T_Linhas ORDER BY dtmDataFim ASC"
             comm.Parameters.Add("@Maquina", SqlDbType.NVarChar).Value = maquina
             ' The Date parameter type drops the time of day from data.
             comm.Parameters.Add("@Data", SqlDbType.Date).Value = data

@@ -172,7 +172,7 @@ Partial Public Class Class_SolretorOrdemMontagem
             iom.Qtd = _QtdProduzir
 
             iom.Linhas = _Linhas
-            iom.Duracao = TimeSpan.FromMinutes(iom.getDuracao())
+            iom.Duracao = TimeSpan.FromMinutes(iom.getDuracao(0))
             iom.Operadores = 0
 
             ' The new order takes the parent's current status and status notes.

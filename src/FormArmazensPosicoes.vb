@@ -414,6 +414,7 @@ Public Class FormArmazensPosicoes
         txtCodigo.Enabled = String.IsNullOrEmpty(txtId.Text)
         txtDescricao.Enabled = True
         sbGravar.Enabled = True
+        sbEliminar.Enabled = True
     End Sub
 
     '================================================================================

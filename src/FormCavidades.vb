@@ -29,7 +29,7 @@ Public Class FormCavidades
         InitializeComponent()
 
         ' Adicione os inicializadores após a chamada InitializeComponent().
-        TRADUZIR = Traduzir
+        Me.TRADUZIR = Traduzir
 
     End Sub
 

@@ -38,7 +38,7 @@ Public Class FormEquipamentos
 
     Public Sub New(Optional ByVal Traduzir As Boolean = False)
         InitializeComponent()
-        TRADUZIR = Traduzir
+        Me.TRADUZIR = Traduzir
     End Sub
 
     Public Sub New(ByVal maximizado As Boolean, ByVal codigo_inicial As String, Optional ByVal Traduzir As Boolean = False)

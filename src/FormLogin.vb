@@ -29,8 +29,8 @@ Public Class FormLogin
         Dim form_name As String = Me.Name
         Me.Text = Class_SolretorDicionario.UpdateText(form_name, "Form")
 
-        'Permissões
-        carregarPermissoes(form_name)
+        'Permissões (só com um perfil com sessão iniciada, como no modo supervisor)
+        If Class_SolretorGlobais.GlobalIdPerfil <> 0 Then carregarPermissoes(form_name)
 
         lblUser.Text = Class_SolretorDicionario.UpdateText(form_name, lblUser.Name)
         lblPin.Text = Class_SolretorDicionario.UpdateText(form_name, lblPin.Name)
@@ -162,6 +162,7 @@ Public Class FormLogin
         isSupervisor = Not String.IsNullOrWhiteSpace(supervisor)
         ' USERNAME and PIN are overwritten with the typed values only after a successful check.
         USERNAME = supervisor
+        textbox_ativa = If(isSupervisor, txtPin, txtUser)
         cn = conn
         Me.trans = trans
 
@@ -244,7 +245,7 @@ Public Class FormLogin
     ''' All keypad handlers write through this field, so it must point at txtUser or txtPin before
     ''' any key is pressed; TXTs_Enter keeps it in step with the editor last entered.
     ''' </summary>
-    Private textbox_ativa As DevExpress.XtraEditors.TextEdit = If(isSupervisor, txtPin, txtUser) 'Guardar a última textbox focada
+    Private textbox_ativa As DevExpress.XtraEditors.TextEdit 'Guardar a última textbox focada
 
     Private Sub TXTs_Enter(sender As Object, e As EventArgs) Handles txtUser.Properties.Enter, txtPin.Properties.Enter
         Dim txtbox = TryCast(sender, DevExpress.XtraEditors.TextEdit)

@@ -19,6 +19,7 @@ Imports System.ComponentModel
 Imports System.IO.Ports
 Imports System.Net.Mail
 Imports System.Threading.Thread
+Imports PELVETOR.Class_SolretorDicionario
 
 
 Partial Public Class FormMapas

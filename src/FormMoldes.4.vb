@@ -416,7 +416,7 @@ Partial Public Class FormMoldes
 
     Private Sub FormMoldes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'tradução do form para a lingua selecionada
-        If TRADUZIR Then
+        If _TRADUZIR Then
             AtualizaFormTexts()
         Else
             'Traduçao desativada, dar permissões de alteraçao a todos (para fazer debug)

@@ -34,7 +34,7 @@ Public Class FormOperacoes
     Sub New(Optional Traduzir As Boolean = False)
         InitializeComponent()
 
-        TRADUZIR = Traduzir
+        Me.TRADUZIR = Traduzir
 
     End Sub
     ''' <summary>

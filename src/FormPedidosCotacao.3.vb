@@ -56,7 +56,7 @@ Partial Public Class FormPedidosCotacao
             Dim SolretorObj As New Class_SolretorEncomendaFornecedor
             With SolretorObj
                 .CodEmp = Class_SolretorGlobais.ScrCharEmp
-                .TipoDoc = Class_SolretorTiposDocumento.GetDefault(Class_SolretorTiposDocumento.AcaoProc.Compra, Class_SolretorTiposEntidade.Entidades.FORNECEDOR, Nothing, Nothing)
+                .TipoDoc = Class_SolretorTiposDocumento.GetDefault(Class_SolretorTiposDocumento.TIPOS.COMPRA, Class_SolretorTiposEntidade.Entidades.FORNECEDOR, Nothing, Nothing)
                 If String.IsNullOrWhiteSpace(SolretorObj.TipoDoc) Then
                     MsgBox("Não existem tipos de documento default para a criação de Encomendas a Fornecedor.", vbCritical, "CYBEZO")
                     ' Leaving here stops all remaining suppliers, but orders saved for earlier
@@ -84,9 +84,9 @@ Partial Public Class FormPedidosCotacao
                     linhasDet += 1
                     Dim lin As New Class_SolretorEncomendaFornecedor.Linha
                     With lin
-                        ' kf counts 1, 2, 3… within this order, while Posicao keeps the quotation
+                        ' Linha counts 1, 2, 3… within this order, while Posicao keeps the quotation
                         ' line number.
-                        .kf = linhasDet
+                        .Linha = linhasDet
                         .Posicao = detalhe.Item("Linha")
                         .Artigo = detalhe.Item("Código")
                         .Descricao = detalhe.Item("Descrição")

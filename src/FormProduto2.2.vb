@@ -335,7 +335,7 @@ Partial Public Class FormProduto2
             If gc_gvEquipamentos.GetRowCellValue(a, "Eliminado") Then Continue For
             Dim EQ As New Class_SolretorComponente.Operacao.Equipamento
             With EQ
-                .Codigo = gc_gvEquipamentos.GetRowCellValue(a, "Código")
+                .Equipamento = gc_gvEquipamentos.GetRowCellValue(a, "Código")
                 .Qtd = gc_gvEquipamentos.GetRowCellValue(a, "Qtd.")
                 .Exclusivo = gc_gvEquipamentos.GetRowCellValue(a, "Exclusivo")
             End With

@@ -304,7 +304,7 @@ Public Class FormSelecionaLocalizacao
         ' open, reset.
         If e.KeyCode = Keys.Enter Then
             If carregaLocalizacao() Then
-                Me.DialogResult = DialogResult.Cancel
+                Me.DialogResult = DialogResult.OK
                 Me.Close()
             End If
         End If

@@ -42,7 +42,7 @@ Public Class FormTiposCiclo
 
     Public Sub New(Optional Traduzir As Boolean = False)
         InitializeComponent()
-        TRADUZIR = Traduzir
+        Me.TRADUZIR = Traduzir
     End Sub
 
     ''' <summary>

@@ -1,0 +1,58 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Liga os testes ao servidor de teste como o arranque (ModuleArranque) liga o programa: definições, dicionário,
+''' utilizador semeado e o seu perfil.
+''' </summary>
+Public Module Arranque
+
+    Public ReadOnly Property Ligacao As String =
+        "Data Source=127.0.0.1," & Environment.GetEnvironmentVariable("PELVETOR_PORT") & ";Initial Catalog=PELVETOR;User ID=sa;Password=pelvetor"
+
+    Private iniciado As Boolean
+
+    Public Sub Iniciar()
+        If iniciado Then Return
+        iniciado = True
+        Class_SolretorGlobais.conexao = Ligacao
+        Class_SolretorGlobais.conexaolog = Ligacao
+        Class_SolretorGlobais.ScrCharEmp = "PELV"
+        Class_SolretorGlobais.NomeEmpresa = "PELVETOR"
+        Class_SolretorGlobais.PathAnexosRoot = IO.Path.Combine(IO.Path.GetTempPath(), "pelvetor-anexos")
+        Class_SolretorGlobais.GlobalUtilizadorLingua = "PT"
+        Dim di As New Class_SolretorDicionario
+        Class_SolretorGlobais.dic = di.GetDicionario("PT")
+        Class_SolretorGlobais.dic_base = di.GetDicionarioBase
+        Class_SolretorGlobais.GlobalUtilizador = "ADMN"
+        Class_SolretorGlobais.GlobalIdPerfil = CInt(Escalar("SELECT IntT1003IdPerfil FROM USR_SOLRETOR3_VIEW_Utilizadores WHERE StrT1001Login = 'ADMN'"))
+    End Sub
+
+    ''' <summary>Lê um valor da base de dados de teste</summary>
+    Public Function Escalar(ByVal sql As String) As Object
+        Using cn As New SqlConnection(Ligacao), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>Um campo privado ou Friend de um ecrã (controlos do designer, estado)</summary>
+    Public Function Campo(ByVal alvo As Object, ByVal nome As String) As Object
+        Dim t As Type = alvo.GetType()
+        Do While t IsNot Nothing
+            Dim f = t.GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
+            If f IsNot Nothing Then Return f.GetValue(alvo)
+            Dim p = t.GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
+            If p IsNot Nothing Then Return p.GetValue(alvo)
+            t = t.BaseType
+        Loop
+        Throw New MissingMemberException(alvo.GetType().Name, nome)
+    End Function
+
+    ''' <summary>Chama um método privado de um ecrã (um handler, uma rotina)</summary>
+    Public Function Chamar(ByVal alvo As Object, ByVal nome As String, ParamArray args As Object()) As Object
+        Return alvo.GetType().GetMethod(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).Invoke(alvo, args)
+    End Function
+
+End Module
