@@ -1661,11 +1661,10 @@ Public Class Class_SolretorComponente
                 Try
                     cn.Open()
                     cmd.Connection = cn
-                    ' The lookup is by article and operation only; the equipment code plays no
-                    ' part. update and getData use the same key.
-                    cmd.CommandText = "SELECT CASE WHEN EXISTS (SELECT TOP 1 * FROM Tbl_Operacoes_Equipamentos WHERE strArtigo = @Artigo AND strOperacao = @Operacao) THEN CAST(0 AS BIT) ELSE CAST(1 AS BIT) END"
+                    cmd.CommandText = "SELECT CASE WHEN EXISTS (SELECT TOP 1 * FROM Tbl_Operacoes_Equipamentos WHERE strArtigo = @Artigo AND strOperacao = @Operacao AND strEquipamento = @Equipamento) THEN CAST(0 AS BIT) ELSE CAST(1 AS BIT) END"
                     cmd.Parameters.Add("@Artigo", SqlDbType.NVarChar).Value = Artigo
                     cmd.Parameters.Add("@Operacao", SqlDbType.NVarChar).Value = Me.Operacao
+                    cmd.Parameters.Add("@Equipamento", SqlDbType.NVarChar).Value = Me.Equipamento
                     result = cmd.ExecuteScalar()
                 Catch ex As Exception
                     result = Nothing

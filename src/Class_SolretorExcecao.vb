@@ -388,8 +388,6 @@ Public Class Class_SolretorExcecao
         ' Tipo 1 entries are assigned here, Tipo 2 in AtribuirLinhas.
         For Each m In Class_SolretorMaquina.getLista(0).FindAll(Function(x) x.Tipo = 1)
             bres = Atribuir(m.Codigo, _Codigo)
-            ' Atribuir also returns False for a machine that already has this exception. That
-            ' stops the loop, so entries after it in the list are skipped.
             If Not bres Then Exit For
         Next
         Return bres
@@ -406,8 +404,8 @@ Public Class Class_SolretorExcecao
 
     Private Function Atribuir(maquina As String, excecao As String) As Boolean
 
-        ' An existing assignment returns False without setting message.
-        If IsAtribuida(excecao, maquina) Then Return False
+        ' An existing assignment is left as it is.
+        If IsAtribuida(excecao, maquina) Then Return True
         ' Existe returns False on a database error too, so that case is also reported as a missing
         ' exception.
         If Not Existe(excecao) Then message = Mensagens.msg_excecao_inexistente : Return False

@@ -288,10 +288,8 @@ Public Class Class_SolretorRequisicao
         Try
             conn.Open()
             sqlComm.Connection = conn
-            ' The CASE yields 0 when a row with this strNumero exists and 1 when none does, so
-            ' Existe returns True only when the number is still free. On any error res keeps its
-            ' initial True.
-            sqlComm.CommandText = "SELECT CASE WHEN EXISTS (SELECT TOP 1 * FROM Mov_RequisicoesPedidoCotacao_Cab WHERE strNumero = @Numero) THEN CAST(0 AS BIT) ELSE CAST(1 AS BIT) END"
+            ' On any error res keeps its initial True.
+            sqlComm.CommandText = "SELECT CASE WHEN EXISTS (SELECT TOP 1 * FROM Mov_RequisicoesPedidoCotacao_Cab WHERE strNumero = @Numero) THEN CAST(1 AS BIT) ELSE CAST(0 AS BIT) END"
             sqlComm.Parameters.Add("@Numero", SqlDbType.NVarChar).Value = NrDoc
             res = sqlComm.ExecuteScalar
         Catch ex As Exception

@@ -22,7 +22,7 @@ Public Class FormFolgas
         Me.InitializeComponent()
         ' Load reads this flag. When it is False, permissions are skipped and all actions are
         ' allowed.
-        TRADUZIR = Traduzir
+        Me.TRADUZIR = Traduzir
     End Sub
 
     Private criar As Boolean = False, alterar As Boolean = False, eliminar As Boolean = False

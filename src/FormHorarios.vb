@@ -61,7 +61,7 @@ Public Class FormHorarios
     Public Sub New(Optional Traduzir As Boolean = False)
         InitializeComponent()
         ' With Traduzir False the form skips the dictionary and the permission lookup altogether.
-        TRADUZIR = Traduzir
+        Me.TRADUZIR = Traduzir
     End Sub
 
     Public Sub New(ByVal maximizado As Boolean, ByVal codigo_inicial As String, Optional Traduzir As Boolean = False)
@@ -804,6 +804,7 @@ Public Class FormHorarios
         Next
 
         ' Values are positional and must follow the column order of the bound table.
+        If gcTurnos.DataSource Is Nothing Then gcTurnos.DataSource = Class_SolretorHorario.getViewTurnos(String.Empty) : gc_gvTurnos.Columns("col_turnos_eliminado").Visible = False
         gcTurnos.DataSource.Rows.Add(t.Codigo, t.Descricao, t.Inicio, t.Fim, Date.Now, Class_SolretorGlobais.GlobalUtilizador, t.Eliminado)
 
         With gc_gvTurnos

@@ -223,6 +223,7 @@ Partial Public Class FormMaquinas
         Dim idLista As Integer = GridView1.GetFocusedRowCellValue("col_id")
         Dim maquina As New Class_SolretorMaquina
         maquina.Id = idLista
+        maquina.Codigo = GridView1.GetFocusedRowCellValue("col_codigo")
         ' The grid is refreshed only when deletion succeeds. On failure the reason comes from the
         ' machine object's message.
         If maquina.elimina() Then

@@ -294,6 +294,7 @@ Partial Public Class FormPedidosCotacao
         ArtigosRequisitados = New DataTable
         gcArtigos.DataSource = ArtigosRequisitados
         DictDetalhes.Clear()
+        DictCotacoes.Clear()
         gcDetalhes.DataSource = Nothing
         gc_gvDetalhes.Columns.Clear()
         txtObs.Text = String.Empty

@@ -258,7 +258,7 @@ Partial Public Class FormPedidosCotacao
         If Not glueTiposDoc.ContainsFocus Then Exit Sub
         If e.NewValue Is Nothing Then Exit Sub
         Dim tipoDoc As String = e.NewValue
-        If Documentos.Exists(Function(x) x.Codigo = tipoDoc) Then
+        If Not Documentos.Exists(Function(x) x.Codigo = tipoDoc) Then
             e.Cancel = True
         End If
     End Sub
@@ -268,7 +268,7 @@ Partial Public Class FormPedidosCotacao
         If Not glueEstados.ContainsFocus Then Exit Sub
         If e.NewValue Is Nothing Then Exit Sub
         Dim codEstado As Nullable(Of Integer) = e.NewValue
-        If Estados.Exists(Function(x) x.Id = codEstado) Then
+        If Not Estados.Exists(Function(x) x.Id = codEstado) Then
             e.Cancel = True
         End If
     End Sub

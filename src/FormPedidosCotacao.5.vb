@@ -86,7 +86,7 @@ Partial Public Class FormPedidosCotacao
     Private Sub btnExportar_Click(sender As Object, e As EventArgs) Handles btnExportar.Click
         If gcArtigosPrecos.DataSource Is Nothing Then
             If gc_tvFornecedoresPrecos.RowCount > 0 Then
-                gc_gvArtigosPrecos.FocusedRowHandle = 0
+                gc_tvFornecedoresPrecos.FocusedRowHandle = 0
             Else
                 Exit Sub
             End If

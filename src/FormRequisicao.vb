@@ -32,7 +32,7 @@ Public Class FormRequisicao
 
         ' Numdoc only decides between clearing and filling; the values come from the row currently
         ' selected in the lookup.
-        Dim objRow As DataRow = glueDocumentos.GetSelectedDataRow
+        Dim objRow As DataRowView = glueDocumentos.GetSelectedDataRow
 
         txtNumExt.EditValue = objRow("Nº Externo")
         txtPosicao.EditValue = objRow("Posição")

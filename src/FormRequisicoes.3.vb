@@ -558,7 +558,7 @@ Partial Public Class FormRequisicoes
 
         Dim newTipoDoc As String = CStr(e.NewValue)
 
-        If Documentos.Exists(Function(x) x.Codigo = newTipoDoc) Then
+        If Not Documentos.Exists(Function(x) x.Codigo = newTipoDoc) Then
             e.Cancel = True
         End If
     End Sub
@@ -571,7 +571,7 @@ Partial Public Class FormRequisicoes
 
         Dim newEstadoId As Integer? = CType(e.NewValue, Integer?)
 
-        If Estados.Exists(Function(x) x.Id = newEstadoId) Then
+        If Not Estados.Exists(Function(x) x.Id = newEstadoId) Then
             e.Cancel = True
         End If
     End Sub

@@ -31,7 +31,7 @@ Partial Public Class FormRequisicoes
                 Else
                     ' A destination document needs a position here, because .Value fails when
                     ' txtPosDocDestino is empty.
-                    Dim artigoEncomenda As String = Class_SolretorEncomendaCliente.GetArtigo(doc_destino, pos_doc_destino.Value)
+                    Dim artigoEncomenda As String = Class_SolretorEncomendaCliente.GetArtigo(glueDocsDestino.Text, pos_doc_destino.Value)
                     codigos.Add(artigoEncomenda)
                 End If
                 ' With no source item, the table gets only the blank layout. For example, 3

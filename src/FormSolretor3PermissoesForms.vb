@@ -388,7 +388,7 @@ Public Class FormSolretor3PermissoesForms
         If row < 0 Then Return
 
         If gc_gvTraducoes.FocusedColumn Is gc_gvTraducoes.Columns("col_traducao") Then
-            Dim tam As Integer = gc_gvTraducoes.GetRowCellValue(row, "col_tamanho")
+            Dim tam As Integer = gc_gvTraducoes.GetRowCellValue(row, "col_tam")
 
             ' A translation longer than the field's size is rejected. [TAM] in the message is
             ' replaced by the size, so a size of 20 shows 20.

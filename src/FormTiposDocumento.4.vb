@@ -264,38 +264,38 @@ Partial Public Class FormTiposDocumento
             rgDisponibilidade.EditValue = 7
         End If
 
-        glueEstadoInicial.EditValue = get_id_estado_inicial
+        glueEstadoInicial.EditValue = If(IsNumeric(get_id_estado_inicial), CObj(CInt(get_id_estado_inicial)), Nothing)
         ' After assigning the id, the editor's shown text is checked. If it is blank (an empty id,
         ' or one the editor displays as nothing), the value is reset to Nothing. This way the
         ' lookup never holds an empty-string value. The same rule applies to every state lookup
         ' below.
         If (String.IsNullOrWhiteSpace(glueEstadoInicial.Text)) Then glueEstadoInicial.EditValue = Nothing
 
-        glueEstadoCancelado.EditValue = get_id_estado_cancelado
+        glueEstadoCancelado.EditValue = If(IsNumeric(get_id_estado_cancelado), CObj(CInt(get_id_estado_cancelado)), Nothing)
         If (String.IsNullOrWhiteSpace(glueEstadoCancelado.Text)) Then glueEstadoCancelado.EditValue = Nothing
 
-        glueEstadoFechado.EditValue = get_id_estado_fechado
+        glueEstadoFechado.EditValue = If(IsNumeric(get_id_estado_fechado), CObj(CInt(get_id_estado_fechado)), Nothing)
         If (String.IsNullOrWhiteSpace(glueEstadoFechado.Text)) Then glueEstadoFechado.EditValue = Nothing
 
-        glueEstadoRecParc.EditValue = get_id_estado_recepcao_parcial
+        glueEstadoRecParc.EditValue = If(IsNumeric(get_id_estado_recepcao_parcial), CObj(CInt(get_id_estado_recepcao_parcial)), Nothing)
         If (String.IsNullOrWhiteSpace(glueEstadoRecParc.Text)) Then glueEstadoRecParc.EditValue = Nothing
 
-        glueEstadoRecTot.EditValue = get_id_estado_recepcao_total
+        glueEstadoRecTot.EditValue = If(IsNumeric(get_id_estado_recepcao_total), CObj(CInt(get_id_estado_recepcao_total)), Nothing)
         If (String.IsNullOrWhiteSpace(glueEstadoRecTot.Text)) Then glueEstadoRecTot.EditValue = Nothing
 
-        glueEstadoExpParc.EditValue = get_id_estado_expedicao_parcial
+        glueEstadoExpParc.EditValue = If(IsNumeric(get_id_estado_expedicao_parcial), CObj(CInt(get_id_estado_expedicao_parcial)), Nothing)
         If (String.IsNullOrWhiteSpace(glueEstadoExpParc.Text)) Then glueEstadoExpParc.EditValue = Nothing
 
-        glueEstadoExpTot.EditValue = get_id_estado_expedicao_total
+        glueEstadoExpTot.EditValue = If(IsNumeric(get_id_estado_expedicao_total), CObj(CInt(get_id_estado_expedicao_total)), Nothing)
         If (String.IsNullOrWhiteSpace(glueEstadoExpTot.Text)) Then glueEstadoExpTot.EditValue = Nothing
 
-        glueEstadoPlaneado.EditValue = get_id_estado_planeado
+        glueEstadoPlaneado.EditValue = If(IsNumeric(get_id_estado_planeado), CObj(CInt(get_id_estado_planeado)), Nothing)
         If (String.IsNullOrWhiteSpace(glueEstadoPlaneado.Text)) Then glueEstadoPlaneado.EditValue = Nothing
 
-        glueEstadoEmProducao.EditValue = get_id_estado_em_producao
+        glueEstadoEmProducao.EditValue = If(IsNumeric(get_id_estado_em_producao), CObj(CInt(get_id_estado_em_producao)), Nothing)
         If (String.IsNullOrWhiteSpace(glueEstadoEmProducao.Text)) Then glueEstadoEmProducao.EditValue = Nothing
 
-        glueEstadoInterrompido.EditValue = get_id_estado_interopera
+        glueEstadoInterrompido.EditValue = If(IsNumeric(get_id_estado_interopera), CObj(CInt(get_id_estado_interopera)), Nothing)
         If (String.IsNullOrWhiteSpace(glueEstadoInterrompido.Text)) Then glueEstadoInterrompido.EditValue = Nothing
 
         ' The entity lookup takes the string as read, including an empty one. It gets no

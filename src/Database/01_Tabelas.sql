@@ -1141,9 +1141,6 @@ GO
 CREATE TABLE Tbl_Dimensoes (
     strCodUnidade nvarchar(255) NULL,
     strCodigo nvarchar(255) NULL,
-    strCodDimensao nvarchar(255) NULL,
-    strCodArtigo nvarchar(255) NULL,
-    bitStock bit NULL DEFAULT 0,
     strDescricao nvarchar(255) NULL,
     bitFixa bit NULL DEFAULT 0,
     bitVariavel bit NULL DEFAULT 0,
@@ -1254,7 +1251,9 @@ CREATE TABLE Tbl_Formatos_Dimensoes (
     bitVariavel bit NULL DEFAULT 0,
     strCodFormato nvarchar(255) NULL,
     strFormula nvarchar(max) NULL,
-    bitFixa bit NULL DEFAULT 0
+    bitFixa bit NULL DEFAULT 0,
+    dtmDataRegisto datetime NULL DEFAULT GETDATE(),
+    strUserRegisto nvarchar(255) NULL
 )
 GO
 

@@ -184,6 +184,7 @@ Namespace DevExpress.XtraEditors
         End Sub
         Protected Overrides Sub OnSizeChanged(e As EventArgs)
             MyBase.OnSizeChanged(e)
+            sc.Bounds = DisplayRectangle
             If FixedPanel <> SplitFixedPanel.None Then AplicarPosicao()
         End Sub
         Public Property FixedPanel As SplitFixedPanel
@@ -226,7 +227,8 @@ Namespace DevExpress.XtraEditors
         Public Sub EndInit() Implements ISupportInitialize.EndInit
             sc.Bounds = DisplayRectangle
             AplicarPosicao()
-            Panel1.ResumeLayout() : Panel2.ResumeLayout()
+            For Each c As Control In Panel1.Controls.Cast(Of Control).Concat(Panel2.Controls.Cast(Of Control)).Where(Function(x) x.Dock = DockStyle.None) : Dim a = c.Anchor : c.Anchor = AnchorStyles.None : c.Anchor = a : Next
+            Panel1.ResumeLayout(False) : Panel2.ResumeLayout(False)
         End Sub
     End Class
 End Namespace

@@ -381,7 +381,11 @@ Partial Friend Class Session
             For i = 0 To args.Length - 1
                 cmd.Parameters.AddWithValue("@p" & i, ToDb(args(i), Nothing))
             Next
-            cmd.ExecuteNonQuery()
+            Try
+                cmd.ExecuteNonQuery()
+            Catch ex As SqliteException
+                Throw Translate(ex)
+            End Try
         End Using
     End Sub
 
@@ -410,7 +414,7 @@ Partial Friend Class Session
             End If
         End If
         PendingError = Nothing
-        err.Results = results
+        If results IsNot Nothing Then err.Results = results
         Return err
     End Function
 #End Region
@@ -430,7 +434,10 @@ Partial Friend Class Session
     Public Sub Rollback() Implements ISqlSession.Rollback
         If TranCount = 0 Then Throw New SqlServerError(3903, "The ROLLBACK TRANSACTION request has no corresponding BEGIN TRANSACTION.")
         TranCount = 0
-        Raw("ROLLBACK")
+        Try
+            Raw("ROLLBACK")
+        Catch ex As SqlServerError ' SQLite already rolled back after the error
+        End Try
     End Sub
 
     Public ReadOnly Property InTransaction As Boolean Implements ISqlSession.InTransaction

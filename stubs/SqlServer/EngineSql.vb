@@ -113,7 +113,7 @@ Partial Friend Class Session
                     Return x.S & If(IsStr(x.T), " COLLATE NOCASE", "") & If(o.SortOrder = SortOrder.Descending, " DESC", "")
                 End Function))
         End If
-        If top IsNot Nothing Then sql &= " LIMIT " & Expr(top.Expression, sc).S
+        If top IsNot Nothing AndAlso Not top.Percent Then sql &= " LIMIT " & Expr(top.Expression, sc).S
         If q.OffsetClause IsNot Nothing Then
             sql &= " LIMIT " & If(q.OffsetClause.FetchExpression Is Nothing, "-1", Expr(q.OffsetClause.FetchExpression, sc).S) & " OFFSET " & Expr(q.OffsetClause.OffsetExpression, sc).S
         End If
@@ -133,7 +133,7 @@ Partial Friend Class Session
                 For i = 0 To Math.Min(d.Columns.Count, cols.Count) - 1
                     cols(i) = Named(cols(i), d.Columns(i).Value)
                 Next
-                If d.Columns.Count > 0 Then sql = "SELECT * FROM (" & sql & ") AS " & Q(d.Alias.Value) & "(" & String.Join(", ", cols.Select(Function(c) Q(c.Name))) & ")"
+                If d.Columns.Count > 0 Then sql = "WITH d(" & String.Join(", ", cols.Select(Function(c) Q(c.Name))) & ") AS (" & sql & ") SELECT * FROM d"
                 sc.Srcs.Add(New Src With {.Name = d.Alias.Value, .Cols = cols})
                 Return "(" & sql & ") AS " & Q(d.Alias.Value)
             Case TypeOf t Is QualifiedJoin

@@ -50,6 +50,7 @@ Public Class TdsConnection
         Finally
             Try
                 session.Reset()
+                TryCast(session, IDisposable)?.Dispose()
             Catch
             End Try
             client.Close()
@@ -285,7 +286,7 @@ Public Class TdsConnection
         w.Write(CByte(&H81)) : w.Write(CUShort(columns.Count))
         For Each c In columns
             Dim lengthSize As Integer, maxBytes As Integer, type = Kind(c, lengthSize, maxBytes)
-            w.Write(If(c.TypeName = "timestamp" OrElse c.TypeName = "rowversion", 80, 0)) : w.Write(CUShort(If(c.Nullable, 9, 8))) : w.Write(type)
+            w.Write(If(c.TypeName = "timestamp" OrElse c.TypeName = "rowversion", 80, 0)) : w.Write(CUShort(9)) : w.Write(type)
             Select Case type
                 Case &H6A : w.Write(CByte(17)) : w.Write(If(c.Precision = 0, CByte(18), c.Precision)) : w.Write(c.Scale)
                 Case &H28

@@ -55,4 +55,28 @@ Public Module Arranque
         Return alvo.GetType().GetMethod(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).Invoke(alvo, args)
     End Function
 
+    ''' <summary>Textos das caixas de mensagem respondidas por ResponderMensagens</summary>
+    Public ReadOnly Mensagens As New List(Of String)
+    Private respostaMensagens As DialogResult = DialogResult.None
+
+    ''' <summary>
+    ''' Responde com o botão dado às caixas de mensagem que o ecrã mostrar (no Mono são formulários MessageBoxForm)
+    ''' e guarda os seus textos em Mensagens; DialogResult.None deixa de responder.
+    ''' </summary>
+    Public Sub ResponderMensagens(ByVal resposta As DialogResult)
+        If respostaMensagens = DialogResult.None AndAlso resposta <> DialogResult.None Then
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                                       Mensagens.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)))
+                                       f.DialogResult = respostaMensagens
+                                   Next
+                                   If respostaMensagens = DialogResult.None Then t.Dispose()
+                               End Sub
+            t.Start()
+        End If
+        respostaMensagens = resposta
+        Mensagens.Clear()
+    End Sub
+
 End Module
