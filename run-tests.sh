@@ -13,7 +13,7 @@ iniciar_sqlserver "$(realpath $B)/tests.db"
 trap 'kill $SQLSERVER_PID 2>/dev/null' EXIT
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 set +e
-xvfb-run -a mono "$RUNNER" $B/art/bin/PELVETOR.Tests/debug/PELVETOR.Tests.dll -noshadow -parallel none -xml $B/tests.xml "$@" | tee $B/tests.log
+timeout 1800 xvfb-run -a mono "$RUNNER" $B/art/bin/PELVETOR.Tests/debug/PELVETOR.Tests.dll -noshadow -parallel none -xml $B/tests.xml "$@" | tee $B/tests.log
 set -e
 B=$B python3 - <<'PY'
 import xml.etree.ElementTree as ET, sys, os

@@ -5,7 +5,7 @@ iniciar_sqlserver() {
     || { cat $B/sqlserver-build.log; return 1; }
   PELVETOR_PORT=$(python3 -c 'import socket; s=socket.socket(); s.bind(("127.0.0.1", 0)); print(s.getsockname()[1])')
   export PELVETOR_PORT
-  dotnet $B/art/bin/SqlServer/release/SqlServer.dll "$PELVETOR_PORT" "$1" src/Database stubs/SqlServer/Database > $B/sqlserver.log 2>&1 &
+  dotnet $B/art/bin/SqlServer/release/SqlServer.dll "$PELVETOR_PORT" "$1" stubs/SqlServer/Database src/Database > $B/sqlserver.log 2>&1 &
   SQLSERVER_PID=$!
   for _ in $(seq 1 300); do
     grep -q "listening" $B/sqlserver.log && return 0

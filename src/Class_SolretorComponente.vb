@@ -2494,11 +2494,10 @@ Public Class Class_SolretorComponente
             End Function
 
             Private Function GravarListaSSCCs(Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) As Object
-                ' Each code is written with no connection or transaction, so on its own connection
-                ' and outside trans. The first failure stops the loop, and the codes before it
-                ' stay written.
+                ' Each code is written on the caller's connection and transaction. The first failure
+                ' stops the loop.
                 For Each sscc As String In ListaSSCC
-                    If Not GravarSSCC(sscc, Nothing, Nothing) Then
+                    If Not GravarSSCC(sscc, conn, trans) Then
                         Return False
                     End If
                 Next
@@ -2521,7 +2520,7 @@ Public Class Class_SolretorComponente
                 getdata(conn, trans)
 
                 If grava Then
-                    grava = CBool(GravarListaSSCCs(Nothing, Nothing))
+                    grava = CBool(GravarListaSSCCs(conn, trans))
                 End If
 
                 If grava Then
@@ -2567,7 +2566,7 @@ Public Class Class_SolretorComponente
                 End If
 
                 Try
-                    cmd.CommandText = "INSERT INTO Tbl_Artigos_Compostos_Corte (intIdArtigoCompDim, strNumRequisicao, dtmDataLimite, strNumEncomenda, intPosEncomenda, dtmDataRegisto, strUserRegisto) VALUES (@IdArtigoCompDim, @NumRequisicao, @DataLimite, @NumEnc, @PosEnc, GETDATE(), @User)"
+                    cmd.CommandText = "INSERT INTO Tbl_Artigos_Compostos_Corte (intIdArtigoCompDim, strNumRequisicao, dtmDataLimite, strNumEncomenda, intPosEncomenda, dtmDataRegisto, strUserRegisto) VALUES (@IdArtigoCompDim, @NumRequisicao, @DataLimite, @NumEnc, @PosEnc, GETDATE(), @User)" & ControlChars.NewLine & "SELECT SCOPE_IDENTITY()"
                     cmd.Parameters.Add("@IdArtigoCompDim", SqlDbType.Int).Value = IdArtigoCompDim
                     cmd.Parameters.Add("@NumRequisicao", SqlDbType.NVarChar).Value = If(String.IsNullOrWhiteSpace(NumRequisicao), DBNull.Value, NumRequisicao)
                     ' CObj gives both branches of If the type Object; Date? and DBNull have no
@@ -2576,7 +2575,7 @@ Public Class Class_SolretorComponente
                     cmd.Parameters.Add("@NumEnc", SqlDbType.NVarChar).Value = NumEncomenda
                     cmd.Parameters.Add("@PosEnc", SqlDbType.NVarChar).Value = PosEncomenda
                     cmd.Parameters.Add("@User", SqlDbType.NVarChar).Value = GlobalUtilizador
-                    afected_rows = cmd.ExecuteNonQuery()
+                    Id = CInt(cmd.ExecuteScalar())
                     insert = True
                 Catch ex As Exception
                     message = Mensagens.msg_save_error & ControlChars.NewLine & "ERROR: " & ex.Message

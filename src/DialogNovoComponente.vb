@@ -623,9 +623,9 @@ Public Class DialogNovoComponente
             ' is chosen only if that family is in the loaded list.
             If glue.ContainsFocus Then
 
-                ' Needs glueFamilias' list loaded as List(Of Class_Erp_Familia).
+                ' Only when glueFamilias' list is loaded (a List(Of Class_Erp_Familia)).
                 Dim dss As List(Of Class_Erp_Familia) = glueFamilias.Properties.DataSource
-                If dss.Exists(Function(x) x.codigo = "M" & glueMateriais.EditValue) Then glueFamilias.EditValue = "M" & glueMateriais.EditValue
+                If dss IsNot Nothing AndAlso dss.Exists(Function(x) x.codigo = "M" & glueMateriais.EditValue) Then glueFamilias.EditValue = "M" & glueMateriais.EditValue
 
             End If
 

@@ -392,7 +392,7 @@ Public Class FormEmbalamento
 
     End Sub
 
-    Private Sub sbAtualizar_Click(sender As Object, e As EventArgs)
+    Private Sub sbAtualizar_Click(sender As Object, e As EventArgs) Handles sbAtualizar.Click
 
         ' Atualiza a grelha
         AtualizarGrelha()
@@ -401,7 +401,7 @@ Public Class FormEmbalamento
 
     End Sub
 
-    Private Sub sbNovaLinha_Click(sender As Object, e As EventArgs)
+    Private Sub sbNovaLinha_Click(sender As Object, e As EventArgs) Handles sbNovaLinha.Click
 
         ' Limpa as textboxs
         LimpaTextBoxs()
@@ -646,7 +646,7 @@ Public Class FormEmbalamento
 
     End Sub
 
-    Private Sub sbFechar_Click(sender As Object, e As EventArgs)
+    Private Sub sbFechar_Click(sender As Object, e As EventArgs) Handles sbFechar.Click
 
         ' Fecha o formulário
         Me.Close()
@@ -862,7 +862,7 @@ Public Class FormEmbalamento
 
     End Sub
 
-    Private Sub sbGravar_Click(sender As Object, e As EventArgs)
+    Private Sub sbGravar_Click(sender As Object, e As EventArgs) Handles sbGravar.Click
 
         ' Declara as variáveis
         Dim erro_conv As Boolean = False
@@ -970,7 +970,7 @@ Public Class FormEmbalamento
 
     End Sub
 
-    Private Sub sbEliminar_Click(sender As Object, e As EventArgs)
+    Private Sub sbEliminar_Click(sender As Object, e As EventArgs) Handles sbEliminar.Click
         MenuContexto_Eliminar()
     End Sub
 

@@ -276,8 +276,8 @@ Partial Public Class FormMapas
 
     Private Sub glueColunaData_ButtonClick(sender As Object, e As ButtonPressedEventArgs) Handles glueColunaData.ButtonClick
 
-        ' Button 0 clears the chosen date column.
-        If e.Button.Index = 0 Then 'limpar escolha
+        ' The Clear button clears the chosen date column.
+        If e.Button.Kind = ButtonPredefines.Clear Then 'limpar escolha
             sender.ClosePopup()
             sender.EditValue = Nothing
         End If

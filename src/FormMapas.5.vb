@@ -90,8 +90,9 @@ Partial Public Class FormMapas
         Dim list As New List(Of Object)()
 
         ' Everything after this point assumes the clause starts with the date column name, then "
-        ' BETWEEN '", a 19-character timestamp, and optionally " AND '" plus a second one.
-        filtrosAplicados = filtrosAplicados.Replace(" WHERE ", "")
+        ' BETWEEN '", a 19-character timestamp, and optionally " AND '" plus a second one. The brackets
+        ' come off, as the editors are named by the plain column names.
+        filtrosAplicados = filtrosAplicados.Replace(" WHERE ", "").Replace("[", "").Replace("]", "")
         If Not filtrosAplicados.Contains(" BETWEEN ") Then Exit Sub
 
         Dim i As Integer = filtrosAplicados.IndexOf(" ")

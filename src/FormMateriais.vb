@@ -301,7 +301,7 @@ Public Class FormMateriais
         If Not resultEliminar = MsgBoxResult.Yes Then Exit Sub
         ' Elimina a linha
         Dim eliminaResult As Boolean = False
-        eliminaResult = Class_SolretorFormato.getDados(idMaterialLinha).elimina
+        eliminaResult = Class_SolretorMaterial.getDados(idMaterialLinha).elimina
         ' Controls are locked only when deletion reports success. The list reloads either way.
         If eliminaResult Then BloquearControlos()
         AtualizarGrelha()

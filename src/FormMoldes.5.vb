@@ -72,12 +72,12 @@ Partial Public Class FormMoldes
             id = CInt(txtId.Text)
         End If
 
-        If Not i Then
-            If Not criar Then
+        If i And Not criar Then
                 MsgBox(msg_sem_perm_criar, MsgBoxStyle.Critical, "CYBEZO")
                 Exit Sub
-            End If
+        End If
 
+        If Not i Then
             If Not alterar Then
                 MsgBox(msg_sem_perm_alterar, MsgBoxStyle.Critical, "CYBEZO")
                 Exit Sub

@@ -117,13 +117,13 @@ Partial Public Class FormPedidosCotacao
                 For n = 0 To gc_gvArtigosPrecos.RowCount - 1
                     Dim codigoArtigoTemp As String = gc_gvArtigosPrecos.GetRowCellValue(n, "Código")
                     Dim detalheTemp As Boolean = gc_gvArtigosPrecos.GetRowCellValue(n, "Detalhe")
-                    Dim d1Temp As Decimal = gc_gvArtigosPrecos.GetRowCellValue(n, "D1")
-                    Dim d2Temp As Decimal = gc_gvArtigosPrecos.GetRowCellValue(n, "D2")
-                    Dim d3Temp As Decimal = gc_gvArtigosPrecos.GetRowCellValue(n, "D3")
-                    Dim d4Temp As Decimal = gc_gvArtigosPrecos.GetRowCellValue(n, "D4")
-                    Dim d5Temp As Decimal = gc_gvArtigosPrecos.GetRowCellValue(n, "D5")
-                    Dim d6Temp As Decimal = gc_gvArtigosPrecos.GetRowCellValue(n, "D6")
-                    Dim d7Temp As Decimal = gc_gvArtigosPrecos.GetRowCellValue(n, "D7")
+                    Dim d1Temp As Decimal = If(IsDBNull(gc_gvArtigosPrecos.GetRowCellValue(n, "D1")), 0, gc_gvArtigosPrecos.GetRowCellValue(n, "D1"))
+                    Dim d2Temp As Decimal = If(IsDBNull(gc_gvArtigosPrecos.GetRowCellValue(n, "D2")), 0, gc_gvArtigosPrecos.GetRowCellValue(n, "D2"))
+                    Dim d3Temp As Decimal = If(IsDBNull(gc_gvArtigosPrecos.GetRowCellValue(n, "D3")), 0, gc_gvArtigosPrecos.GetRowCellValue(n, "D3"))
+                    Dim d4Temp As Decimal = If(IsDBNull(gc_gvArtigosPrecos.GetRowCellValue(n, "D4")), 0, gc_gvArtigosPrecos.GetRowCellValue(n, "D4"))
+                    Dim d5Temp As Decimal = If(IsDBNull(gc_gvArtigosPrecos.GetRowCellValue(n, "D5")), 0, gc_gvArtigosPrecos.GetRowCellValue(n, "D5"))
+                    Dim d6Temp As Decimal = If(IsDBNull(gc_gvArtigosPrecos.GetRowCellValue(n, "D6")), 0, gc_gvArtigosPrecos.GetRowCellValue(n, "D6"))
+                    Dim d7Temp As Decimal = If(IsDBNull(gc_gvArtigosPrecos.GetRowCellValue(n, "D7")), 0, gc_gvArtigosPrecos.GetRowCellValue(n, "D7"))
                     ' A DBNull remark is treated as empty text so it can be appended to.
                     Dim obsTemp As String = If(IsDBNull(gc_gvArtigosPrecos.GetRowCellValue(n, "Observações")), "", gc_gvArtigosPrecos.GetRowCellValue(n, "Observações"))
 

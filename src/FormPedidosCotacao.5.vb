@@ -98,6 +98,13 @@ Partial Public Class FormPedidosCotacao
         ' Cancelling exits before any column visibility is changed.
         If appPath.ShowDialog <> DialogResult.OK Then Exit Sub
 
+        ' Export walks the supplier tiles by moving focus. Each move raises FocusedRowChanged,
+        ' which binds that supplier's table to gcArtigosPrecos and hides the export columns again,
+        ' so they are laid out for each supplier. The original focus is restored afterwards.
+        Dim currRowHandle As Int32 = gc_tvFornecedoresPrecos.FocusedRowHandle
+        gc_tvFornecedoresPrecos.MoveFirst()
+
+        For i = 0 To gc_tvFornecedoresPrecos.RowCount - 1
         gc_gvArtigosPrecos.Columns("Adjudicado").Visible = False
         gc_gvArtigosPrecos.Columns("Nº Encomenda").Visible = False
         ' These columns are hidden on screen and are shown only for the exported files. Nome D1 to
@@ -114,13 +121,6 @@ Partial Public Class FormPedidosCotacao
 
         gc_gvArtigosPrecos.BestFitColumns()
 
-        ' Export walks the supplier tiles by moving focus. Each move raises FocusedRowChanged,
-        ' which binds that supplier's table to gcArtigosPrecos, so each ExportToXls call writes
-        ' the focused supplier's lines. The original focus is restored afterwards.
-        Dim currRowHandle As Int32 = gc_tvFornecedoresPrecos.FocusedRowHandle
-        gc_tvFornecedoresPrecos.MoveFirst()
-
-        For i = 0 To gc_tvFornecedoresPrecos.RowCount - 1
             Dim Fornecedor As String = CStr(gc_tvFornecedoresPrecos.GetFocusedRowCellValue("Código"))
 
             ' For example, EMPRESA "e1", document "12" and supplier "f01" give "E1_12_F01.xls" in

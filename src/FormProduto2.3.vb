@@ -373,8 +373,8 @@ Partial Public Class FormProduto2
         CarregarArtigos(Nothing, Nothing)
 
         MATERIAIS = Class_SolretorMaterial.GetViewSimples
-        CarregarTiposMaterial()
         TIPOS_MATERIAL = Class_SolretorMaterial.Tipo.GetView("")
+        CarregarTiposMaterial()
         FORMATOS = Class_SolretorFormato.GetViewSimples
         CarregarFormatos()
     End Sub

@@ -822,6 +822,7 @@ Partial Class FormProduto2
         Me.TableLayoutPanel9.Controls.Add(Me.txtD3, 2, 1)
         Me.TableLayoutPanel9.Controls.Add(Me.txtD4, 3, 1)
         Me.TableLayoutPanel9.Controls.Add(Me.txtTolerancia, 4, 1)
+        Me.TableLayoutPanel9.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.TableLayoutPanel9.Location = New System.Drawing.Point(3, 4)
         Me.TableLayoutPanel9.Name = "TableLayoutPanel9"
         Me.TableLayoutPanel9.Size = New System.Drawing.Size(450, 72)
@@ -953,6 +954,7 @@ Partial Class FormProduto2
         '
         Me.chkCima.Appearance.Font = New System.Drawing.Font("Century Gothic", 10.0!)
         Me.chkCima.Appearance.Options.UseFont = True
+        Me.chkCima.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.chkCima.Location = New System.Drawing.Point(459, 4)
         Me.chkCima.Name = "chkCima"
         Me.chkCima.Size = New System.Drawing.Size(70, 34)
@@ -963,6 +965,7 @@ Partial Class FormProduto2
         '
         Me.chkBaixo.Appearance.Font = New System.Drawing.Font("Century Gothic", 10.0!)
         Me.chkBaixo.Appearance.Options.UseFont = True
+        Me.chkBaixo.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.chkBaixo.Location = New System.Drawing.Point(459, 42)
         Me.chkBaixo.Name = "chkBaixo"
         Me.chkBaixo.Size = New System.Drawing.Size(70, 34)
@@ -973,6 +976,7 @@ Partial Class FormProduto2
         '
         Me.btnProcurarDimensoes.Appearance.Font = New System.Drawing.Font("Century Gothic", 10.0!)
         Me.btnProcurarDimensoes.Appearance.Options.UseFont = True
+        Me.btnProcurarDimensoes.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.btnProcurarDimensoes.Location = New System.Drawing.Point(535, 4)
         Me.btnProcurarDimensoes.Name = "btnProcurarDimensoes"
         Me.btnProcurarDimensoes.Size = New System.Drawing.Size(90, 72)
@@ -1036,6 +1040,7 @@ Partial Class FormProduto2
         Me.TableLayoutPanel10.Controls.Add(Me.lblD2_Corte, 3, 1)
         Me.TableLayoutPanel10.Controls.Add(Me.rgStock, 6, 0)
         Me.TableLayoutPanel10.Controls.Add(Me.lblD1_Corte, 2, 1)
+        Me.TableLayoutPanel10.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.TableLayoutPanel10.SetRowSpan(Me.lblRep, 2)
         Me.TableLayoutPanel10.SetRowSpan(Me.lblDataLimite, 2)
     End Sub

@@ -181,6 +181,7 @@ Partial Public Class FormRequisicoes
 
         Me.chkAnulado.Checked = solretorDocumento.Eliminado
 
+        DictDetalhes.Clear()
         CarregarLinhas()
 
         CarregarHistoricoEstados()

@@ -598,10 +598,10 @@ Public Class FormTiposComponente
         End Try
 
         'Verificar se o código existe
-        novo = Class_SolretorTipoComponente.isNovo(codigo)
+        novo = String.IsNullOrEmpty(txtId.Text) OrElse Class_SolretorTipoComponente.isNovo(codigo)
 
-        ' Insert or update is decided by whether the code already exists, not by whether the ID
-        ' box is filled.
+        ' A new entry (empty ID) always inserts, so an existing code is refused by the unique key;
+        ' a row's code is locked, so it updates.
         If (novo And Not criar) Then
             MsgBox(msg_sem_perm_criar, MsgBoxStyle.Critical, "CYBEZO")
             Return

@@ -699,63 +699,63 @@ Partial Class FormTiposDocumento
         '
         'rgDisponibilidade
         '
-        Me.rgDisponibilidade.Location = New System.Drawing.Point(5, 30)
+        Me.rgDisponibilidade.Location = New System.Drawing.Point(5, 24)
         Me.rgDisponibilidade.Name = "rgDisponibilidade"
         Me.rgDisponibilidade.Properties.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
         Me.rgDisponibilidade.Properties.Appearance.Options.UseFont = True
         Me.rgDisponibilidade.Properties.Columns = 2
         Me.rgDisponibilidade.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(1, "Encomendas"), New DevExpress.XtraEditors.Controls.RadioGroupItem(2, "Compras"), New DevExpress.XtraEditors.Controls.RadioGroupItem(3, "Vendas"), New DevExpress.XtraEditors.Controls.RadioGroupItem(4, "Fabrico"), New DevExpress.XtraEditors.Controls.RadioGroupItem(5, "Montagem"), New DevExpress.XtraEditors.Controls.RadioGroupItem(6, "Requisição"), New DevExpress.XtraEditors.Controls.RadioGroupItem(7, "Pedido de cotação")})
-        Me.rgDisponibilidade.Size = New System.Drawing.Size(280, 84)
+        Me.rgDisponibilidade.Size = New System.Drawing.Size(280, 110)
         Me.rgDisponibilidade.TabIndex = 0
         '
         'chkPermiteCriacaoOF
         '
-        Me.chkPermiteCriacaoOF.Location = New System.Drawing.Point(5, 118)
+        Me.chkPermiteCriacaoOF.Location = New System.Drawing.Point(5, 134)
         Me.chkPermiteCriacaoOF.Name = "chkPermiteCriacaoOF"
         Me.chkPermiteCriacaoOF.Properties.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
         Me.chkPermiteCriacaoOF.Properties.Appearance.Options.UseFont = True
         Me.chkPermiteCriacaoOF.Properties.Caption = "Permite criação de OF"
-        Me.chkPermiteCriacaoOF.Size = New System.Drawing.Size(280, 20)
+        Me.chkPermiteCriacaoOF.Size = New System.Drawing.Size(280, 18)
         Me.chkPermiteCriacaoOF.TabIndex = 1
         '
         'chkDispPlanFabrico
         '
-        Me.chkDispPlanFabrico.Location = New System.Drawing.Point(5, 138)
+        Me.chkDispPlanFabrico.Location = New System.Drawing.Point(5, 151)
         Me.chkDispPlanFabrico.Name = "chkDispPlanFabrico"
         Me.chkDispPlanFabrico.Properties.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
         Me.chkDispPlanFabrico.Properties.Appearance.Options.UseFont = True
         Me.chkDispPlanFabrico.Properties.Caption = "Disponível no planeamento de fabrico"
-        Me.chkDispPlanFabrico.Size = New System.Drawing.Size(280, 20)
+        Me.chkDispPlanFabrico.Size = New System.Drawing.Size(280, 18)
         Me.chkDispPlanFabrico.TabIndex = 2
         '
         'chkDefaultIndepOFOM
         '
-        Me.chkDefaultIndepOFOM.Location = New System.Drawing.Point(5, 158)
+        Me.chkDefaultIndepOFOM.Location = New System.Drawing.Point(5, 168)
         Me.chkDefaultIndepOFOM.Name = "chkDefaultIndepOFOM"
         Me.chkDefaultIndepOFOM.Properties.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
         Me.chkDefaultIndepOFOM.Properties.Appearance.Options.UseFont = True
         Me.chkDefaultIndepOFOM.Properties.Caption = "Default para OFs independentes de OMs"
-        Me.chkDefaultIndepOFOM.Size = New System.Drawing.Size(280, 20)
+        Me.chkDefaultIndepOFOM.Size = New System.Drawing.Size(280, 18)
         Me.chkDefaultIndepOFOM.TabIndex = 3
         '
         'chkDefaultDepOFOM
         '
-        Me.chkDefaultDepOFOM.Location = New System.Drawing.Point(5, 178)
+        Me.chkDefaultDepOFOM.Location = New System.Drawing.Point(5, 185)
         Me.chkDefaultDepOFOM.Name = "chkDefaultDepOFOM"
         Me.chkDefaultDepOFOM.Properties.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
         Me.chkDefaultDepOFOM.Properties.Appearance.Options.UseFont = True
         Me.chkDefaultDepOFOM.Properties.Caption = "Default para OFs geradas a partir de OMs"
-        Me.chkDefaultDepOFOM.Size = New System.Drawing.Size(280, 20)
+        Me.chkDefaultDepOFOM.Size = New System.Drawing.Size(280, 18)
         Me.chkDefaultDepOFOM.TabIndex = 4
         '
         'chkPermiteGravarERPSemConferir
         '
-        Me.chkPermiteGravarERPSemConferir.Location = New System.Drawing.Point(5, 198)
+        Me.chkPermiteGravarERPSemConferir.Location = New System.Drawing.Point(5, 202)
         Me.chkPermiteGravarERPSemConferir.Name = "chkPermiteGravarERPSemConferir"
         Me.chkPermiteGravarERPSemConferir.Properties.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
         Me.chkPermiteGravarERPSemConferir.Properties.Appearance.Options.UseFont = True
         Me.chkPermiteGravarERPSemConferir.Properties.Caption = "Permite gravar no ERP sem conferir"
-        Me.chkPermiteGravarERPSemConferir.Size = New System.Drawing.Size(280, 20)
+        Me.chkPermiteGravarERPSemConferir.Size = New System.Drawing.Size(280, 18)
         Me.chkPermiteGravarERPSemConferir.TabIndex = 5
         '
         'gbCasasDecimais
@@ -792,7 +792,6 @@ Partial Class FormTiposDocumento
         Me.seCDValorLinha.Name = "seCDValorLinha"
         Me.seCDValorLinha.Properties.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
         Me.seCDValorLinha.Properties.Appearance.Options.UseFont = True
-        Me.seCDValorLinha.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.seCDValorLinha.Properties.IsFloatValue = False
         Me.seCDValorLinha.Properties.Mask.EditMask = "n0"
         Me.seCDValorLinha.Size = New System.Drawing.Size(64, 24)
@@ -815,7 +814,6 @@ Partial Class FormTiposDocumento
         Me.seCDValorTotal.Name = "seCDValorTotal"
         Me.seCDValorTotal.Properties.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
         Me.seCDValorTotal.Properties.Appearance.Options.UseFont = True
-        Me.seCDValorTotal.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.seCDValorTotal.Properties.IsFloatValue = False
         Me.seCDValorTotal.Properties.Mask.EditMask = "n0"
         Me.seCDValorTotal.Size = New System.Drawing.Size(64, 24)
@@ -838,7 +836,6 @@ Partial Class FormTiposDocumento
         Me.seCDQtd.Name = "seCDQtd"
         Me.seCDQtd.Properties.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
         Me.seCDQtd.Properties.Appearance.Options.UseFont = True
-        Me.seCDQtd.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.seCDQtd.Properties.IsFloatValue = False
         Me.seCDQtd.Properties.Mask.EditMask = "n0"
         Me.seCDQtd.Size = New System.Drawing.Size(64, 24)
@@ -861,7 +858,6 @@ Partial Class FormTiposDocumento
         Me.seCDPerc.Name = "seCDPerc"
         Me.seCDPerc.Properties.Appearance.Font = New System.Drawing.Font("Century Gothic", 9.75!)
         Me.seCDPerc.Properties.Appearance.Options.UseFont = True
-        Me.seCDPerc.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.seCDPerc.Properties.IsFloatValue = False
         Me.seCDPerc.Properties.Mask.EditMask = "n0"
         Me.seCDPerc.Size = New System.Drawing.Size(64, 24)

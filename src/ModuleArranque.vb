@@ -39,9 +39,17 @@ Module ModuleArranque
         End Using
 
         Using ecra As Form = CriarEcra(If(args.Length > 0, args(0), "FormArmazens"), args.Skip(1).ToArray())
-            Console.WriteLine(ecra.ShowDialog())
+            If Dialogos.Contains(ecra.GetType().Name) Then
+                Console.WriteLine(ecra.ShowDialog())
+            Else
+                Application.Run(ecra)
+            End If
         End Using
     End Sub
+
+    ''' <summary>Os diálogos, que o programa abre com ShowDialog e que devolvem o resultado; os outros ecrãs abrem como do menu.</summary>
+    Private ReadOnly Dialogos As String() = {"DialogNovoComponente", "FormEscolhaTurno", "FormEstadosDocumentosDuplicar", "FormIntervalo", "FormLogin",
+                                             "FormPlanearDatas", "FormRequisicao", "FormSearch", "FormSelecionaLocalizacao", "FormSolretor3TecladoInput"}
 
     ''' <summary>
     ''' Cria o ecrã com o construtor que recebe os argumentos dados; os parâmetros Traduzir em falta ficam a True

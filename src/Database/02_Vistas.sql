@@ -113,10 +113,10 @@ GO
 
 CREATE VIEW USR_SOLRETOR3_VIEW_ArtigosDimensoes AS
 SELECT a.strCodArtigo AS [Código], a.strNomeArtigo AS [Descrição],
-       d1.strDescDimensao AS [Nome D1], d1.fltValor AS D1, d1.bitVariavel AS [D1 Variável],
-       d2.strDescDimensao AS [Nome D2], d2.fltValor AS D2, d2.bitVariavel AS [D2 Variável],
-       d3.strDescDimensao AS [Nome D3], d3.fltValor AS D3, d3.bitVariavel AS [D3 Variável],
-       d4.strDescDimensao AS [Nome D4], d4.fltValor AS D4, d4.bitVariavel AS [D4 Variável]
+       d1.strDescDimensao AS [Nome D1], COALESCE(d1.fltValor, 0) AS D1, d1.bitVariavel AS [D1 Variável],
+       d2.strDescDimensao AS [Nome D2], COALESCE(d2.fltValor, 0) AS D2, d2.bitVariavel AS [D2 Variável],
+       d3.strDescDimensao AS [Nome D3], COALESCE(d3.fltValor, 0) AS D3, d3.bitVariavel AS [D3 Variável],
+       d4.strDescDimensao AS [Nome D4], COALESCE(d4.fltValor, 0) AS D4, d4.bitVariavel AS [D4 Variável]
 FROM Tbl_Artigos a
 LEFT JOIN Tbl_Artigos_Dimensoes d1 ON d1.strCodArtigo = a.strCodArtigo AND d1.intNumDimensao = 1
 LEFT JOIN Tbl_Artigos_Dimensoes d2 ON d2.strCodArtigo = a.strCodArtigo AND d2.intNumDimensao = 2
@@ -126,13 +126,13 @@ GO
 
 CREATE VIEW USR_SOLRETOR3_VIEW_ArtigosCompostosDimensoes AS
 SELECT d.intIdComposto AS [ID Componente], d.intId AS ID, d.fltQtd AS [Qtd.], d.strCodComposto AS [Código Componente],
-       n1.strDescDimensao AS [Nome D1], d.fltDim1 AS D1, n1.bitVariavel AS [D1 Variável],
-       n2.strDescDimensao AS [Nome D2], d.fltDim2 AS D2, n2.bitVariavel AS [D2 Variável],
-       n3.strDescDimensao AS [Nome D3], d.fltDim3 AS D3, n3.bitVariavel AS [D3 Variável],
-       n4.strDescDimensao AS [Nome D4], d.fltDim4 AS D4, n4.bitVariavel AS [D4 Variável],
-       n5.strDescDimensao AS [Nome D5], d.fltDim5 AS D5, n5.bitVariavel AS [D5 Variável],
-       n6.strDescDimensao AS [Nome D6], d.fltDim6 AS D6, n6.bitVariavel AS [D6 Variável],
-       n7.strDescDimensao AS [Nome D7], d.fltDim7 AS D7, n7.bitVariavel AS [D7 Variável],
+       n1.strDescDimensao AS [Nome D1], d.fltDim1 AS D1, CAST(COALESCE(n1.bitVariavel, 0) AS BIT) AS [D1 Variável],
+       n2.strDescDimensao AS [Nome D2], d.fltDim2 AS D2, CAST(COALESCE(n2.bitVariavel, 0) AS BIT) AS [D2 Variável],
+       n3.strDescDimensao AS [Nome D3], d.fltDim3 AS D3, CAST(COALESCE(n3.bitVariavel, 0) AS BIT) AS [D3 Variável],
+       n4.strDescDimensao AS [Nome D4], d.fltDim4 AS D4, CAST(COALESCE(n4.bitVariavel, 0) AS BIT) AS [D4 Variável],
+       n5.strDescDimensao AS [Nome D5], d.fltDim5 AS D5, CAST(COALESCE(n5.bitVariavel, 0) AS BIT) AS [D5 Variável],
+       n6.strDescDimensao AS [Nome D6], d.fltDim6 AS D6, CAST(COALESCE(n6.bitVariavel, 0) AS BIT) AS [D6 Variável],
+       n7.strDescDimensao AS [Nome D7], d.fltDim7 AS D7, CAST(COALESCE(n7.bitVariavel, 0) AS BIT) AS [D7 Variável],
        k.strNumRequisicao AS [Nr Requisição], k.dtmDataLimite AS [Data Limite], s.strSSCC AS SSCC
 FROM Tbl_Artigos_Compostos_Dimensoes d
 LEFT JOIN Tbl_Artigos_Dimensoes n1 ON n1.strCodArtigo = d.strCodComposto AND n1.intNumDimensao = 1
@@ -231,11 +231,12 @@ GO
 
 CREATE VIEW USR_SOLRETOR3_VIEW_PedidosCotacao_ArtigosSemPedido AS
 SELECT c.strNumero AS NumRequisicao, l.intPosicao AS PosRequisicao, l.strCodArtigo AS CodComponente, l.strDescArtigo AS DescComponente,
-       a.strFamilia AS CodFamilia, CAST(NULL AS NVARCHAR(255)) AS DescFamilia, l.fltQtd AS Qtd, l.strUnidade AS Unidade,
+       a.strFamilia AS CodFamilia, fa.Descricao AS DescFamilia, l.fltQtd AS Qtd, l.strUnidade AS Unidade,
        c.strUserRegisto AS UserRequisicao, c.dtmData AS DataRequisicao, l.dtmDataLimite AS DataLimiteRequisicao
 FROM Mov_RequisicoesPedidoCotacao_Lin l
 JOIN Mov_RequisicoesPedidoCotacao_Cab c ON c.strNumero = l.strNumero
 LEFT JOIN Tbl_Artigos a ON a.strCodArtigo = l.strCodArtigo
+LEFT JOIN USR_SOLRETOR3_VIEW_ERP_Familias fa ON fa.Familia = a.strFamilia
 WHERE l.bitEliminado = 0 AND c.bitEliminado = 0 AND COALESCE(l.strNumDocPedCotacao, '') = ''
 GO
 
@@ -250,14 +251,14 @@ WHERE p.bitEliminado = 0
 GO
 
 CREATE VIEW USR_SOLRETOR3_VIEW_PedidosCotacao_Fornecedores AS
-SELECT DISTINCT f.strCodFornecedor AS Codigo, f.strNomeFornecedor AS Nome, l.strCodFamilia AS Familia
-FROM Mov_PedidosCotacao_Fornecedores f JOIN Mov_PedidosCotacao_Lin l ON l.strNumeroCab = f.strNumDoc
+SELECT f.Fornecedor AS Codigo, f.Nome, a.Familia
+FROM USR_SOLRETOR3_VIEW_ERP_Fornecedores f CROSS JOIN USR_SOLRETOR3_VIEW_ERP_Familias a
 GO
 
 CREATE VIEW USR_SOLRETOR3_VIEW_PedidosCotacao_Precos AS
 SELECT f.strCodFornecedor AS CodFornecedor, l.strNumeroCab AS NumPedidoCot, l.strCodArtigo AS CodArtigo, l.strDescArtigo AS DescArtigo,
        d.fltQtd AS QtdUn, d.fltD1 AS D1, d.fltD2 AS D2, d.fltD3 AS D3, d.fltD4 AS D4, d.fltD5 AS D5, d.fltD6 AS D6, d.fltD7 AS D7,
-       CAST(NULL AS NVARCHAR(255)) AS Observacoes
+       CAST('' AS NVARCHAR(255)) AS Observacoes
 FROM Mov_PedidosCotacao_Fornecedores f
 JOIN Mov_PedidosCotacao_Lin l ON l.strNumeroCab = f.strNumDoc
 JOIN Mov_PedidosCotacao_Lin_Detalhes d ON d.strNumero = l.strNumeroCab AND d.intPosicao = l.intPosicao
@@ -266,7 +267,7 @@ GO
 
 CREATE VIEW USR_SOLRETOR3_VIEW_PedidosCotacao_Lin_Fornecedor AS
 SELECT f.strCodFornecedor AS CodFornecedor, l.strNumeroCab AS NumPedidoCot, l.strCodArtigo AS CodArtigo, l.strDescArtigo AS DescArtigo,
-       l.fltQtd AS QtdUn, l.fltQtd AS ConsumoTotal, CAST(NULL AS NVARCHAR(255)) AS Observacoes
+       l.fltQtd AS QtdUn, l.fltQtd AS ConsumoTotal, CAST('' AS NVARCHAR(255)) AS Observacoes
 FROM Mov_PedidosCotacao_Fornecedores f
 JOIN Mov_PedidosCotacao_Lin l ON l.strNumeroCab = f.strNumDoc
 WHERE l.bitEliminado = 0

@@ -106,3 +106,15 @@ INSERT INTO USR_SOLRETOR3_DicionarioBase (strHash, strForm, strCampo, intTamanho
 ('FormTiposDocumento.Form', 'FormTiposDocumento', 'Form', 100, 'PT', N'Gestão de Tipos de Documento'),
 ('FormTurnos.Form', 'FormTurnos', 'Form', 100, 'PT', N'Gestão de Turnos')
 GO
+
+INSERT INTO Tbl_Embalamento_Tipos (strCodigo, strDescricao) VALUES
+('CX', N'Caixa'),
+('PAL', N'Palete'),
+('SAC', N'Saco')
+GO
+
+INSERT INTO Tbl_Dimensoes (strCodUnidade, strCodigo, strDescricao, bitFixa, bitVariavel) VALUES
+('M', 'COMP', N'Comprimento', 1, 0),
+('M', 'LARG', N'Largura', 1, 0),
+('M', 'ESP', N'Espessura', 0, 1)
+GO

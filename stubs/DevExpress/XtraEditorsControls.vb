@@ -202,6 +202,7 @@ Namespace DevExpress.XtraEditors
         Inherits Label
         Public Sub New()
             AddHandler Appearance.Changed, Sub() Aplicar()
+            AutoSize = True
         End Sub
         Public ReadOnly Property Appearance As New AppearanceObject
         Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel(Me)

@@ -63,7 +63,7 @@ Namespace DevExpress.XtraEditors
             End Get
         End Property
         Protected Overrides Sub PremirBotao(b As EditorButton)
-            If Enabled AndAlso (b.Kind = ButtonPredefines.Combo OrElse b.Kind = ButtonPredefines.DropDown) Then
+            If Enabled AndAlso (b.Kind = ButtonPredefines.Combo OrElse b.Kind = ButtonPredefines.DropDown OrElse Properties.Buttons.IndexOf(b) = Properties.ActionButtonIndex) Then
                 ShowPopup()
             Else
                 MyBase.PremirBotao(b)
@@ -108,8 +108,8 @@ Namespace DevExpress.XtraEditors
         End Sub
         Protected Sub Escolher(v As Object)
             ClosePopup()
-            EditValue = v
             Focus()
+            EditValue = v
         End Sub
     End Class
 
@@ -558,11 +558,14 @@ Namespace DevExpress.XtraEditors
         Inherits BaseEdit
         Private ReadOnly caixa As New PictureBox With {.Dock = DockStyle.Fill, .SizeMode = PictureBoxSizeMode.Zoom}
         Private _local As String
+        Private _carregada As Image
         Public Event PopupMenuShowing As DevExpress.XtraEditors.Events.PopupMenuShowingEventHandler
         Public Sub New()
             Controls.Add(caixa)
             Encaminhar(caixa)
             AddHandler caixa.MouseUp, AddressOf Menu
+            AddHandler caixa.Paint, Sub(s, e) If caixa.Image Is Nothing Then TextRenderer.DrawText(e.Graphics, Properties.NullText, Font, caixa.ClientRectangle, SystemColors.GrayText,
+                TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.WordBreak)
             OnPropertiesChanged()
         End Sub
         Protected Overrides Function CreateRepositoryItem() As RepositoryItem
@@ -584,20 +587,23 @@ Namespace DevExpress.XtraEditors
                 EditValue = v
             End Set
         End Property
+        ' The file the user loaded, while its image is still the one shown.
         Public Function GetLoadedImageLocation() As String
-            Return _local
+            Return If(_carregada IsNot Nothing AndAlso EditValue Is _carregada, _local, "")
         End Function
         Public Sub LoadImage()
             Using d As New OpenFileDialog With {.Filter = "Imagens|*.bmp;*.jpg;*.jpeg;*.png;*.gif;*.tif;*.tiff|*.*|*.*"}
                 If d.ShowDialog(Me) <> DialogResult.OK Then Return
                 _local = d.FileName
                 Using s = IO.File.OpenRead(d.FileName)
-                    EditValue = New Bitmap(Image.FromStream(s))
+                    _carregada = New Bitmap(Image.FromStream(s))
                 End Using
+                EditValue = _carregada
             End Using
         End Sub
         Protected Overrides Sub Mostrar()
-            caixa.Image = Image
+            ' A copy at screen resolution: Mono draws an image at its own DPI, which a JPEG may give as 1 or none.
+            caixa.Image = If(Image Is Nothing, Nothing, New Bitmap(Image))
             If caixa.Image Is Nothing Then caixa.Invalidate()
         End Sub
         Protected Overrides Sub OnPropertiesChanged()
@@ -630,8 +636,30 @@ Namespace DevExpress.XtraEditors
             Caixa.ReadOnly = True
             Caixa.BackColor = SystemColors.Window
             AddHandler Caixa.KeyPress, Sub(s, e)
-                                           If Not Char.IsControl(e.KeyChar) AndAlso Not e.Handled Then ShowPopup()
+                                           If Not Char.IsControl(e.KeyChar) AndAlso Not e.Handled AndAlso Not AceitaTexto() Then ShowPopup()
                                        End Sub
+            AddHandler Caixa.Enter, Sub()
+                                        If AceitaTexto() AndAlso IsNulo(EditValue) Then Caixa.Text = "" : escrito = Nothing
+                                    End Sub
+            AddHandler Caixa.Leave, Sub() AceitarTexto()
+            AddHandler Caixa.KeyDown, Sub(s, e)
+                                          If e.KeyCode = Keys.Enter Then AceitarTexto()
+                                      End Sub
+        End Sub
+        ' A Standard text style with AcceptEditorTextAsNewValue lets the user type; on leaving (or Enter) the
+        ' typed text picks the row it shows, else becomes the value itself.
+        Private escrito As String
+        Private Function AceitaTexto() As Boolean
+            Return Properties.TextEditStyle = TextEditStyles.Standard AndAlso Properties.AcceptEditorTextAsNewValue = DevExpress.Utils.DefaultBoolean.True AndAlso Not Properties.ReadOnly
+        End Function
+        Protected Overrides Sub AoEscrever(sender As Object, e As EventArgs)
+            If Not AMostrar AndAlso AceitaTexto() Then escrito = Caixa.Text
+        End Sub
+        Private Sub AceitarTexto()
+            If escrito Is Nothing Then Return
+            Dim t = escrito : escrito = Nothing
+            Dim r = Properties.GetRows().Cast(Of Object)().FirstOrDefault(Function(o) If(RepositoryItemLookUpEditBase.ValorDe(o, Properties.DisplayMember), "").ToString() = t)
+            EditValue = If(r IsNot Nothing, Properties.GetKeyValue(r), If(t = "", Nothing, t))
         End Sub
         Protected Overrides Function CreateRepositoryItem() As RepositoryItem
             Return New RepositoryItemGridLookUpEdit
@@ -644,7 +672,7 @@ Namespace DevExpress.XtraEditors
         End Property
         Protected Overrides Sub OnPropertiesChanged()
             MyBase.OnPropertiesChanged()
-            If Caixa IsNot Nothing Then Caixa.ReadOnly = True
+            If Caixa IsNot Nothing Then Caixa.ReadOnly = Not AceitaTexto()
         End Sub
         Private Sub AoClicarLinha(sender As Object, e As DevExpress.XtraGrid.Views.Grid.RowClickEventArgs)
             Dim r = Properties.View.GetRow(e.RowHandle)
@@ -652,6 +680,7 @@ Namespace DevExpress.XtraEditors
         End Sub
         Protected Overrides Sub AoFecharPopup()
             RemoveHandler Properties.View.RowClick, AddressOf AoClicarLinha
+            CType(PopupWindow, DevExpress.XtraGrid.GridControl).MainView = Nothing
         End Sub
         Public Function GetSelectedDataRow() As Object
             Return Properties.GetRowByKeyValue(EditValue)
@@ -662,10 +691,15 @@ Namespace DevExpress.XtraEditors
         Public Function CalcBestSize() As Size
             Return New Size(Math.Max(Width, TextRenderer.MeasureText(Text, Font).Width + 30), Height)
         End Function
+        Public Overrides Sub ShowPopup()
+            MyBase.ShowPopup()
+            If IsPopupOpen AndAlso Properties.BestFitMode <> BestFitMode.None Then Properties.View.BestFitColumns()
+        End Sub
         Protected Overrides Function CriarPopup() As Control
             Dim p = Properties
             Dim g As New DevExpress.XtraGrid.GridControl
             g.Size = New Size(Math.Max(Width, 400), 250)
+            g.BindingContext = BindingContext
             g.MainView = p.View
             g.DataSource = p.DataSource
             Dim v = p.View

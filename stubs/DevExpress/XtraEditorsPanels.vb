@@ -184,7 +184,6 @@ Namespace DevExpress.XtraEditors
         End Sub
         Protected Overrides Sub OnSizeChanged(e As EventArgs)
             MyBase.OnSizeChanged(e)
-            sc.Bounds = DisplayRectangle
             If FixedPanel <> SplitFixedPanel.None Then AplicarPosicao()
         End Sub
         Public Property FixedPanel As SplitFixedPanel
@@ -227,7 +226,6 @@ Namespace DevExpress.XtraEditors
         Public Sub EndInit() Implements ISupportInitialize.EndInit
             sc.Bounds = DisplayRectangle
             AplicarPosicao()
-            For Each c As Control In Panel1.Controls.Cast(Of Control).Concat(Panel2.Controls.Cast(Of Control)).Where(Function(x) x.Dock = DockStyle.None) : Dim a = c.Anchor : c.Anchor = AnchorStyles.None : c.Anchor = a : Next
             Panel1.ResumeLayout(False) : Panel2.ResumeLayout(False)
         End Sub
     End Class

@@ -172,6 +172,9 @@ Namespace DevExpress.XtraEditors.Repository
 
     Partial Public Class RepositoryItemPopupBase
         Inherits RepositoryItemButtonEdit
+        Public Sub New()
+            Buttons.Add(New EditorButton(ButtonPredefines.Combo) With {.IsDefaultButton = True})
+        End Sub
         Public Property PopupSizeable As Boolean = True
         Public Property PopupFormSize As Size
         Public Property PopupFormMinSize As Size
@@ -356,13 +359,14 @@ Namespace DevExpress.XtraEditors.Repository
                 _value = If(v, "") : Mudou()
             End Set
         End Property
-        Public Property AcceptEditorTextAsNewValue As DefaultBoolean
+        Public Property AcceptEditorTextAsNewValue As DefaultBoolean = DefaultBoolean.Default
         Public Property AutoComplete As Boolean = True
         Public Property ThrowExceptionOnInvalidLookUpEditValueType As Boolean
         Public Event ProcessNewValue As EventHandler
         Public Function GetRows() As IList
             If _dataSource Is Nothing Then Return New ArrayList
-            Return ListBindingHelper.GetList(_dataSource, Nothing)
+            Dim l = ListBindingHelper.GetList(_dataSource, Nothing)
+            Return If(TryCast(l, IList), New ArrayList(CType(l, IEnumerable).Cast(Of Object)().ToArray()))
         End Function
         Public Shared Function ValorDe(row As Object, membro As String) As Object
             If row Is Nothing Then Return Nothing

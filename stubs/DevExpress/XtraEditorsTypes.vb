@@ -110,6 +110,7 @@ Namespace DevExpress.XtraEditors.Controls
         Public Property Enabled As Boolean = True
         Public Property Visible As Boolean = True
         Public Property IsLeft As Boolean
+        Public Property IsDefaultButton As Boolean
         Public Property ImageOptions As New EditorButtonImageOptions
         Public Property Shortcut As DevExpress.Utils.KeyShortcut
         Public Property Appearance As DevExpress.Utils.AppearanceObject = New DevExpress.Utils.AppearanceObject
@@ -153,7 +154,11 @@ Namespace DevExpress.XtraEditors.Controls
     Partial Public Class EditorButtonCollection
         Inherits ObjectModel.Collection(Of EditorButton)
         Public Event CollectionChanged As EventHandler
+        ' The designer's buttons replace the default one.
         Public Sub AddRange(bs As EditorButton())
+            For Each d In Items.Where(Function(x) x.IsDefaultButton).ToList()
+                Remove(d)
+            Next
             For Each b In bs
                 Add(b)
             Next

@@ -219,6 +219,14 @@ Namespace DevExpress.XtraGrid.Columns
             End Get
             Set(value As Integer)
                 _indice = value
+                ' As in the grid, the column goes in at that place and the visible columns after it move one on
+                If value >= 0 AndAlso Vista IsNot Nothing Then
+                    Dim outras = Vista.Columns.Where(Function(c) c IsNot Me AndAlso c._visivel).OrderBy(Function(c) c._indice).ToList()
+                    outras.Insert(Math.Min(value, outras.Count), Me)
+                    For i = 0 To outras.Count - 1
+                        outras(i)._indice = i
+                    Next
+                End If
                 _visivel = value >= 0
                 Mudou()
             End Set

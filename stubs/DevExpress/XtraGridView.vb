@@ -212,6 +212,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Private WithEvents Grelha As DataGridView
         Private _filtros As Panel
         Private _rodape As Panel
+        Private _painelFiltro As Panel
+        Private _linhaNova As Label
+        Private _sincronizar As Boolean
         Private _aLigar As Boolean
         Private _editor As DevExpress.XtraEditors.BaseEdit
         Private _edColuna As GridColumn
@@ -278,9 +281,23 @@ Namespace DevExpress.XtraGrid.Views.Grid
             _filtros = New Panel With {.Dock = DockStyle.Top, .Height = 22, .Visible = False}
             _rodape = New Panel With {.Dock = DockStyle.Bottom, .Height = 20, .Visible = False}
             AddHandler _rodape.Paint, AddressOf PintarRodape
+            _painelFiltro = New Panel With {.Dock = DockStyle.Bottom, .Height = 22, .Visible = False, .BackColor = SystemColors.ControlLight}
+            Dim limpar As New Button With {.Text = "x", .Dock = DockStyle.Left, .Width = 22, .FlatStyle = FlatStyle.Flat}
+            Dim ativo As New CheckBox With {.Dock = DockStyle.Left, .Width = 20, .Checked = True, .CheckAlign = ContentAlignment.MiddleCenter}
+            AddHandler limpar.Click, Sub()
+                                         ClearColumnsFilter()
+                                         ConstruirFiltros()
+                                     End Sub
+            AddHandler ativo.CheckedChanged, Sub() If Not _sincronizar Then ActiveFilterEnabled = ativo.Checked
+            _painelFiltro.Controls.AddRange({New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft, .AutoEllipsis = True}, ativo, limpar})
+            _linhaNova = New Label With {.Text = "Click here to add a new row", .Height = 22, .Visible = False, .ForeColor = SystemColors.GrayText, .BackColor = SystemColors.Window,
+                .TextAlign = ContentAlignment.MiddleLeft, .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle, .Cursor = Cursors.Hand}
+            AddHandler _linhaNova.Click, Sub() NovaLinhaNoFormulario()
             gc.Controls.Add(Grelha)
+            gc.Controls.Add(_linhaNova)
             gc.Controls.Add(_filtros)
             gc.Controls.Add(_rodape)
+            gc.Controls.Add(_painelFiltro)
             LigarEventos(Grelha, gc)
             MyBase.Ligar(gc)
         End Sub
@@ -290,6 +307,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 GridControl.Controls.Remove(Grelha)
                 GridControl.Controls.Remove(_filtros)
                 GridControl.Controls.Remove(_rodape)
+                GridControl.Controls.Remove(_painelFiltro)
+                GridControl.Controls.Remove(_linhaNova)
             End If
             Grelha = Nothing
         End Sub
@@ -309,6 +328,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End If
             MostrarSelecao()
             AtualizarRodape()
+            AtualizarPainelFiltro()
             Grelha.Invalidate()
         End Sub
 
@@ -329,6 +349,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Grelha.AllowUserToAddRows = Editavel AndAlso OptionsView.NewItemRowPosition <> NewItemRowPosition.None AndAlso
                 OptionsBehavior.AllowAddRows <> DefaultBoolean.False AndAlso Not EditaNoFormulario
             Grelha.ReadOnly = Not Editavel OrElse EditaNoFormulario
+            _linhaNova.Visible = LinhaNovaNoFormulario
+            _linhaNova.Dock = If(OptionsView.NewItemRowPosition = NewItemRowPosition.Bottom, DockStyle.Bottom, DockStyle.Top)
             Grelha.AllowUserToOrderColumns = OptionsCustomization.AllowColumnMoving
             Grelha.AutoSizeColumnsMode = If(OptionsView.ColumnAutoWidth, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
             If OptionsView.EnableAppearanceEvenRow Then Grelha.AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(245, 245, 250)
@@ -674,6 +696,30 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If e.RowIndex >= 0 AndAlso EditaNoFormulario AndAlso Editavel AndAlso OptionsEditForm.ShowOnDoubleClick <> DefaultBoolean.False Then ShowEditForm()
         End Sub
 
+        ' A double click on a row is also a RowClick, of two clicks.
+        Private Sub Grelha_CellMouseDoubleClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles Grelha.CellMouseDoubleClick
+            If e.RowIndex >= 0 Then RaiseEvent RowClick(Me, New RowClickEventArgs(New MouseEventArgs(e.Button, 2, e.X, e.Y, e.Delta), HandleDaLinha(e.RowIndex)))
+        End Sub
+
+        ' A double click below the rows opens the edit form on a new row too.
+        Private Sub Grelha_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles Grelha.MouseDoubleClick
+            If Grelha.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.None Then NovaLinhaNoFormulario()
+        End Sub
+
+        ' With the edit form, the new-item row (shown at NewItemRowPosition) opens the edit form on a new row (NewItemRowHandle).
+        Private ReadOnly Property LinhaNovaNoFormulario As Boolean
+            Get
+                Return EditaNoFormulario AndAlso Editavel AndAlso OptionsView.NewItemRowPosition <> NewItemRowPosition.None AndAlso
+                    OptionsBehavior.AllowAddRows <> DefaultBoolean.False
+            End Get
+        End Property
+
+        Private Sub NovaLinhaNoFormulario()
+            If Not LinhaNovaNoFormulario Then Return
+            AddNewRow()
+            ShowEditForm()
+        End Sub
+
         Private Sub Grelha_KeyDown(sender As Object, e As KeyEventArgs) Handles Grelha.KeyDown
             If EditaNoFormulario AndAlso Editavel AndAlso FocusedRowHandle <> GridControl.InvalidRowHandle AndAlso
                 ((e.KeyCode = Keys.Enter AndAlso OptionsEditForm.ShowOnEnterKey <> DefaultBoolean.False) OrElse (e.KeyCode = Keys.F2 AndAlso OptionsEditForm.ShowOnF2Key <> DefaultBoolean.False)) Then
@@ -695,6 +741,13 @@ Namespace DevExpress.XtraGrid.Views.Grid
             For Each dc As DataGridViewColumn In Grelha.Columns
                 Dim c = TryCast(dc.Tag, GridColumn)
                 If c Is Nothing OrElse Not c.OptionsFilter.AllowAutoFilter Then Continue For
+                If TipoCampo(c.FieldName) Is GetType(Boolean) Then
+                    Dim cb As New CheckBox With {.Tag = c, .ThreeState = True, .CheckAlign = ContentAlignment.MiddleCenter, .CheckState = FiltroLogico(c)}
+                    AddHandler cb.CheckStateChanged, Sub(s, e) If Not _sincronizar Then DefinirFiltroLogico(c, cb.CheckState)
+                    AddHandler cb.Enter, Sub(s, e) Focar(GridControl.AutoFilterRowHandle)
+                    _filtros.Controls.Add(cb)
+                    Continue For
+                End If
                 Dim t As New TextBox With {.Tag = c, .Text = c.FilterText, .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle}
                 AddHandler t.TextChanged, Sub(s, e)
                                               c.FilterText = t.Text
@@ -721,6 +774,25 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 t.Visible = r.Width > 0
                 t.SetBounds(r.X, 0, r.Width, _filtros.Height)
             Next
+        End Sub
+
+        ' The filter panel: shown while a filter is set (always with ShowAlways, never with Never); its check box turns the filter off and on, x clears it.
+        Private Sub AtualizarPainelFiltro()
+            If _painelFiltro Is Nothing Then Return
+            _sincronizar = True
+            For Each cb In _filtros.Controls.OfType(Of CheckBox)()
+                cb.CheckState = FiltroLogico(CType(cb.Tag, GridColumn))
+            Next
+            CType(_painelFiltro.Controls(1), CheckBox).Checked = ActiveFilterEnabled
+            _sincronizar = False
+            Dim partes As New List(Of String)
+            If ActiveFilterString <> "" Then partes.Add(ActiveFilterString)
+            For Each c In Columns.Where(Function(x) Not String.IsNullOrEmpty(x.FilterText))
+                partes.Add("[" & c.Caption & "] Like '" & c.FilterText & "%'")
+            Next
+            _painelFiltro.Controls(0).Text = String.Join(" And ", partes)
+            _painelFiltro.Controls(0).Enabled = ActiveFilterEnabled
+            _painelFiltro.Visible = OptionsView.ShowFilterPanelMode = ShowFilterPanelMode.ShowAlways OrElse (OptionsView.ShowFilterPanelMode = ShowFilterPanelMode.Default AndAlso partes.Count > 0)
         End Sub
 
         Private Sub AtualizarRodape()
@@ -950,6 +1022,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler gravar.Click, Sub()
                                          TryCast(GetRow(h), DataRowView)?.BeginEdit()
                                          For i = 0 To controlos.Count - 1
+                                             ' Only the editors whose value was changed are validated and saved.
+                                             If Object.Equals(CType(controlos(i), DevExpress.XtraEditors.BaseEdit).EditValue, GetRowCellValue(h, controlos.Colunas(i))) Then Continue For
                                              Dim v As New DevExpress.XtraGrid.Views.Grid.EditFormValidateEditorEventArgs(controlos.Colunas(i), CType(controlos(i), DevExpress.XtraEditors.BaseEdit).EditValue)
                                              If Not ValidarEditor(v) Then
                                                  If Not String.IsNullOrEmpty(v.ErrorText) Then MessageBox.Show(f, v.ErrorText, f.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -968,6 +1042,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 If drv IsNot Nothing AndAlso (drv.IsEdit OrElse drv.IsNew) Then drv.CancelEdit()
                 RefreshData()
             End If
+            ' Mono's DataGridView keeps a stray row after a new row is added and posted (or cancelled): the rows are bound again.
+            MostrarDados()
             f.Dispose()
         End Sub
 

@@ -157,6 +157,8 @@ Namespace DevExpress.XtraGrid.Views.Base
                 _filtroBase = v.RowFilter
             ElseIf TypeOf fonte Is IListSource Then
                 fonte = CType(fonte, IListSource).GetList()
+            ElseIf TypeOf fonte Is IEnumerable AndAlso Not TypeOf fonte Is IList Then
+                fonte = New ArrayList(CType(fonte, IEnumerable).Cast(Of Object)().ToArray())
             End If
             If _dv IsNot Nothing Then
                 Dados = _dv
@@ -214,13 +216,24 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Sub
 
 #Region "Filter and sort"
-        Public Property ActiveFilterEnabled As Boolean = True
+        Private _filtroAtivo As Boolean = True
+        Public Property ActiveFilterEnabled As Boolean
+            Get
+                Return _filtroAtivo
+            End Get
+            Set(value As Boolean)
+                If value = _filtroAtivo Then Return
+                _filtroAtivo = value
+                AplicarFiltro()
+            End Set
+        End Property
 
         Public Property ActiveFilterString As String
             Get
                 Return _filtro
             End Get
             Set(value As String)
+                If If(value, "") = _filtro Then Return
                 _filtro = If(value, "")
                 AplicarFiltro()
             End Set
@@ -281,6 +294,27 @@ Namespace DevExpress.XtraGrid.Views.Base
                 Case Else : Return campo & " LIKE '" & t & "%'"
             End Select
         End Function
+
+        ' A check column's auto-filter condition: its FilterText, or the active filter when that is only "[field] = true/false".
+        Friend Function FiltroLogico(c As GridColumn) As CheckState
+            Dim t = c.FilterText
+            If String.IsNullOrEmpty(t) Then
+                Dim m = System.Text.RegularExpressions.Regex.Match(_filtro, "^\s*\[" & System.Text.RegularExpressions.Regex.Escape(c.FieldName) & "\]\s*=\s*(true|false)\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                If m.Success Then t = m.Groups(1).Value
+            End If
+            If String.IsNullOrEmpty(t) Then Return CheckState.Indeterminate
+            Return If(String.Equals(t, "true", StringComparison.OrdinalIgnoreCase), CheckState.Checked, CheckState.Unchecked)
+        End Function
+
+        Friend Sub DefinirFiltroLogico(c As GridColumn, estado As CheckState)
+            Dim t = If(estado = CheckState.Indeterminate, Nothing, (estado = CheckState.Checked).ToString())
+            If String.IsNullOrEmpty(c.FilterText) AndAlso FiltroLogico(c) <> CheckState.Indeterminate Then
+                ActiveFilterString = If(t Is Nothing, "", "[" & c.FieldName & "] = " & t)
+            Else
+                c.FilterText = t
+                AplicarFiltro()
+            End If
+        End Sub
 
         Private Sub Depoisdefiltrar()
             If _foco >= RowCount OrElse (_foco = GridControl.InvalidRowHandle AndAlso RowCount > 0) Then
@@ -454,6 +488,8 @@ Namespace DevExpress.XtraGrid.Views.Base
                 Dim drv = CType(r, DataRowView)
                 If Not drv.Row.Table.Columns.Contains(fieldName) Then Return
                 drv(fieldName) = If(value, DBNull.Value)
+                ' A row other than the focused one is not being edited: the value goes to the data at once
+                If rowHandle <> _foco AndAlso Not drv.IsNew Then drv.EndEdit()
             Else
                 Dim p = TypeDescriptor.GetProperties(r).Find(fieldName, True)
                 If p Is Nothing Then Return

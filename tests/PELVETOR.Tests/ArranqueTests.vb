@@ -1,0 +1,25 @@
+''' <summary>O arranque cria o ecrã pedido na linha de comandos com o construtor que o programa usa.</summary>
+Public Class ArranqueTests
+
+    Public Sub New()
+        Arranque.Iniciar()
+    End Sub
+
+    <Theory>
+    <InlineData("FormArmazens", "")>
+    <InlineData("FormPedidosCotacao", "")>
+    <InlineData("FormPlanearDatas", "100 40 2")>
+    Public Sub CriarEcra_ConstrutorDoPrograma_TraduzirLigado(ByVal nome As String, ByVal argumentos As String)
+        Using ecra = ModuleArranque.CriarEcra(nome, argumentos.Split({" "c}, StringSplitOptions.RemoveEmptyEntries))
+            Assert.Equal(nome, ecra.GetType().Name)
+            If nome = "FormArmazens" Then Assert.True(CBool(Campo(ecra, "Traduzir")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CriarEcra_NomeOuArgumentosErrados_Recusa()
+        Assert.ThrowsAny(Of Exception)(Function() ModuleArranque.CriarEcra("FormInexistente", {}))
+        Assert.Throws(Of ArgumentException)(Function() ModuleArranque.CriarEcra("FormRequisicao", {}))
+    End Sub
+
+End Class

@@ -1,0 +1,191 @@
+﻿Imports DevExpress.XtraEditors
+Imports DevExpress.XtraGrid.Views.Grid
+Imports DevExpress.XtraGrid.Views.Tile
+
+''' <summary>
+''' FormProduto2 (operações de uma peça encomendada, equipamentos, novo componente), FormMapas (mapa sobre uma vista
+''' da base de dados, vista pessoal com filtros) e FormCentroAcoes (ações registadas).
+''' </summary>
+Public Class ProdutoMapasTests
+
+    Public Sub New()
+        Arranque.Iniciar()
+        If CInt(Escalar("SELECT COUNT(*) FROM Tbl_Operacoes WHERE strCodigo = 'T_CORTE'")) = 0 Then
+            Escalar("INSERT INTO Tbl_Operacoes (strCodOperacao, strCodigo, strDescricao, bitEliminado) VALUES ('T_CORTE', 'T_CORTE', 'Corte', 0)")
+            Escalar("INSERT INTO Tbl_Equipamentos (strCodigo, strDescricao, bitInativo) VALUES ('T_EQ1', 'Serrote', 0), ('T_EQ2', 'Rebarbadora', 0)")
+            Escalar("INSERT INTO Mov_EncomendasCliente_Cab (strTipoDoc, strAno, intNumero, strNumero, strNumExterno, bitEliminado) VALUES ('ECL', '2024', 7, 'ECL.2024.7', 'REF-T', 0)")
+            Escalar("INSERT INTO Mov_EncomendasCliente_Lin (strTipoDoc, strAno, intNumero, intPosicao, strCodArtigo, strDescricaoArtigo, fltQtd, dtmDataEntrega) VALUES " &
+                    "('ECL', '2024', 7, 1, 'T_P100', 'Suporte', 10, '2030-06-30'), ('ECL', '2024', 7, 2, 'T_P200', 'Tampa', 5, '2030-07-15')")
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub Produto_OperacaoDaPecaGravaComDoisEquipamentos()
+        Using f As New FormProduto2
+            f.Show()
+            Dim artigos = CType(Campo(f, "gc_tvArtigos"), TileView)
+            artigos.FocusedRowHandle = artigos.LocateByValue("CodArtigo", "T_P100")
+            Assert.Equal("Suporte", CType(Campo(f, "lblDescPeca_Edit"), LabelControl).Text)
+            Dim operacoes = CType(Campo(f, "gc_tvOperacoes"), TileView)
+            operacoes.FocusedRowHandle = operacoes.LocateByValue("Código", "T_CORTE")
+            CType(Campo(f, "txtPessoas"), CalcEdit).Value = 2
+            CType(Campo(f, "txtTempoPeca"), CalcEdit).Value = 1.5D
+            CType(Campo(f, "txtTempoSetup"), CalcEdit).Value = 10
+            CType(Campo(f, "txtCusto"), CalcEdit).Value = 12.5D
+            CType(Campo(f, "btnGravarOperacao"), SimpleButton).PerformClick()
+            Assert.Equal(1.5, CDbl(Escalar("SELECT fltTempoPeca FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P100' AND strCodComposto = 'T_CORTE' AND intTipo = 1")))
+
+            ' Gravada, a operação passa a ter equipamentos: dois, cada um na sua linha (Class_SolretorComponente.vb:1666)
+            Dim equipamentos = CType(CType(Campo(f, "gcEquipamentos"), DevExpress.XtraGrid.GridControl).DataSource, DataTable)
+            equipamentos.Rows.Add("T_EQ1", "Serrote", 2D, False, False)
+            equipamentos.Rows.Add("T_EQ2", "Rebarbadora", 1D, True, False)
+            CType(Campo(f, "btnGravarOperacao"), SimpleButton).PerformClick()
+            Assert.Equal(2, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Operacoes_Equipamentos WHERE strArtigo = 'T_P100' AND strOperacao = 'T_CORTE'")))
+            Assert.Equal(1.0, CDbl(Escalar("SELECT fltQtd FROM Tbl_Operacoes_Equipamentos WHERE strArtigo = 'T_P100' AND strEquipamento = 'T_EQ2'")))
+            Assert.Equal(2, CType(Campo(f, "gc_gvEquipamentos"), GridView).RowCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Produto_DetalheDeCorteReservaSSCCouRequisitaNumaTransacao()
+        Escalar("INSERT INTO Tbl_Formatos (strCodigo, strDescricao, bitEliminado) VALUES ('T_CH', 'Chapa', 0); " &
+                "INSERT INTO Tbl_Formatos_Dimensoes (strCodDimensao, intNumDimensao, strDescDimensao, strCodFormato) VALUES ('COMP', 1, 'Comprimento', 'T_CH'), ('LARG', 2, 'Largura', 'T_CH'); " &
+                "INSERT INTO Tbl_TiposDocumentos_Estados (strTipoDoc, strEstado, bitAtivo, intOrdem, bitEliminado) VALUES ('TRQ', 'Aberta', 1, 1, 0); " &
+                "INSERT INTO Tbl_TiposDocumentos (strAbreviatura, strDescricao, bitDispRequisicoes, bitDefault, intEntidade, intIdEstadoInicial, bitEliminado) VALUES ('TRQ', 'Req', 1, 1, 1, (SELECT MAX(intId) FROM Tbl_TiposDocumentos_Estados), 0); " &
+                "INSERT INTO Mov_SSCC_Cab (strIA_00_SSCC, strArtigoCodigo, fltQuantidadeInicial, fltQtdActual, fltQtdReservada, bitEliminado) VALUES ('T_SSCC1', 'MT_CH-2000X1000', 5000, 5000, 0, 0)")
+        Dim chapa As New Class_SolretorArtigo With {.Codigo = "MT_CH-2000X1000", .Descricao = "Chapa", .CodFormato = "T_CH", .CodUnidadeStock = "M", .CodUnidadeCompra = "M", .IdEntidadeFornecedora = 1}
+        chapa.Dimensoes.Add(New Class_SolretorArtigo.Dimensao With {.Artigo = chapa.Codigo, .Formato = "T_CH", .Numero = 1, .Codigo = "COMP", .Descricao = "Comprimento", .Valor = 2000, .Stock = True})
+        chapa.Dimensoes.Add(New Class_SolretorArtigo.Dimensao With {.Artigo = chapa.Codigo, .Formato = "T_CH", .Numero = 2, .Codigo = "LARG", .Descricao = "Largura", .Valor = 1000})
+        Assert.True(chapa.grava(""))
+        Using f As New FormProduto2
+            f.Show()
+            Dim artigos = CType(Campo(f, "gc_tvArtigos"), TileView)
+            artigos.FocusedRowHandle = artigos.LocateByValue("CodArtigo", "T_P200")
+            Dim operacoes = CType(Campo(f, "gc_tvOperacoes"), TileView)
+            operacoes.FocusedRowHandle = operacoes.LocateByValue("Código", "T_CORTE")
+            Dim formatos = CType(Campo(f, "gc_tvFormatos"), TileView)
+            formatos.FocusedRowHandle = formatos.LocateByValue("Código", "T_CH")
+            Chamar(f, "AtualizarNomesDimensoes")
+            CType(Campo(f, "XtraTabControl1"), DevExpress.XtraTab.XtraTabControl).SelectedTabPage = CType(Campo(f, "tnpCorte"), DevExpress.XtraTab.XtraTabPage)
+            CType(Campo(f, "lblComponente"), LabelControl).Text = "MT_CH"
+            Chamar(f, "CarregarGrelhaDimensoes")
+            Chamar(f, "CarregarGrelhaStocks", "MT_CH-2000X1000", Nothing, Nothing)
+            CType(Campo(f, "txtQtdPecas"), CalcEdit).Value = 4
+            CType(Campo(f, "txtD1_Corte"), CalcEdit).Value = 500
+            CType(Campo(f, "txtD2_Corte"), CalcEdit).Value = 300
+            CType(Campo(f, "rgStock"), RadioGroup).EditValue = "STOCK"
+            ResponderMensagens(DialogResult.OK)
+            CType(Campo(f, "btnAdicionarDetalhe"), SimpleButton).PerformClick()
+            Assert.Equal("", String.Join("|", Mensagens))
+            ' O SSCC do detalhe grava-se na mesma transação (Class_SolretorComponente.vb GravarListaSSCCs)
+            Assert.Equal("T_SSCC1", Escalar("SELECT s.strSSCC FROM Tbl_Artigos_Compostos_Corte_SSCC s JOIN Tbl_Artigos_Compostos_Corte k ON k.intId = s.intIdArtigoCompCorte JOIN Tbl_Artigos_Compostos_Dimensoes d ON d.intId = k.intIdArtigoCompDim WHERE d.strCodArtigo = 'T_P200'"))
+            Assert.Equal(500.0, CDbl(Escalar("SELECT fltQtdReservada FROM Mov_SSCC_Cab WHERE strIA_00_SSCC = 'T_SSCC1'")))
+
+            CType(Campo(f, "rgStock"), RadioGroup).EditValue = "ENC"
+            CType(Campo(f, "dtpDataLimite"), DateEdit).EditValue = Date.Today.AddDays(30)
+            CType(Campo(f, "txtQtdPecas"), CalcEdit).Value = 2
+            CType(Campo(f, "btnAdicionarDetalhe"), SimpleButton).PerformClick()
+            Dim corte = CType(Campo(f, "gc_gvCorte"), GridView)
+            Assert.Equal(2, corte.RowCount)
+            Dim requisicao = CStr(corte.GetRowCellValue(0, "Doc. Requisição"))
+            Assert.StartsWith("TRQ-", requisicao)
+            Assert.Equal(1, CInt(Escalar("SELECT COUNT(*) FROM Mov_RequisicoesPedidoCotacao_Lin WHERE strCodArtigo = 'MT_CH-2000X1000'")))
+
+            ' Remover a linha requisitada (e anular a requisição)
+            ResponderMensagens(DialogResult.Yes)
+            Chamar(f, "EliminarLinhaCorte", New DevExpress.Utils.Menu.DXMenuItem("Remover linha") With {.Tag = 0}, EventArgs.Empty)
+            ResponderMensagens(DialogResult.None)
+            Assert.Equal(1, corte.RowCount)
+            Assert.Equal(0, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Artigos_Compostos_Corte WHERE strNumRequisicao = '" & requisicao & "'")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Produto_OperacaoInternaSemTempoPorPeca_Recusada()
+        Dim op As New Class_SolretorComponente.Operacao With {.Artigo = "T_P200", .Codigo = "T_CORTE", .Pessoas = 1, .TempoPeca = 0}
+        Assert.False(op.Grava())
+        Assert.Equal(Class_SolretorComponente.Operacao.Mensagens.msg_invalid_tempo_peca, op.message)
+        op.Externo = True
+        Assert.True(op.Grava())
+    End Sub
+
+    <Fact>
+    Public Sub NovoComponente_EscolherMaterialSemFamiliasCarregadas_NaoFalha()
+        Escalar("IF NOT EXISTS (SELECT * FROM Tbl_Materiais WHERE strCodigo = 'T_AL') INSERT INTO Tbl_Materiais (strCodigo, strDescricao, bitEliminado) VALUES ('T_AL', 'Alumínio', 0)")
+        Using d As New DialogNovoComponente(False)
+            d.Show()
+            Dim materiais = CType(Campo(d, "glueMateriais"), GridLookUpEdit)
+            Chamar(d, "CarregarMateriais")
+            materiais.Focus()
+            materiais.EditValue = "T_AL"
+            Assert.StartsWith("MT_AL", CType(Campo(d, "txtCodigo"), TextEdit).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Mapas_VistaPessoalReabreComOsSeusFiltros()
+        Dim mapa As New Class_SolretorMapa With {.Familia = "Testes", .Nome = "Peças sem árvore", .View = "USR_SOLRETOR3_VIEW_ArtigosEncomendadosSemArvore_SubPosicoes"}
+        mapa.Filtros.Add(New Class_SolretorMapa.Filtro With {.NomeColuna = "Num", .TipoColuna = "nvarchar", .NomeFiltro = "Encomenda"})
+        mapa.Filtros.Add(New Class_SolretorMapa.Filtro With {.NomeColuna = "DataEntrega", .TipoColuna = "datetime", .NomeFiltro = "Entrega"})
+        mapa.Permissoes.Add(New Class_SolretorMapa.Permissao With {.IdPerfil = Class_SolretorGlobais.GlobalIdPerfil})
+        Assert.True(mapa.grava(), mapa.message)
+        Dim id As Integer = 0
+        Class_SolretorMapa.GetId(id, "Testes", "Peças sem árvore")
+        ' Os filtros do mapa e as restantes colunas da vista (a consulta de Class_SolretorMapa.vb:522)
+        Dim filtros = Class_SolretorMapa.GetFiltrosView("USR_SOLRETOR3_VIEW_ArtigosEncomendadosSemArvore_SubPosicoes", id)
+        Assert.Equal(2, filtros.Select("Selecionado = True").Length)
+        Assert.Equal(5, filtros.Rows.Count)
+        Assert.Equal(2, Class_SolretorMapa.GetMapaView("SELECT * FROM USR_SOLRETOR3_VIEW_ArtigosEncomendadosSemArvore_SubPosicoes WHERE [Num] LIKE 'ECL.2024.7'").Rows.Count)
+
+        Using f As New FormMapas(True)
+            f.Show()
+            Chamar(f, "CarregarFiltros", "Testes", "Peças sem árvore")
+            Chamar(f, "CarregarFiltrosView", " WHERE [DataEntrega] BETWEEN '2030-01-01T00:00:00' AND '2030-12-31T00:00:00' AND [Num] LIKE 'ECL.2024.7'")
+            Dim lc = CType(Campo(f, "lcFiltros"), DevExpress.XtraLayout.LayoutControl)
+            Assert.Equal("ECL.2024.7", lc.Controls.Cast(Of Control).First(Function(c) c.Name = "Num").Text)
+            Assert.Equal("DataEntrega", CType(Campo(f, "glueColunaData"), GridLookUpEdit).EditValue)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CentroAcoes_ListaPesquisaESeparadores()
+        Escalar("INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) VALUES " &
+                "('T1', 'Máquina M1', 'Gestão de Máquinas', 'Nova máquina', 'ADMN', GETDATE()), ('T2', 'Série S1', 'Gestão de Séries', 'Remoção de série', 'ADMN', GETDATE())")
+        Using f As New FormCentroAcoes
+            f.Show()
+            Dim grelha = CType(Campo(f, "gridCentroAcao"), DevExpress.XtraGrid.GridControl)
+            Assert.True(CType(grelha.DataSource, DataTable).Rows.Count >= 2)
+            CType(Campo(f, "txtPesquisa"), TextEdit).Text = "Série S1"
+            Assert.Equal("T2", CType(grelha.DataSource, DataTable).Rows(0)("Código"))
+            Assert.Equal(1, CType(grelha.DataSource, DataTable).Rows.Count)
+            Dim separadores = CType(CType(Campo(f, "glueSeparadores"), GridLookUpEdit).Properties.DataSource, DataTable)
+            Assert.Contains(separadores.Rows.Cast(Of DataRow), Function(r) CStr(r("Separador")) = "Gestão de Séries")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CentroAcoes_RecolheFiltrosTiposDeAcaoEFechaComConfirmacao()
+        Class_PlasImpressao.InsertQuery("T_IMP", "Tampografia")
+        Class_PlasImpressao.DeleteQuery("T_IMP", "Tampografia")
+        Using f As New FormCentroAcoes
+            f.Show()
+            Dim painel = CType(Campo(f, "pnlFiltros"), Panel), filtros = CType(Campo(f, "btnFiltros"), Button)
+            filtros.PerformClick()
+            Assert.True(painel.Right < CType(Campo(f, "gridCentroAcao"), Control).Left)
+            filtros.PerformClick()
+            Assert.Equal(278, painel.Width)
+            Dim tipos = CType(CType(Campo(f, "glueTiposAcao"), GridLookUpEdit).Properties.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Tipo de Ação"))).ToList()
+            Assert.Contains("Remoção de tipo de impressão", tipos)
+            Assert.Equal(tipos.Distinct().Count(), tipos.Count)
+            ResponderMensagens(DialogResult.No)
+            CType(Campo(f, "btnClose"), Button).PerformClick()
+            Assert.True(f.Visible)
+            ResponderMensagens(DialogResult.Yes)
+            CType(Campo(f, "btnClose"), Button).PerformClick()
+            Assert.False(f.Visible)
+            Assert.Equal("Tem a certeza que pretende sair do Centro de Ações?", Mensagens.Single())
+            ResponderMensagens(DialogResult.None)
+        End Using
+    End Sub
+
+End Class
