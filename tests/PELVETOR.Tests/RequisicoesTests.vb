@@ -23,6 +23,7 @@ INSERT INTO Tbl_TiposDocumentos_Estados (strTipoDoc, strEstado, bitAtivo, intOrd
 ('REQ', 'Aberta', 1, 1, 0), ('REQ', 'Fechada', 1, 2, 0),
 ('PCO', 'Em cotação', 1, 1, 0), ('PCO', 'Concluído', 1, 2, 0),
 ('ECF', 'Pendente', 1, 1, 0);
+UPDATE Tbl_TiposDocumentos SET intIdEstadoInicial = (SELECT MIN(intId) FROM Tbl_TiposDocumentos_Estados e WHERE e.strTipoDoc = strAbreviatura) WHERE strAbreviatura IN ('REQ', 'PCO', 'ECF');
 INSERT INTO Tbl_Dimensoes (strCodUnidade, strCodigo, strDescricao) VALUES ('M', 'COMP', 'Comprimento'), ('M', 'LARG', 'Largura');
 INSERT INTO Tbl_Formatos (strCodigo, strDescricao, bitEliminado) VALUES ('BARRA', 'Barra', 0);
 INSERT INTO Tbl_Formatos_Dimensoes (strCodDimensao, intNumDimensao, strDescDimensao, strCodFormato) VALUES ('COMP', 1, 'Comprimento', 'BARRA'), ('LARG', 2, 'Largura', 'BARRA');
@@ -122,9 +123,9 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
             txt.Text = "REQ-2026.0099"
             Chamar(ecra, "ValidaNrDocumento")
             Assert.Equal(num1, txt.Text)
-            Glue(ecra, "glueEstados").EditValue = 2
+            Glue(ecra, "glueEstados").EditValue = Fechada()
             Clicar(ecra, "btnAlterarEstado")
-            Assert.Equal(2, CInt(Escalar("SELECT TOP 1 intIdEstado FROM Mov_RequisicoesPedidoCotacao_Estados WHERE strNumDoc = '" & num1 & "' ORDER BY intId DESC")))
+            Assert.Equal(Fechada(), CInt(Escalar("SELECT TOP 1 intIdEstado FROM Mov_RequisicoesPedidoCotacao_Estados WHERE strNumDoc = '" & num1 & "' ORDER BY intId DESC")))
             Assert.Equal("Fechada", CType(Campo(ecra, "txtEstado"), Control).Text)
         End Using
     End Sub
@@ -218,6 +219,10 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
         End Using
     End Sub
 
+    Private Shared Function Fechada() As Integer
+        Return CInt(Escalar("SELECT intId FROM Tbl_TiposDocumentos_Estados WHERE strTipoDoc = 'REQ' AND strEstado = 'Fechada'"))
+    End Function
+
     <Fact>
     Public Sub Requisicoes_SemLinhasRecusada_NumeroExistente_EscolhaDeTipoEEstado()
         Dim num = NovaRequisicao("MP02")
@@ -230,7 +235,7 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
             Assert.Equal(antes, Escalar("SELECT COUNT(*) FROM Mov_RequisicoesPedidoCotacao_Cab"))
             For Each nome In {"glueTiposDoc", "glueEstados"}
                 Dim g = Glue(ecra, nome)
-                Dim valor = If(nome = "glueEstados", CObj(2), "REQ")
+                Dim valor = If(nome = "glueEstados", CObj(Fechada()), "REQ")
                 ecra.Activate()
                 g.Focus()
                 Application.DoEvents()
