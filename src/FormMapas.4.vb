@@ -276,8 +276,8 @@ Partial Public Class FormMapas
 
     Private Sub glueColunaData_ButtonClick(sender As Object, e As ButtonPressedEventArgs) Handles glueColunaData.ButtonClick
 
-        ' The Clear button clears the chosen date column.
-        If e.Button.Kind = ButtonPredefines.Clear Then 'limpar escolha
+        ' Button 0 clears the chosen date column.
+        If e.Button.Index = 0 Then 'limpar escolha
             sender.ClosePopup()
             sender.EditValue = Nothing
         End If
@@ -521,7 +521,7 @@ Partial Public Class FormMapas
             End If
             ' Values are given in tree column order. The last one copies the map's col_id, so a
             ' view node carries the same id as its map.
-            node.Nodes.Add(vst.Familia, vst.NomeVista, "", "", vst.StreamSettings, vst.User, "", "", vst.FiltroAplicado, node("col_id"))
+            node.Nodes.Add(vst.NomeMapa, vst.NomeVista, "", "", vst.StreamSettings, vst.User, "", "", vst.FiltroAplicado, node("col_id"))
         Next
 
         'expandir

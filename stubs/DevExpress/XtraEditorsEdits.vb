@@ -63,7 +63,7 @@ Namespace DevExpress.XtraEditors
             End Get
         End Property
         Protected Overrides Sub PremirBotao(b As EditorButton)
-            If Enabled AndAlso (b.Kind = ButtonPredefines.Combo OrElse b.Kind = ButtonPredefines.DropDown OrElse Properties.Buttons.IndexOf(b) = Properties.ActionButtonIndex) Then
+            If Enabled AndAlso Properties.Buttons.IndexOf(b) = Properties.ActionButtonIndex Then
                 ShowPopup()
             Else
                 MyBase.PremirBotao(b)
@@ -84,10 +84,12 @@ Namespace DevExpress.XtraEditors
             conteudo = c
             Dim p = CType(_props, RepositoryItemPopupBase)
             If Not p.PopupFormSize.IsEmpty Then c.Size = New Size(Math.Max(p.PopupFormSize.Width, Width), p.PopupFormSize.Height)
-            janela = New ToolStripDropDown With {.AutoSize = True, .Padding = Padding.Empty}
+            janela = New Gaveta With {.AutoSize = True, .Padding = Padding.Empty}
             Dim host As New ToolStripControlHost(c) With {.AutoSize = False, .Size = c.Size, .Margin = Padding.Empty, .Padding = Padding.Empty}
             janela.Items.Add(host)
-            AddHandler janela.Closed, Sub()
+            AddHandler janela.Closed, Sub(s, a)
+                                          SoltarTeclado(CType(s, ToolStrip))
+                                          If a.CloseReason = ToolStripDropDownCloseReason.Keyboard Then Focus()
                                           AoFecharPopup()
                                           RaiseEvent CloseUp(Me, EventArgs.Empty)
                                           RaiseEvent Closed(Me, EventArgs.Empty)
@@ -100,6 +102,18 @@ Namespace DevExpress.XtraEditors
         End Sub
         Protected Overridable Sub AoFecharPopup()
         End Sub
+        ' Mono's drop-down keeps the keyboard (Application.KeyboardCapture) when closed by code: the keys go back to the form.
+        Private Shared Sub SoltarTeclado(t As ToolStrip)
+            GetType(ToolStrip).GetProperty("KeyboardActive", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.SetValue(t, False)
+        End Sub
+        ' While open, Mono offers it every key first: Escape closes it, the others (arrows, Enter) go on to the popup's controls.
+        Private Class Gaveta
+            Inherits ToolStripDropDown
+            Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
+                If keyData = Keys.Escape Then Close(ToolStripDropDownCloseReason.Keyboard)
+                Return keyData = Keys.Escape
+            End Function
+        End Class
         Public Sub ClosePopup()
             If janela IsNot Nothing Then janela.Close()
         End Sub

@@ -1022,8 +1022,10 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler gravar.Click, Sub()
                                          TryCast(GetRow(h), DataRowView)?.BeginEdit()
                                          For i = 0 To controlos.Count - 1
-                                             ' Only the editors whose value was changed are validated and saved.
-                                             If Object.Equals(CType(controlos(i), DevExpress.XtraEditors.BaseEdit).EditValue, GetRowCellValue(h, controlos.Colunas(i))) Then Continue For
+                                             ' A new row takes every editor's value (an untouched check box gives its unchecked value); others only the changed ones.
+                                             Dim ck = TryCast(controlos(i), DevExpress.XtraEditors.CheckEdit)
+                                             If h = NewItemRowHandle AndAlso ck IsNot Nothing AndAlso Not ck.Properties.AllowGrayed Then ck.Checked = ck.Checked
+                                             If h <> NewItemRowHandle AndAlso Object.Equals(CType(controlos(i), DevExpress.XtraEditors.BaseEdit).EditValue, GetRowCellValue(h, controlos.Colunas(i))) Then Continue For
                                              Dim v As New DevExpress.XtraGrid.Views.Grid.EditFormValidateEditorEventArgs(controlos.Colunas(i), CType(controlos(i), DevExpress.XtraEditors.BaseEdit).EditValue)
                                              If Not ValidarEditor(v) Then
                                                  If Not String.IsNullOrEmpty(v.ErrorText) Then MessageBox.Show(f, v.ErrorText, f.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -238,11 +238,13 @@ Namespace DevExpress.XtraLayout
             Items.Add(item)
             Return item
         End Function
+        ' The items go first, so that no layout puts their controls back while they are taken off.
         Public Sub Clear()
-            For Each i In Items.OfType(Of LayoutControlItem)()
-                If i.Control IsNot Nothing Then i.Control.Dispose()
-            Next
+            Dim itens = Items.OfType(Of LayoutControlItem)().ToList()
             Items.Clear()
+            For Each i In itens
+                If i.Control IsNot Nothing Then i.Control.Parent = Nothing : i.Control.Dispose()
+            Next
             Relayout()
         End Sub
         Private ReadOnly Property ShowsCaption As Boolean

@@ -16,6 +16,8 @@ Public Module Arranque
     Public Sub Iniciar()
         If iniciado Then Return
         iniciado = True
+        ' um erro num ecrã falha o teste em vez de abrir a janela de exceção do WinForms
+        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
         Class_SolretorGlobais.conexao = Ligacao
         Class_SolretorGlobais.conexaolog = Ligacao
         Class_SolretorGlobais.ScrCharEmp = "PELV"

@@ -148,6 +148,67 @@ Public Class ProdutoMapasTests
     End Sub
 
     <Fact>
+    Public Sub Mapas_DefinirNoEcraEGuardarVistaPessoalQueReabreFiltrada()
+        Escalar("CREATE VIEW USR_SOLRETOR3_XX_LST_Linhas AS SELECT Num, Linha, Qtd, DataEntrega FROM USR_SOLRETOR3_VIEW_ArtigosEncomendadosSemArvore_SubPosicoes")
+        Using f As New FormMapas(True)
+            f.Show()
+            Dim esperar = Sub(bw As String)
+                              Do While CType(Campo(f, bw), ComponentModel.BackgroundWorker).IsBusy : Application.DoEvents() : Loop
+                              Application.DoEvents()
+                          End Sub
+            esperar("bwTreeMapas")
+            ' Família nova escrita, nome, view; filtros Num e DataEntrega; perfil do utilizador
+            CType(Campo(f, "glueFamilia"), GridLookUpEdit).EditValue = "Relatorios"
+            CType(Campo(f, "txtNomeMapa"), TextEdit).EditValue = "Linhas"
+            CType(Campo(f, "glueViews"), GridLookUpEdit).EditValue = "USR_SOLRETOR3_XX_LST_Linhas"
+            Dim filtros = CType(Campo(f, "gc_gvFiltros"), GridView)
+            filtros.SelectRow(filtros.LocateByValue("Coluna", "DataEntrega"))
+            filtros.SelectRow(filtros.LocateByValue("Coluna", "Num"))
+            filtros.SetRowCellValue(filtros.LocateByValue("Coluna", "Num"), "Filtro", "Encomenda")
+            CType(Campo(f, "gc_gvPerfis"), GridView).SelectRow(0)
+            ResponderMensagens(DialogResult.OK)
+            Chamar(f, "btnCriar_Click", f, EventArgs.Empty)
+            ResponderMensagens(DialogResult.None)
+            Assert.Empty(Mensagens)
+            Assert.Equal("SELECT * FROM USR_SOLRETOR3_XX_LST_Linhas", Escalar("SELECT strQuery FROM Tbl_Mapas_Listagens WHERE strFamiliaMapa = 'Relatorios' AND strNomeMapa = 'Linhas'"))
+            Assert.Equal("Encomenda", Escalar("SELECT f.strNomeFiltro FROM Tbl_Mapas_Filtros f JOIN Tbl_Mapas_Listagens m ON m.intId = f.intIdMapa WHERE m.strNomeMapa = 'Linhas' AND f.strNomeColuna = 'Num'"))
+            esperar("bwTreeMapas")
+
+            ' Abrir o mapa, filtrar, e guardar a vista pessoal (caixa "Guardar Vista")
+            Dim arvore = CType(Campo(f, "tlMapas"), DevExpress.XtraTreeList.TreeList)
+            arvore.FocusedNode = arvore.FindNode(Function(n) CStr(n("col_mapa")) = "Linhas")
+            Dim lc = CType(Campo(f, "lcFiltros"), DevExpress.XtraLayout.LayoutControl)
+            lc.Controls.Cast(Of Control).First(Function(c) c.Name = "Num").Text = "ECL.2024.7"
+            CType(Campo(f, "glueColunaData"), GridLookUpEdit).EditValue = "DataEntrega"
+            CType(Campo(f, "dtpDataInicio"), DateEdit).EditValue = New Date(2030, 1, 1)
+            CType(Campo(f, "dtpDataFim"), DateEdit).EditValue = New Date(2030, 12, 31)
+            CType(Campo(f, "btnAplicarFiltros"), SimpleButton).PerformClick()
+            esperar("bwGridMapa")
+            Assert.Equal(2, CType(Campo(f, "gc_gvMapa"), GridView).RowCount)
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim caixa = Application.OpenForms.OfType(Of XtraForm)().FirstOrDefault(Function(x) x.Text = "Guardar Vista")
+                                   If caixa Is Nothing Then Return
+                                   t.Stop()
+                                   caixa.Controls.OfType(Of GridLookUpEdit)().First().EditValue = "Semana"
+                                   caixa.DialogResult = DialogResult.OK
+                               End Sub
+            t.Start()
+            CType(Campo(f, "btnGravar"), SimpleButton).PerformClick()
+            t.Dispose()
+            Assert.Contains("[Num] LIKE 'ECL.2024.7'", CStr(Escalar("SELECT strFiltroAplicado FROM Tbl_Mapas_Vistas WHERE strDescricao = 'Semana' AND strNomeMapa = 'Linhas'")))
+            esperar("bwTreeMapas")
+
+            ' A vista reabre com os seus filtros (a vista pendura-se no mapa com o nome dele, FormMapas.4.vb)
+            lc.Controls.Cast(Of Control).First(Function(c) c.Name = "Num").Text = ""
+            arvore.FocusedNode = arvore.FindNode(Function(n) CStr(n("col_mapa")) = "Semana")
+            Assert.Equal("Linhas", CType(Campo(f, "txtNomeMapa"), TextEdit).Text)
+            Assert.Equal("ECL.2024.7", Assert.Single(lc.Controls.Cast(Of Control), Function(c) c.Name = "Num").Text)
+            Assert.Equal("DataEntrega", CType(Campo(f, "glueColunaData"), GridLookUpEdit).EditValue)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CentroAcoes_ListaPesquisaESeparadores()
         Escalar("INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) VALUES " &
                 "('T1', 'Máquina M1', 'Gestão de Máquinas', 'Nova máquina', 'ADMN', GETDATE()), ('T2', 'Série S1', 'Gestão de Séries', 'Remoção de série', 'ADMN', GETDATE())")
