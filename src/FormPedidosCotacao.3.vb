@@ -163,6 +163,13 @@ Partial Public Class FormPedidosCotacao
         Return maxLinha + 1
     End Function
 
+    Private Sub gc_gvLinhas_PopupMenuShowing(sender As Object, e As DevExpress.XtraGrid.Views.Grid.PopupMenuShowingEventArgs) Handles gc_gvArtigos.PopupMenuShowing, gc_gvDetalhes.PopupMenuShowing
+        If e.MenuType <> DevExpress.XtraGrid.Views.Grid.GridMenuType.Row Then Return
+        Dim eliminar As New DXMenuItem("Eliminar linha", If(sender Is gc_gvArtigos, New EventHandler(AddressOf MenuContexto_EliminarLinhaArtigos), New EventHandler(AddressOf MenuContexto_EliminarLinhaDetalhe)))
+        eliminar.Tag = e.HitInfo.RowHandle
+        e.Menu.Items.Add(eliminar)
+    End Sub
+
     Private Sub MenuContexto_CarregarArtigo(sender As Object, e As EventArgs)
         Dim DXMenuItem As DXMenuItem = CType(sender, DXMenuItem)
         Dim codigo As String = CStr(DXMenuItem.Tag)

@@ -83,7 +83,7 @@ Namespace DevExpress.XtraEditors
             If c Is Nothing Then Return
             conteudo = c
             Dim p = CType(_props, RepositoryItemPopupBase)
-            If Not p.PopupFormSize.IsEmpty Then c.Size = New Size(Math.Max(p.PopupFormSize.Width, Width), p.PopupFormSize.Height)
+            If Not p.PopupFormSize.IsEmpty Then c.Size = New Size(Math.Max(p.PopupFormSize.Width, Width), If(p.PopupFormSize.Height > 0, p.PopupFormSize.Height, c.Height))
             janela = New Gaveta With {.AutoSize = True, .Padding = Padding.Empty}
             Dim host As New ToolStripControlHost(c) With {.AutoSize = False, .Size = c.Size, .Margin = Padding.Empty, .Padding = Padding.Empty}
             janela.Items.Add(host)
@@ -96,7 +96,7 @@ Namespace DevExpress.XtraEditors
                                           p.RaiseCloseUp(Me, EventArgs.Empty)
                                       End Sub
             janela.Show(Me, New Point(0, Height))
-            c.Focus()
+            If Not c.SelectNextControl(Nothing, True, True, True, False) Then c.Focus()
             RaiseEvent Popup(Me, EventArgs.Empty)
             p.RaisePopup(Me, EventArgs.Empty)
         End Sub

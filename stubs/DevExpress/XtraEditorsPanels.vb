@@ -226,6 +226,10 @@ Namespace DevExpress.XtraEditors
         Public Sub EndInit() Implements ISupportInitialize.EndInit
             sc.Bounds = DisplayRectangle
             AplicarPosicao()
+            ' the designer placed the children while the panels were still small: anchor them again to the panels' real size
+            For Each c In Panel1.Controls.Cast(Of Control)().Concat(Panel2.Controls.Cast(Of Control)()).Where(Function(x) x.Dock = DockStyle.None).ToList()
+                Dim a = c.Anchor : c.Anchor = AnchorStyles.Top Or AnchorStyles.Left : c.Anchor = a
+            Next
             Panel1.ResumeLayout(False) : Panel2.ResumeLayout(False)
         End Sub
     End Class

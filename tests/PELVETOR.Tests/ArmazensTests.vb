@@ -8,39 +8,12 @@ Public Class ArmazensTests
         Arranque.Iniciar()
     End Sub
 
-    ''' <summary>Corre a ação respondendo a cada MsgBox que ela abra; devolve os textos mostrados.</summary>
-    Private Shared Function Responder(resposta As MsgBoxResult, acao As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        Using t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then
-                                           textos.Add(CStr(Campo(f, "msgbox_text")))
-                                           f.DialogResult = CType(resposta, DialogResult)
-                                       End If
-                                   Next
-                               End Sub
-            t.Start()
-            acao()
-        End Using
-        Return textos
-    End Function
-
     ''' <summary>Clica numa célula da linha, como o utilizador (o ecrã só deixa mudar de linha depois de um clique numa célula).</summary>
     Private Shared Sub Focar(ecra As Form, codigo As String)
         ecra.GetType().GetField("podeMudarSelecao", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ecra, True)
         Dim gv = CType(Campo(ecra, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
         gv.FocusInvalidRow()
         gv.FocusedRowHandle = gv.LocateByValue("col_codigo", codigo)
-    End Sub
-
-    ''' <summary>Mostra o ecrã e espera que o dicionário lhe traduza as mensagens.</summary>
-    Private Shared Sub Abrir(ecra As Form)
-        ecra.Show()
-        Dim bw = CType(Campo(ecra, "bwDicionario"), ComponentModel.BackgroundWorker), fim = Now.AddSeconds(20)
-        Do While bw.IsBusy AndAlso Now < fim
-            Application.DoEvents()
-        Loop
     End Sub
 
     Private Shared Function Botao(ecra As Form, nome As String) As DevExpress.XtraEditors.SimpleButton

@@ -81,4 +81,22 @@ Public Module Arranque
         Mensagens.Clear()
     End Sub
 
+    ''' <summary>Corre a ação respondendo a cada caixa de mensagem que ela abra; devolve os textos mostrados.</summary>
+    Public Function Responder(ByVal resposta As MsgBoxResult, ByVal acao As Action) As List(Of String)
+        ResponderMensagens(CType(resposta, DialogResult))
+        acao()
+        Dim textos = Mensagens.ToList()
+        ResponderMensagens(DialogResult.None)
+        Return textos
+    End Function
+
+    ''' <summary>Mostra o ecrã e espera que o seu dicionário (bwDicionario) acabe de carregar.</summary>
+    Public Sub Abrir(ByVal ecra As Form)
+        ecra.Show()
+        Dim bw = TryCast(Campo(ecra, "bwDicionario"), ComponentModel.BackgroundWorker), fim = Now.AddSeconds(20)
+        Do While bw IsNot Nothing AndAlso bw.IsBusy AndAlso Now < fim
+            Application.DoEvents()
+        Loop
+    End Sub
+
 End Module

@@ -9,15 +9,6 @@ Public Class ArtigosTests
         Arranque.Iniciar()
     End Sub
 
-    ''' <summary>Mostra o ecrã e espera que o dicionário lhe traduza as mensagens.</summary>
-    Private Shared Sub Abrir(ecra As Form)
-        ecra.Show()
-        Dim bw = TryCast(Campo(ecra, "bwDicionario"), ComponentModel.BackgroundWorker), fim = Now.AddSeconds(20)
-        Do While bw IsNot Nothing AndAlso bw.IsBusy AndAlso Now < fim
-            Application.DoEvents()
-        Loop
-    End Sub
-
     ''' <summary>Carrega no botão respondendo com a resposta dada a cada mensagem; devolve os textos mostrados.</summary>
     Private Shared Function Clicar(ecra As Form, botao As String, Optional resposta As DialogResult = DialogResult.Yes) As List(Of String)
         ResponderMensagens(resposta)

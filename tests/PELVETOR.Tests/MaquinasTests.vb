@@ -9,23 +9,6 @@ Public Class MaquinasTests
         Arranque.Iniciar()
     End Sub
 
-    ''' <summary>Corre a ação respondendo a cada MsgBox que ela abra; devolve os textos mostrados.</summary>
-    Private Shared Function Responder(resposta As MsgBoxResult, acao As Action) As List(Of String)
-        ResponderMensagens(CType(resposta, DialogResult))
-        acao()
-        Dim textos = Mensagens.ToList()
-        ResponderMensagens(DialogResult.None)
-        Return textos
-    End Function
-
-    Private Shared Sub Abrir(ecra As Form)
-        ecra.Show()
-        Dim bw = CType(Campo(ecra, "bwDicionario"), ComponentModel.BackgroundWorker), fim = Now.AddSeconds(20)
-        Do While bw.IsBusy AndAlso Now < fim
-            Application.DoEvents()
-        Loop
-    End Sub
-
     ''' <summary>Clica numa célula da linha da grelha (o ecrã só muda de linha depois de um clique numa célula).</summary>
     Private Shared Sub Focar(ecra As Form, coluna As String, codigo As String)
         ecra.GetType().GetField("podeMudarSelecao", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ecra, True)

@@ -8,32 +8,6 @@ Public Class TiposDocumentoTests
         Arranque.Iniciar()
     End Sub
 
-    ''' <summary>Corre a ação respondendo a cada MsgBox que ela abra; devolve os textos mostrados.</summary>
-    Private Shared Function Responder(resposta As MsgBoxResult, acao As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        Using t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then
-                                           textos.Add(CStr(Campo(f, "msgbox_text")))
-                                           f.DialogResult = CType(resposta, DialogResult)
-                                       End If
-                                   Next
-                               End Sub
-            t.Start()
-            acao()
-        End Using
-        Return textos
-    End Function
-
-    Private Shared Sub Abrir(ecra As Form)
-        ecra.Show()
-        Dim bw = CType(Campo(ecra, "bwDicionario"), ComponentModel.BackgroundWorker), fim = Now.AddSeconds(20)
-        Do While bw.IsBusy AndAlso Now < fim
-            Application.DoEvents()
-        Loop
-    End Sub
-
     ''' <summary>Clica numa linha da grelha como o utilizador (só um clique numa célula deixa mudar de linha).</summary>
     Private Shared Sub Focar(ecra As Form, coluna As String, valor As String)
         ecra.GetType().GetField("podeMudarSelecao", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ecra, True)
