@@ -1061,9 +1061,9 @@ Partial Class FormMoldes
         Me.lblMaoRobot.BackColor = System.Drawing.Color.Transparent
         Me.lblMaoRobot.Font = New System.Drawing.Font("Century Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblMaoRobot.LinkColor = System.Drawing.Color.FromArgb(CType(CType(21, Byte), Integer), CType(CType(171, Byte), Integer), CType(CType(217, Byte), Integer))
-        Me.lblMaoRobot.Location = New System.Drawing.Point(5, 41)
+        Me.lblMaoRobot.Location = New System.Drawing.Point(5, 40)
         Me.lblMaoRobot.Name = "lblMaoRobot"
-        Me.lblMaoRobot.Size = New System.Drawing.Size(168, 13)
+        Me.lblMaoRobot.Size = New System.Drawing.Size(168, 17)
         Me.lblMaoRobot.TabIndex = 76
         Me.lblMaoRobot.TabStop = True
         Me.lblMaoRobot.Text = "Mão Robot:"

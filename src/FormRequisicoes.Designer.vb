@@ -464,6 +464,7 @@ Partial Class FormRequisicoes
         Me.GroupControl1.Size = New System.Drawing.Size(335, 135)
         Me.GroupControl1.TabIndex = 172
         Me.GroupControl1.Text = "Gerar Linhas"
+        Me.GroupControl1.Visible = False
         '
         'LayoutControl2
         '

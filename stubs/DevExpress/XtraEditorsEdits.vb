@@ -96,7 +96,7 @@ Namespace DevExpress.XtraEditors
                                           p.RaiseCloseUp(Me, EventArgs.Empty)
                                       End Sub
             janela.Show(Me, New Point(0, Height))
-            If Not c.SelectNextControl(Nothing, True, True, True, False) Then c.Focus()
+            c.Focus()
             RaiseEvent Popup(Me, EventArgs.Empty)
             p.RaisePopup(Me, EventArgs.Empty)
         End Sub

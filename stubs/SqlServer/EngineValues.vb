@@ -162,6 +162,7 @@ Friend Module EngineValues
             Case TypeOf v Is Long, TypeOf v Is Double : Return New DateTime(1900, 1, 1).AddDays(CDbl(v))
         End Select
         Dim s = Text(v).Trim(), d As DateTime
+        If s = "" Then Return New DateTime(1900, 1, 1) ' as SQL Server converts an empty string
         Dim st = If(IsNull(style), 0, CInt(style))
         Dim formats = If(st = 103, {"dd/MM/yyyy", "dd/MM/yyyy HH:mm:ss.FFFFFFF", "d/M/yyyy"}, DateFormats)
         If DateTime.TryParseExact(s, formats, Inv, DateTimeStyles.NoCurrentDateDefault, d) Then
