@@ -84,10 +84,12 @@ Public Module Arranque
     ''' <summary>Corre a ação respondendo a cada caixa de mensagem que ela abra; devolve os textos mostrados.</summary>
     Public Function Responder(ByVal resposta As MsgBoxResult, ByVal acao As Action) As List(Of String)
         ResponderMensagens(CType(resposta, DialogResult))
-        acao()
-        Dim textos = Mensagens.ToList()
-        ResponderMensagens(DialogResult.None)
-        Return textos
+        Try
+            acao()
+            Return Mensagens.ToList()
+        Finally
+            ResponderMensagens(DialogResult.None)
+        End Try
     End Function
 
     ''' <summary>Mostra o ecrã e espera que o seu dicionário (bwDicionario) acabe de carregar.</summary>

@@ -9,26 +9,6 @@ Public Class MoldesTests
         Arranque.Iniciar()
     End Sub
 
-    ''' <summary>Corre a ação respondendo a cada MsgBox que ela abra; devolve os textos mostrados.</summary>
-    Private Shared Function Responder(resposta As MsgBoxResult, acao As Action) As List(Of String)
-        ResponderMensagens(CType(resposta, DialogResult))
-        Try
-            acao()
-            Return Mensagens.ToList()
-        Finally
-            ResponderMensagens(DialogResult.None)
-        End Try
-    End Function
-
-    ''' <summary>Mostra o ecrã e espera que o dicionário lhe traduza as mensagens.</summary>
-    Private Shared Sub Abrir(ecra As Form)
-        ecra.Show()
-        Dim bw = CType(Campo(ecra, "bwDicionario"), ComponentModel.BackgroundWorker), fim = Now.AddSeconds(20)
-        Do While bw.IsBusy AndAlso Now < fim
-            Application.DoEvents()
-        Loop
-    End Sub
-
     ''' <summary>Foca a linha do código, como um clique numa célula.</summary>
     Private Shared Sub Focar(ecra As Form, codigo As String)
         ecra.GetType().GetField("podeMudarSelecao", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ecra, True)
