@@ -242,7 +242,7 @@ Partial Public Class FormProduto2
             ' An empty number means CriarRequisicao failed. Throwing rolls back the whole
             ' transaction, including the number it took.
             If String.IsNullOrWhiteSpace(requisicao) Then
-                Throw New Exception
+                Throw New Exception("")
             End If
             ' The requisition number and deadline are written to the cut line on the same
             ' transaction, so both succeed or neither does.

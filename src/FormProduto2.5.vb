@@ -143,7 +143,7 @@ Partial Public Class FormProduto2
                     End If
 
                     Dim NumRequisicao As String = CriarRequisicao(CodArtigo, codComponente, QtdPecas, ListaDimensoes, dtpDataLimite.DateTime, cn, tr)
-                    If String.IsNullOrWhiteSpace(NumRequisicao) Then Throw New Exception
+                    If String.IsNullOrWhiteSpace(NumRequisicao) Then Throw New Exception("")
                     .DadosCorte.NumRequisicao = NumRequisicao
                     .DadosCorte.DataLimite = dtpDataLimite.DateTime
                 Else
