@@ -120,6 +120,9 @@ Partial Public Class FormProduto2
 
 
     Private Sub glueMoldes_QueryPopUp(sender As Object, e As CancelEventArgs) Handles glueMoldes.QueryPopUp
+        glueMoldes.Properties.DataSource = Class_SolretorMolde.GetLista(False)
+        glueMoldes.Properties.ValueMember = "codigo"
+        glueMoldes.Properties.DisplayMember = "codigo"
 
     End Sub
 

@@ -13,6 +13,7 @@ Public Class ProdutoMapasTests
         If CInt(Escalar("SELECT COUNT(*) FROM Tbl_Operacoes WHERE strCodigo = 'T_CORTE'")) = 0 Then
             Escalar("INSERT INTO Tbl_Operacoes (strCodOperacao, strCodigo, strDescricao, bitEliminado) VALUES ('T_CORTE', 'T_CORTE', 'Corte', 0)")
             Escalar("INSERT INTO Tbl_Equipamentos (strCodigo, strDescricao, bitInativo) VALUES ('T_EQ1', 'Serrote', 0), ('T_EQ2', 'Rebarbadora', 0)")
+            Escalar("INSERT INTO Tbl_Moldes (strCodigo, strDescricao, bitEliminado) VALUES ('T_MD1', 'Molde', 0), ('T_MD9', 'Antigo', 1)")
             Escalar("INSERT INTO Mov_EncomendasCliente_Cab (strTipoDoc, strAno, intNumero, strNumero, strNumExterno, bitEliminado) VALUES ('ECL', '2024', 7, 'ECL.2024.7', 'REF-T', 0)")
             Escalar("INSERT INTO Mov_EncomendasCliente_Lin (strTipoDoc, strAno, intNumero, intPosicao, strCodArtigo, strDescricaoArtigo, fltQtd, dtmDataEntrega) VALUES " &
                     "('ECL', '2024', 7, 1, 'T_P100', 'Suporte', 10, '2030-06-30'), ('ECL', '2024', 7, 2, 'T_P200', 'Tampa', 5, '2030-07-15')")
@@ -32,8 +33,17 @@ Public Class ProdutoMapasTests
             CType(Campo(f, "txtTempoPeca"), CalcEdit).Value = 1.5D
             CType(Campo(f, "txtTempoSetup"), CalcEdit).Value = 10
             CType(Campo(f, "txtCusto"), CalcEdit).Value = 12.5D
+            ' O molde escolhe-se da lista que a abertura carrega: só os moldes ativos
+            Dim moldes = CType(Campo(f, "glueMoldes"), GridLookUpEdit)
+            moldes.ShowPopup()
+            Dim lista = CType(moldes.Properties.DataSource, List(Of Class_SolretorMolde))
+            Assert.Contains(lista, Function(m) m.codigo = "T_MD1")
+            Assert.DoesNotContain(lista, Function(m) m.codigo = "T_MD9")
+            moldes.ClosePopup()
+            moldes.EditValue = "T_MD1"
             CType(Campo(f, "btnGravarOperacao"), SimpleButton).PerformClick()
             Assert.Equal(1.5, CDbl(Escalar("SELECT fltTempoPeca FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P100' AND strCodComposto = 'T_CORTE' AND intTipo = 1")))
+            Assert.Equal("T_MD1", Escalar("SELECT strMolde FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P100' AND strCodComposto = 'T_CORTE'"))
 
             ' Gravada, a operação passa a ter equipamentos: dois, cada um na sua linha (Class_SolretorComponente.vb:1666)
             Dim equipamentos = CType(CType(Campo(f, "gcEquipamentos"), DevExpress.XtraGrid.GridControl).DataSource, DataTable)
