@@ -342,6 +342,7 @@ Partial Public Class FormProduto2
                         Throw New Exception(solretorComp.message)
                     End If
                     CarregarGrelhaCorte(idComp, currentConnection, currentTransacao)
+                    CarregarGrelhaCorteGeral(codComp, currentConnection, currentTransacao)
                 Else
                     CarregarGrelhaCorte(idComp, currentConnection, currentTransacao)
                     CarregarGrelhaCorteGeral(codComp, currentConnection, currentTransacao)

@@ -107,6 +107,13 @@ Public Class ProdutoMapasTests
             ResponderMensagens(DialogResult.None)
             Assert.Equal(1, corte.RowCount)
             Assert.Equal(0, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Artigos_Compostos_Corte WHERE strNumRequisicao = '" & requisicao & "'")))
+
+            ' A última linha leva o componente, liberta a reserva e sai também da lista geral de corte
+            ResponderMensagens(DialogResult.Yes)
+            Chamar(f, "EliminarLinhaCorte", New DevExpress.Utils.Menu.DXMenuItem("Remover linha") With {.Tag = 0}, EventArgs.Empty)
+            ResponderMensagens(DialogResult.None)
+            Assert.Equal(0.0, CDbl(Escalar("SELECT fltQtdReservada FROM Mov_SSCC_Cab WHERE strIA_00_SSCC = 'T_SSCC1'")))
+            Assert.Equal(0, CType(Campo(f, "gc_gvCorteGeral"), GridView).RowCount)
         End Using
     End Sub
 
