@@ -351,7 +351,8 @@ Namespace DevExpress.XtraEditors
         Protected Overrides Sub OnLayout(e As LayoutEventArgs)
             MyBase.OnLayout(e)
             Dim dir = ClientSize.Width
-            For Each b In botoes
+            ' Left to right in the collection's order: the last button is at the right edge.
+            For Each b In Enumerable.Reverse(botoes)
                 b.SetBounds(dir - b.Width, 0, b.Width, ClientSize.Height)
                 dir -= b.Width
             Next

@@ -78,7 +78,9 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Sub Pdf(v As ColumnView, path As String)
             Dim t = Tabela(v)
             If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New Fontes()
+            ' Uncompressed: under Mono the deflate streams PDFsharp writes are left unfinished (bad zlib data check).
             Dim doc As New PdfSharp.Pdf.PdfDocument()
+            doc.Options.NoCompression = True : doc.Options.CompressContentStreams = False
             Dim fonte As New PdfSharp.Drawing.XFont("Arial", 8)
             Dim fonteCab As New PdfSharp.Drawing.XFont("Arial", 8, PdfSharp.Drawing.XFontStyleEx.Bold)
             Dim larguras = t.Item1.Select(Function(c) CDbl(Math.Max(c.Width, 40))).ToList()
