@@ -341,12 +341,9 @@ Partial Public Class FormProduto2
                     If Not solretorComp.elimina(currentConnection, currentTransacao) Then
                         Throw New Exception(solretorComp.message)
                     End If
-                    CarregarGrelhaCorte(idComp, currentConnection, currentTransacao)
-                    CarregarGrelhaCorteGeral(codComp, currentConnection, currentTransacao)
-                Else
-                    CarregarGrelhaCorte(idComp, currentConnection, currentTransacao)
-                    CarregarGrelhaCorteGeral(codComp, currentConnection, currentTransacao)
                 End If
+                CarregarGrelhaCorte(idComp, currentConnection, currentTransacao)
+                CarregarGrelhaCorteGeral(codComp, currentConnection, currentTransacao)
             Else
                 Throw New System.Exception(solretorDetCorte.message)
             End If
