@@ -40,7 +40,10 @@ Module ModuleArranque
 
         Using ecra As Form = CriarEcra(If(args.Length > 0, args(0), "FormArmazens"), args.Skip(1).ToArray())
             If Dialogos.Contains(ecra.GetType().Name) Then
-                Console.WriteLine(ecra.ShowDialog())
+                Console.WriteLine(ecra.ShowDialog().ToString())
+                For Each linha In Resposta(ecra)
+                    Console.WriteLine(linha)
+                Next
             Else
                 Application.Run(ecra)
             End If
@@ -50,6 +53,13 @@ Module ModuleArranque
     ''' <summary>Os diálogos, que o programa abre com ShowDialog e que devolvem o resultado; os outros ecrãs abrem como do menu.</summary>
     Private ReadOnly Dialogos As String() = {"DialogNovoComponente", "FormEscolhaTurno", "FormEstadosDocumentosDuplicar", "FormIntervalo", "FormLogin",
                                              "FormPlanearDatas", "FormRequisicao", "FormSearch", "FormSelecionaLocalizacao", "FormSolretor3TecladoInput"}
+
+    ''' <summary>A resposta de um diálogo: os campos e propriedades públicos da sua classe, que quem o abre lê (nome = valor).</summary>
+    Public Function Resposta(ByVal dialogo As Form) As IEnumerable(Of String)
+        Const Membros = Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly
+        Return dialogo.GetType().GetFields(Membros).Select(Function(f) f.Name & " = " & Convert.ToString(f.GetValue(dialogo))).Concat(
+               dialogo.GetType().GetProperties(Membros).Where(Function(p) p.GetIndexParameters().Length = 0).Select(Function(p) p.Name & " = " & Convert.ToString(p.GetValue(dialogo))))
+    End Function
 
     ''' <summary>
     ''' Cria o ecrã com o construtor que recebe os argumentos dados; os parâmetros Traduzir em falta ficam a True

@@ -17,6 +17,18 @@ Public Class ArranqueTests
     End Sub
 
     <Fact>
+    Public Sub Resposta_DialogoConfirmado_DaOsValoresQueQuemOAbreLe()
+        Using ecra = ModuleArranque.CriarEcra("FormPlanearDatas", {"100", "40", "2"})
+            ecra.Show()
+            CType(Campo(ecra, "txtQtdPlaneada"), TextBox).Text = "25"
+            CType(Campo(ecra, "btnConfirmar"), Button).PerformClick()
+            Dim linhas = ModuleArranque.Resposta(ecra).ToList()
+            Assert.Contains("qtdPlaneada = 25", linhas)
+            Assert.Contains("dataPlaneado = " & Date.Today.ToString(), linhas)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CriarEcra_NomeOuArgumentosErrados_Recusa()
         Assert.ThrowsAny(Of Exception)(Function() ModuleArranque.CriarEcra("FormInexistente", {}))
         Assert.Throws(Of ArgumentException)(Function() ModuleArranque.CriarEcra("FormRequisicao", {}))
