@@ -886,11 +886,12 @@ Namespace DevExpress.XtraGrid.Views.Grid
         End Sub
 
         Private Sub Grelha_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles Grelha.CellValidating
-            If Not Grelha.IsCurrentCellDirty OrElse ColunaDe(e.ColumnIndex) Is Nothing Then Return
+            If Object.Equals(Grelha.CurrentCell.EditedFormattedValue, Grelha.CurrentCell.FormattedValue) OrElse ColunaDe(e.ColumnIndex) Is Nothing Then Return
             Dim a As New DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs(e.FormattedValue)
             If Not ValidarEditor(a) Then
                 e.Cancel = True
                 Grelha.Rows(e.RowIndex).ErrorText = a.ErrorText
+                If Not String.IsNullOrEmpty(a.ErrorText) Then MessageBox.Show(a.ErrorText, "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 Grelha.Rows(e.RowIndex).ErrorText = ""
             End If

@@ -113,6 +113,36 @@ Public Class LoginPermissoesTests
     End Sub
 
     <Fact>
+    Public Sub Traducoes_TextoEscritoNaCelula_MaiorQueOCampoNaoFica()
+        Using ecra As New FormSolretor3PermissoesForms()
+            ecra.Show()
+            Dim formularios = CType(Campo(ecra, "gc_gvFormularios"), DevExpress.XtraGrid.Views.Grid.GridView)
+            formularios.FocusedRowHandle = formularios.LocateByValue("Form", "FormArmazens")
+            CType(Campo(ecra, "cbLinguas"), ComboBox).SelectedIndex = 0
+            Dim traducoes = CType(Campo(ecra, "gc_gvTraducoes"), DevExpress.XtraGrid.Views.Grid.GridView)
+            ' clica na célula da tradução, escreve e sai dela
+            Dim grelha = CType(Campo(traducoes, "Grelha"), DataGridView)
+            Dim escrever = Function(texto As String)
+                               traducoes.FocusedRowHandle = traducoes.LocateByValue("col_campo", "lblCodigoERP")
+                               grelha.CurrentCell = grelha.CurrentRow.Cells(grelha.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is traducoes.Columns("col_traducao")).Index)
+                               grelha.BeginEdit(True)
+                               grelha.EditingControl.Text = texto
+                               Return grelha.EndEdit()
+                           End Function
+            Dim tamanho = Class_SolretorDicionario.UpdateText("FormSolretor3PermissoesForms", "msg_tam").Replace("[TAM]", "50")
+            Assert.Equal({tamanho}, Responder(MsgBoxResult.Ok, Sub() Assert.False(escrever(New String("x"c, 68)))))
+            Responder(MsgBoxResult.Ok, Sub() CType(Campo(ecra, "btnGravar"), SimpleButton).PerformClick())
+            Assert.Null(Escalar("SELECT strTexto FROM USR_SOLRETOR3_Dicionario WHERE strHash = 'FormArmazens.lblCodigoERP' AND strLingua = 'PT'"))
+            Dim mudancas = 0
+            AddHandler traducoes.CellValueChanged, Sub() mudancas += 1
+            Assert.True(escrever("Código ERP do artigo"))
+            Assert.Equal(1, mudancas)
+            CType(Campo(ecra, "btnGravar"), SimpleButton).PerformClick()
+        End Using
+        Assert.Equal("Código ERP do artigo", Escalar("SELECT strTexto FROM USR_SOLRETOR3_Dicionario WHERE strHash = 'FormArmazens.lblCodigoERP' AND strLingua = 'PT'"))
+    End Sub
+
+    <Fact>
     Public Sub TecladoInput_ConfirmarDevolveResposta_CancelarLimpa()
         Using ecra As New FormSolretor3TecladoInput()
             ecra.Show()
