@@ -290,7 +290,7 @@ Partial Public Class FormPedidosCotacao
         Dim dt As DataTable = Class_SolretorPedidoCotacao.Fornecedor.GetFornecedoresView(If(familias Is Nothing, PedidoCotacao, familias))
         dt.Columns.Add("Selecionado", GetType(Boolean))
         For Each row In dt.Rows
-            row.Item("Selecionado") = False
+            row.Item("Selecionado") = familias Is Nothing
         Next
 
         'Definir como origem de dados do controlo

@@ -161,6 +161,7 @@ Partial Public Class FormRequisicoes
         Me.dtpDataDoc.Value = solretorDocumento.Data
 
         'Tratamento Doc Destino
+        ArtigosRequisitados = Nothing
         Me.glueDocsDestino.EditValue = If(solretorDocumento.NumDocDestino = Me.glueDocsDestino.Properties.NullText,
                                             Nothing,
                                             solretorDocumento.NumDocDestino & "." & solretorDocumento.PosDocDestino)

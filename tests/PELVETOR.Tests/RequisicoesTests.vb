@@ -110,6 +110,9 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
             Assert.Equal("STOCK", Escalar("SELECT strNumDocDestino FROM Mov_RequisicoesPedidoCotacao_Cab WHERE strNumero = '" & num2 & "'"))
             Clicar(ecra, "btnPrimeiro")
             Assert.Equal(num1, CType(Campo(ecra, "txtNumeroDoc"), Control).Text)
+            Assert.Equal("ECL26/0001.1", Glue(ecra, "glueDocsDestino").EditValue)
+            Assert.Contains("Documento gravado com sucesso!", Clicar(ecra, "btnGuardar"))
+            Assert.Equal("ECL26/0001", Escalar("SELECT strNumDocDestino FROM Mov_RequisicoesPedidoCotacao_Cab WHERE strNumero = '" & num1 & "'"))
             Assert.Equal(3, gv.RowCount)
             Assert.True(CBool(gv.GetRowCellValue(1, "Eliminado")))
             gv.FocusedRowHandle = 0
@@ -195,6 +198,14 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
             IO.File.Delete(f1)
             Clicar(ecra, "btnNovo")
             Assert.Empty(CType(Campo(ecra, "DictCotacoes"), Dictionary(Of String, DataTable)))
+            Clicar(ecra, "btnPrimeiro")
+            For Each valor In {3.2D, 4.5D}
+                tp.FocusedRowHandle = 1
+                gp.SetRowCellValue(0, "Valor", valor)
+                gp.FocusedRowHandle = 1
+                Assert.Contains("Documento gravado com sucesso!", Clicar(ecra, "btnGuardar"))
+            Next
+            Assert.Equal(1, CInt(Escalar("SELECT COUNT(*) FROM Mov_PedidosCotacao_Cotacoes WHERE strNumPedidoCot = '" & num & "' AND strCodFornecedor = '" & CStr(tp.GetRowCellValue(1, "Código")) & "' AND fltValor = 4.5")))
         End Using
     End Sub
 
