@@ -372,6 +372,37 @@ Public Class Class_SolretorMapa
     Private Function delete() As Boolean
         Dim result As Boolean = False
 
+        Dim sqlConn As New SqlConnection(Class_SolretorGlobais.conexao)
+        Dim sqlComm As New SqlCommand
+
+        Try
+            sqlConn.Open()
+            sqlComm.Connection = sqlConn
+            ' The rows hanging on the map by its id, its views (by family and name) and the map itself.
+            sqlComm.CommandText = "DELETE FROM Tbl_Mapas_Colunas_Identificadoras WHERE intIdMapa = @Id; " +
+                                  "DELETE FROM Tbl_Mapas_Filtros WHERE intIdMapa = @Id; " +
+                                  "DELETE FROM Tbl_Mapas_Perfis WHERE intIdMapa = @Id; " +
+                                  "DELETE FROM Tbl_Mapas_Vistas WHERE strFamiliaMapa = @Familia AND strNomeMapa = @NomeMapa; " +
+                                  "DELETE FROM Tbl_Mapas_Listagens WHERE intId = @Id"
+
+            sqlComm.Parameters.Add("@Id", SqlDbType.Int).Value = _Id
+            sqlComm.Parameters.Add("@Familia", SqlDbType.NVarChar).Value = _Familia
+            sqlComm.Parameters.Add("@NomeMapa", SqlDbType.NVarChar).Value = _Nome
+
+            afected_rows = sqlComm.ExecuteNonQuery()
+
+            result = True
+
+        Catch ex As Exception
+            message = Mensagens.msg_delete_error + ControlChars.NewLine + "ERROR: " + ex.Message
+            result = False
+        Finally
+            sqlConn.Close()
+
+            sqlComm = Nothing
+            sqlConn = Nothing
+        End Try
+
         Return result
     End Function
 

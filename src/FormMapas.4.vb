@@ -152,13 +152,6 @@ Partial Public Class FormMapas
 
         Dim iLevel As Integer = tlMapas.FocusedNode.Level
 
-        ' Only view nodes (level 2) get this menu, so only the level-2 branch below ever fills the
-        ' names.
-        If iLevel <> 2 Then
-            e.Allow = False
-            Return
-        End If
-
         Dim Familia As String = String.Empty
         Dim Mapa As String = String.Empty
         Dim Vista As String = String.Empty
@@ -196,11 +189,12 @@ Partial Public Class FormMapas
         Dim nodeName As String = sender.tag
         ' A name that itself contains " > " would shift these parts.
         Dim Familia = Split(nodeName, " > ")(0)
-        Dim NomeMapa = Split(nodeName, " > ")(1)
+        Dim NomeMapa = String.Empty
         Dim NomeVista = String.Empty
 
         Try
-            ' A path without a third part leaves NomeVista empty.
+            ' A path without a second or third part leaves NomeMapa or NomeVista empty.
+            NomeMapa = Split(nodeName, " > ")(1)
             NomeVista = Split(nodeName, " > ")(2)
         Catch ex As Exception
 
@@ -208,6 +202,51 @@ Partial Public Class FormMapas
 
         If XtraMessageBox.Show(Me.LookAndFeel, "Pretende eliminar '" & nodeName & "'?", "CYBEZO", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
 
+            If Not String.IsNullOrWhiteSpace(NomeVista) Then
+                ' A view node deletes that view of the current user.
+                Dim sqlConn As New SqlClient.SqlConnection(Class_SolretorGlobais.conexao)
+                Dim sqlComm As New SqlClient.SqlCommand
+                Try
+                    sqlConn.Open()
+                    sqlComm.Connection = sqlConn
+                    sqlComm.CommandText = "DELETE FROM Tbl_Mapas_Vistas WHERE strFamiliaMapa = @Familia AND strNomeMapa = @NomeMapa AND strDescricao = @NomeVista AND strUser = @User"
+                    sqlComm.Parameters.Add("@Familia", SqlDbType.NVarChar).Value = Familia
+                    sqlComm.Parameters.Add("@NomeMapa", SqlDbType.NVarChar).Value = NomeMapa
+                    sqlComm.Parameters.Add("@NomeVista", SqlDbType.NVarChar).Value = NomeVista
+                    sqlComm.Parameters.Add("@User", SqlDbType.NVarChar).Value = Class_SolretorGlobais.GlobalUtilizador
+                    sqlComm.ExecuteNonQuery()
+                Catch ex As Exception
+                    MsgBox("ERROR: " & ex.Message, MsgBoxStyle.Critical, "CYBEZO")
+                Finally
+                    sqlConn.Close()
+                    sqlComm = Nothing
+                    sqlConn = Nothing
+                End Try
+            Else
+                ' A map node names that map of the family; a family node names all its maps and,
+                ' last, its own row (no family, named after it). Every map is listed, whatever
+                ' the profile.
+                Dim mapas As New List(Of Class_SolretorMapa)
+                Dim mapaFamilia As Class_SolretorMapa = Nothing
+                For Each r As DataRow In GetView(Nothing).Rows
+                    If Not IsDBNull(r("col_familia")) AndAlso r("col_familia") = Familia AndAlso (String.IsNullOrWhiteSpace(NomeMapa) OrElse r("col_mapa") = NomeMapa) Then
+                        mapas.Add(New Class_SolretorMapa With {.Id = r("col_id"), .Familia = Familia, .Nome = r("col_mapa")})
+                    ElseIf IsDBNull(r("col_familia")) AndAlso r("col_mapa") = Familia AndAlso String.IsNullOrWhiteSpace(NomeMapa) Then
+                        mapaFamilia = New Class_SolretorMapa With {.Id = r("col_id"), .Nome = Familia}
+                    End If
+                Next
+                If mapaFamilia IsNot Nothing Then mapas.Add(mapaFamilia)
+
+                For Each mapaEliminar In mapas
+                    If Not mapaEliminar.elimina Then
+                        MsgBox("ERROR: " & mapaEliminar.message, MsgBoxStyle.Critical, "CYBEZO")
+                        Exit For
+                    End If
+                Next
+            End If
+
+            ' The tree is reloaded so the deleted node leaves it.
+            carregarMapas()
 
         End If
 

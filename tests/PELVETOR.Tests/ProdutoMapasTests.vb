@@ -225,6 +225,91 @@ Public Class ProdutoMapasTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Clique direito no nó (o menu que tlMapas_PopupMenuShowing monta), "Eliminar", resposta à confirmação e espera
+    ''' que a árvore recarregue; devolve as mensagens mostradas.
+    ''' </summary>
+    Private Function EliminarNoMenu(f As FormMapas, no As String, resposta As MsgBoxResult) As List(Of String)
+        Dim arvore = CType(Campo(f, "tlMapas"), DevExpress.XtraTreeList.TreeList)
+        Dim menu As New DevExpress.XtraTreeList.Menu.TreeListNodeMenu(arvore, NoDaArvore(f, no))
+        Chamar(f, "tlMapas_PopupMenuShowing", arvore, New DevExpress.XtraTreeList.PopupMenuShowingEventArgs(menu, Point.Empty))
+        Dim textos = Responder(resposta, Sub() menu.Items.Single(Function(i) i.Caption = "Eliminar").PerformClick())
+        EsperarArvore(f)
+        Return textos
+    End Function
+
+    Private Function NoDaArvore(f As FormMapas, no As String) As DevExpress.XtraTreeList.Nodes.TreeListNode
+        Return CType(Campo(f, "tlMapas"), DevExpress.XtraTreeList.TreeList).FindNode(Function(n) CStr(n("col_mapa")) = no)
+    End Function
+
+    Private Sub EsperarArvore(f As FormMapas)
+        Do While CType(Campo(f, "bwTreeMapas"), ComponentModel.BackgroundWorker).IsBusy : Application.DoEvents() : Loop
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub Mapas_EliminarVistaPeloMenuDaArvore()
+        Dim mapa As New Class_SolretorMapa With {.Familia = "T_Vistas", .Nome = "Mapa com vistas", .View = "USR_SOLRETOR3_VIEW_ArtigosEncomendadosSemArvore_SubPosicoes"}
+        mapa.Permissoes.Add(New Class_SolretorMapa.Permissao With {.IdPerfil = Class_SolretorGlobais.GlobalIdPerfil})
+        Assert.True(mapa.grava(), mapa.message)
+        For Each vista In {"Vista a apagar", "Vista que fica"}
+            Assert.True(New Class_SolretorMapa.Vista With {.Familia = "T_Vistas", .NomeMapa = "Mapa com vistas", .NomeVista = vista}.grava())
+        Next
+        Using f As New FormMapas(True)
+            f.Show()
+            EsperarArvore(f)
+            Assert.Equal({"Pretende eliminar 'T_Vistas > Mapa com vistas > Vista a apagar'?"}, EliminarNoMenu(f, "Vista a apagar", MsgBoxResult.No))
+            Assert.NotNull(NoDaArvore(f, "Vista a apagar"))
+            Assert.Equal(2, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Mapas_Vistas WHERE strNomeMapa = 'Mapa com vistas'")))
+            EliminarNoMenu(f, "Vista a apagar", MsgBoxResult.Yes)
+            Assert.Null(NoDaArvore(f, "Vista a apagar"))
+            Assert.NotNull(NoDaArvore(f, "Vista que fica"))
+            Assert.Equal("Vista que fica", Escalar("SELECT strDescricao FROM Tbl_Mapas_Vistas WHERE strNomeMapa = 'Mapa com vistas'"))
+            Assert.Equal(1, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Mapas_Listagens WHERE strNomeMapa = 'Mapa com vistas'")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Mapas_EliminarMapaEFamiliaPeloMenuDaArvore()
+        For Each nome In {"Mapa a apagar", "Mapa que fica"}
+            Dim mapa As New Class_SolretorMapa With {.Familia = "T_Eliminar", .Nome = nome, .View = "USR_SOLRETOR3_VIEW_ArtigosEncomendadosSemArvore_SubPosicoes"}
+            mapa.ColunasIdent.Add(New Class_SolretorMapa.ColunaIdentificadora With {.NomeColuna = "Num", .NomeFormulario = "Produto"})
+            mapa.Filtros.Add(New Class_SolretorMapa.Filtro With {.NomeColuna = "Num", .TipoColuna = "nvarchar", .NomeFiltro = "Encomenda"})
+            mapa.Permissoes.Add(New Class_SolretorMapa.Permissao With {.IdPerfil = Class_SolretorGlobais.GlobalIdPerfil})
+            Assert.True(mapa.grava(), mapa.message)
+            Assert.True(New Class_SolretorMapa.Vista With {.Familia = "T_Eliminar", .NomeMapa = nome, .NomeVista = "Vista de " & nome}.grava())
+        Next
+        Dim apagar As Integer = 0, fica As Integer = 0
+        Class_SolretorMapa.GetId(apagar, "T_Eliminar", "Mapa a apagar")
+        Class_SolretorMapa.GetId(fica, "T_Eliminar", "Mapa que fica")
+        Dim familia = CInt(Escalar("SELECT intId FROM Tbl_Mapas_Listagens WHERE strFamiliaMapa IS NULL AND strNomeMapa = 'T_Eliminar'"))
+        ' O mapa, a coluna identificadora, o filtro, a permissão e a vista
+        Dim linhas = Function(id As Integer, nome As String) CInt(Escalar(
+            "SELECT (SELECT COUNT(*) FROM Tbl_Mapas_Listagens WHERE intId = " & id & ") + (SELECT COUNT(*) FROM Tbl_Mapas_Colunas_Identificadoras WHERE intIdMapa = " & id & ") + " &
+            "(SELECT COUNT(*) FROM Tbl_Mapas_Filtros WHERE intIdMapa = " & id & ") + (SELECT COUNT(*) FROM Tbl_Mapas_Perfis WHERE intIdMapa = " & id & ") + " &
+            "(SELECT COUNT(*) FROM Tbl_Mapas_Vistas WHERE strNomeMapa = '" & nome & "')"))
+        Assert.Equal(5, linhas(apagar, "Mapa a apagar"))
+        Using f As New FormMapas(True)
+            f.Show()
+            EsperarArvore(f)
+            EliminarNoMenu(f, "Mapa a apagar", MsgBoxResult.No)
+            Assert.Equal(5, linhas(apagar, "Mapa a apagar"))
+            Assert.Equal({"Pretende eliminar 'T_Eliminar > Mapa a apagar'?"}, EliminarNoMenu(f, "Mapa a apagar", MsgBoxResult.Yes))
+            Assert.Equal(0, linhas(apagar, "Mapa a apagar"))
+            Assert.Equal(5, linhas(fica, "Mapa que fica"))
+            Assert.Null(NoDaArvore(f, "Mapa a apagar"))
+            Assert.NotNull(NoDaArvore(f, "Mapa que fica"))
+
+            ' A família leva os seus mapas e depois a sua própria linha com as suas permissões; os outros mapas ficam
+            Dim outros = CInt(Escalar("SELECT COUNT(*) FROM Tbl_Mapas_Listagens")) - 2
+            Assert.Equal({"Pretende eliminar 'T_Eliminar'?"}, EliminarNoMenu(f, "T_Eliminar", MsgBoxResult.Yes))
+            Assert.Equal(0, linhas(fica, "Mapa que fica"))
+            Assert.Equal(0, linhas(familia, "T_Eliminar"))
+            Assert.Equal(outros, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Mapas_Listagens")))
+            Assert.Null(NoDaArvore(f, "T_Eliminar"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CentroAcoes_ListaPesquisaESeparadores()
         Escalar("INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) VALUES " &
