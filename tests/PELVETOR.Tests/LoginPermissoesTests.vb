@@ -62,7 +62,8 @@ Public Class LoginPermissoesTests
                                   "DECLARE @p int = SCOPE_IDENTITY(); " &
                                   "INSERT INTO USR_SOLRETOR3_PerfisFormularios (intIdPerfil, strNomeFormulario, intNivel, bitCriar, bitAlterar, bitEliminar) " &
                                   "VALUES (@p, 'FormArmazens', 1, 0, 0, 1); " &
-                                  "INSERT INTO USR_SOLRETOR3_DicionarioNiveis (strHash, intNivel) VALUES ('FormArmazens.lblId', 5); SELECT @p"))
+                                  "INSERT INTO USR_SOLRETOR3_DicionarioNiveis (strHash, intNivel) VALUES ('FormArmazens.lblId', 5), ('FormArmazens.col_id', 5); " &
+                                  "INSERT INTO Tbl_Armazens (StrCodigo, StrDescricao) VALUES ('PN1', 'Perfil'); SELECT @p"))
         Class_SolretorGlobais.dic_base = New Class_SolretorDicionario().GetDicionarioBase
         Try
             Using ecra As New FormArmazens(True)
@@ -76,10 +77,15 @@ Public Class LoginPermissoesTests
                 Assert.False(CType(Campo(ecra, "sbNovaLinha"), Control).Enabled)
                 Assert.True(CType(Campo(ecra, "sbEliminar"), Control).Visible)
                 Assert.False(CType(Campo(ecra, "txtId"), Control).Visible)
+                ' a grelha mostra as suas colunas e linhas; só esconde a coluna que o nível pede
+                Dim grelha = CType(Campo(Campo(ecra, "GridView1"), "Grelha"), DataGridView)
+                Assert.True(grelha.Columns.Contains("col_codigo") AndAlso grelha.Columns.Contains("col_descricao"))
+                Assert.False(grelha.Columns.Contains("col_id"))
+                Assert.True(grelha.Rows.Count > 0)
             End Using
         Finally
             Class_SolretorGlobais.GlobalIdPerfil = 1
-            Escalar("DELETE FROM USR_SOLRETOR3_DicionarioNiveis WHERE strHash = 'FormArmazens.lblId'")
+            Escalar("DELETE FROM USR_SOLRETOR3_DicionarioNiveis WHERE strHash IN ('FormArmazens.lblId', 'FormArmazens.col_id'); DELETE FROM Tbl_Armazens WHERE StrCodigo = 'PN1'")
             Class_SolretorGlobais.dic_base = New Class_SolretorDicionario().GetDicionarioBase
         End Try
     End Sub
