@@ -53,7 +53,7 @@ Public Class FormEstadosDocumento
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        TRADUZIR = Traduzir
+        Me.TRADUZIR = Traduzir
     End Sub
 
     Sub New(ByVal maximizado As Boolean, codigo_documento_inicial As String, codigo_estado_inicial As String, Optional Traduzir As Boolean = False)

@@ -37,7 +37,7 @@ Public Class FormFormatos
 
         InitializeComponent()
 
-        TRADUZIR = Traduzir
+        Me.TRADUZIR = Traduzir
 
     End Sub
 

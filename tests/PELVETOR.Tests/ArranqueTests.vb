@@ -6,13 +6,15 @@ Public Class ArranqueTests
     End Sub
 
     <Theory>
-    <InlineData("FormArmazens", "")>
-    <InlineData("FormPedidosCotacao", "")>
-    <InlineData("FormPlanearDatas", "100 40 2")>
-    Public Sub CriarEcra_ConstrutorDoPrograma_TraduzirLigado(ByVal nome As String, ByVal argumentos As String)
+    <InlineData("FormArmazens", "", True)>
+    <InlineData("FormFormatos", "", True)>
+    <InlineData("FormEstadosDocumento", "", True)>
+    <InlineData("FormPedidosCotacao", "", False)>
+    <InlineData("FormPlanearDatas", "100 40 2", False)>
+    Public Sub CriarEcra_ConstrutorDoPrograma_TraduzirLigado(ByVal nome As String, ByVal argumentos As String, ByVal traduz As Boolean)
         Using ecra = ModuleArranque.CriarEcra(nome, argumentos.Split({" "c}, StringSplitOptions.RemoveEmptyEntries))
             Assert.Equal(nome, ecra.GetType().Name)
-            If nome = "FormArmazens" Then Assert.True(CBool(Campo(ecra, "Traduzir")))
+            If traduz Then Assert.True(CBool(Campo(ecra, "Traduzir")))
         End Using
     End Sub
 
