@@ -372,17 +372,19 @@ Public Class Class_SolretorMapa
     Private Function delete() As Boolean
         Dim result As Boolean = False
 
+        ' The rows hanging on the map by its id, as grava replaces them
+        ColunaIdentificadora.EliminarColunas(_Id)
+        Filtro.EliminarFiltros(_Id)
+        Permissao.EliminarPermissoes(_Id)
+
         Dim sqlConn As New SqlConnection(Class_SolretorGlobais.conexao)
         Dim sqlComm As New SqlCommand
 
         Try
             sqlConn.Open()
             sqlComm.Connection = sqlConn
-            ' The rows hanging on the map by its id, its views (by family and name) and the map itself.
-            sqlComm.CommandText = "DELETE FROM Tbl_Mapas_Colunas_Identificadoras WHERE intIdMapa = @Id; " +
-                                  "DELETE FROM Tbl_Mapas_Filtros WHERE intIdMapa = @Id; " +
-                                  "DELETE FROM Tbl_Mapas_Perfis WHERE intIdMapa = @Id; " +
-                                  "DELETE FROM Tbl_Mapas_Vistas WHERE strFamiliaMapa = @Familia AND strNomeMapa = @NomeMapa; " +
+            ' Its views (by family and name) and the map itself.
+            sqlComm.CommandText = "DELETE FROM Tbl_Mapas_Vistas WHERE strFamiliaMapa = @Familia AND strNomeMapa = @NomeMapa; " +
                                   "DELETE FROM Tbl_Mapas_Listagens WHERE intId = @Id"
 
             sqlComm.Parameters.Add("@Id", SqlDbType.Int).Value = _Id
