@@ -37,8 +37,28 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Property EnableAppearanceFocusedCell As Boolean = True
         Public Property EnableAppearanceFocusedRow As Boolean = True
         Public Property EnableAppearanceHideSelection As Boolean = True
+        ' A change of the selection mode takes effect on a grid that is already shown (the tick column comes and goes).
+        Friend Event Mudou()
+        Private _multiSelect As Boolean
+        Private _multiSelectMode As GridMultiSelectMode
         Public Property MultiSelect As Boolean
+            Get
+                Return _multiSelect
+            End Get
+            Set(value As Boolean)
+                _multiSelect = value
+                RaiseEvent Mudou()
+            End Set
+        End Property
         Public Property MultiSelectMode As GridMultiSelectMode
+            Get
+                Return _multiSelectMode
+            End Get
+            Set(value As GridMultiSelectMode)
+                _multiSelectMode = value
+                RaiseEvent Mudou()
+            End Set
+        End Property
         Public Property CheckBoxSelectorColumnWidth As Integer = 30
         Public Property ShowCheckBoxSelectorInColumnHeader As DefaultBoolean = DefaultBoolean.Default
         Public Property ShowCheckBoxSelectorInGroupRow As DefaultBoolean = DefaultBoolean.Default
@@ -221,9 +241,11 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Private _edLinha As Integer
 
         Public Sub New()
+            AddHandler OptionsSelection.Mudou, AddressOf ColunasMudaram
         End Sub
 
         Public Sub New(grid As GridControl)
+            Me.New()
             grid.MainView = Me
         End Sub
 

@@ -206,6 +206,20 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
                 Assert.Contains("Documento gravado com sucesso!", Clicar(ecra, "btnGuardar"))
             Next
             Assert.Equal(1, CInt(Escalar("SELECT COUNT(*) FROM Mov_PedidosCotacao_Cotacoes WHERE strNumPedidoCot = '" & num & "' AND strCodFornecedor = '" & CStr(tp.GetRowCellValue(1, "Código")) & "' AND fltValor = 4.5")))
+            ' o pedido carregado não mostra a coluna de escolha; Novo volta a mostrá-la e as linhas marcadas nela fazem o pedido
+            Dim grelha = CType(Campo(gv, "Grelha"), DataGridView)
+            Assert.NotEqual("DX$sel", grelha.Columns(0).Name)
+            Dim req2 = NovaRequisicao("MP01", "MP02")
+            Clicar(ecra, "btnNovo")
+            Assert.Equal("DX$sel", grelha.Columns(0).Name)
+            For i = 0 To gv.RowCount - 1
+                If CStr(gv.GetRowCellValue(i, "Requisição")) = req2 Then Chamar(grelha, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(0, i, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+            Next
+            tv.SetRowCellValue(0, "Selecionado", True)
+            Assert.Contains("Documento gravado com sucesso!", Clicar(ecra, "btnGuardar"))
+            Dim num2 = CType(Campo(ecra, "txtNumeroDoc"), Control).Text
+            Assert.NotEqual(num, num2)
+            Assert.Equal(2, CInt(Escalar("SELECT COUNT(*) FROM Mov_PedidosCotacao_Lin WHERE strNumeroCab = '" & num2 & "' AND strNumDocRequisicao = '" & req2 & "'")))
         End Using
     End Sub
 
