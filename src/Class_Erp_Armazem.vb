@@ -45,6 +45,7 @@ Public Class Class_Erp_Armazem
                 reader.Close()
             End Using
         Catch ex As Exception
+            Throw
         Finally
             sqlConnection1.Close()
         End Try
@@ -83,6 +84,7 @@ Public Class Class_Erp_Armazem
                 reader.Close()
             End Using
         Catch ex As Exception
+            Throw
         Finally
             sqlConnection1.Close()
         End Try
