@@ -70,6 +70,7 @@ Public Class Class_Erp_Cliente
                 reader.Close()
             End Using
         Catch ex As Exception
+            Throw
         Finally
             sqlConnection1.Close()
         End Try
@@ -117,6 +118,7 @@ Public Class Class_Erp_Cliente
                 reader.Close()
             End Using
         Catch ex As Exception
+            Throw
         Finally
             sqlConnection1.Close()
         End Try
@@ -141,6 +143,8 @@ Public Class Class_Erp_Cliente
             ' rather than an empty string. A NULL Fac_Tel fails the String conversion and leaves
             ' String.Empty.
             cont = cmd.ExecuteScalar()
+        Catch ex As SqlException
+            Throw
         Catch ex As Exception
         Finally
             sqlConnection1.Close()
@@ -167,6 +171,8 @@ Public Class Class_Erp_Cliente
             ' Same rule as GetContacto: an unknown code gives Nothing, and a NULL Moeda gives
             ' String.Empty.
             moeda = cmd.ExecuteScalar()
+        Catch ex As SqlException
+            Throw
         Catch ex As Exception
         Finally
             sqlConnection1.Close()
