@@ -53,6 +53,7 @@ Public Class Class_Erp_CondPagamento
                 reader.Close()
             End Using
         Catch ex As Exception
+            Throw
         Finally
             sqlConnection1.Close()
         End Try
