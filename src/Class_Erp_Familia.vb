@@ -51,6 +51,7 @@ Public Class Class_Erp_Familia
                 reader.Close()
             End Using
         Catch ex As Exception
+            Throw
         Finally
             sqlConnection1.Close()
         End Try
@@ -85,6 +86,7 @@ Public Class Class_Erp_Familia
                 reader.Close()
             End Using
         Catch ex As Exception
+            Throw
         Finally
             sqlConnection1.Close()
         End Try
@@ -109,7 +111,7 @@ Public Class Class_Erp_Familia
             ' When no family matches, the result is Nothing. A NULL Tipo fails the String
             ' conversion and String.Empty is returned.
             res = cmd.ExecuteScalar()
-        Catch ex As Exception
+        Catch ex As InvalidCastException
         Finally
             sqlConnection1.Close()
         End Try
