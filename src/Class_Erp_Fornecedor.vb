@@ -20,7 +20,7 @@ Public Class Class_Erp_Fornecedor
 
     ''' <summary>
     ''' Fills only code, name and NIF. A row that fails to convert is skipped, and a query error
-    ''' returns the rows read so far, possibly none.
+    ''' is passed on to the caller.
     ''' </summary>
     Public Shared Function GetLista(Optional ByVal conn As SqlConnection = Nothing,
                                     Optional ByVal trans As SqlTransaction = Nothing) As List(Of Class_Erp_Fornecedor)
@@ -59,7 +59,7 @@ Public Class Class_Erp_Fornecedor
             End Using
 
         Catch ex As Exception
-
+            Throw
         Finally
             Conn_EMPRESA.Close()
         End Try
@@ -120,7 +120,7 @@ Public Class Class_Erp_Fornecedor
             End Using
 
         Catch ex As Exception
-
+            Throw
         Finally
             Conn_EMPRESA.Close()
         End Try
@@ -130,8 +130,8 @@ Public Class Class_Erp_Fornecedor
     End Function
 
     ''' <summary>
-    ''' Returns Nothing when no supplier matches, and String.Empty when the query fails or Nome is
-    ''' NULL.
+    ''' Returns Nothing when no supplier matches, and String.Empty when Nome is NULL; a query error
+    ''' is passed on to the caller.
     ''' </summary>
     Public Shared Function GetNome(Codigo As String, Optional ByVal conn As SqlConnection = Nothing,
                                    Optional ByVal trans As SqlTransaction = Nothing) As String
@@ -152,6 +152,8 @@ Public Class Class_Erp_Fornecedor
             cmd.Parameters.Add("@Codigo", SqlDbType.NVarChar).Value = Codigo
             total = cmd.ExecuteScalar()
 
+        Catch ex As SqlException
+            Throw
         Catch ex As Exception
 
         Finally
