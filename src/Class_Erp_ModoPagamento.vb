@@ -8,8 +8,8 @@ Public Class Class_Erp_ModoPagamento
     Property tipoMov As Char = ""
 
     ''' <summary>
-    ''' A row whose movim is NULL fails conversion and is skipped; a query error returns the rows
-    ''' read so far.
+    ''' A row whose movim is NULL fails conversion and is skipped; a query error is passed on
+    ''' to the caller.
     ''' </summary>
     Public Shared Function GetPagamentos(Optional ByVal conn As SqlConnection = Nothing,
                                     Optional ByVal trans As SqlTransaction = Nothing) As List(Of Class_Erp_ModoPagamento)
@@ -45,6 +45,7 @@ Public Class Class_Erp_ModoPagamento
             End Using
 
         Catch ex As Exception
+            Throw
 
         Finally
             Conn_EMPRESA.Close()
