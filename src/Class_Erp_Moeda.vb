@@ -12,7 +12,7 @@ Public Class Class_Erp_Moeda
 
     ''' <summary>
     ''' Compra and Venda have no NULL check, so a currency with a NULL rate is left out of the list;
-    ''' a query error returns the rows read so far.
+    ''' a query error is raised to the caller.
     ''' </summary>
     Public Shared Function GetMoedas(Optional ByVal conn As SqlConnection = Nothing,
                                     Optional ByVal trans As SqlTransaction = Nothing) As List(Of Class_Erp_Moeda)
@@ -53,7 +53,7 @@ Public Class Class_Erp_Moeda
             End Using
 
         Catch ex As Exception
-
+            Throw
         Finally
             Conn_EMPRESA.Close()
         End Try
