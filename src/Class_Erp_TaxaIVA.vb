@@ -48,7 +48,7 @@ Public Class Class_Erp_TaxaIVA
                 DataReader.Close()
             End Using
         Catch ex As Exception
-
+            Throw
         Finally
             Conn_.Close()
         End Try
@@ -99,7 +99,7 @@ Public Class Class_Erp_TaxaIVA
                 DataReader.Close()
             End Using
         Catch ex As Exception
-
+            Throw
         Finally
             Conn_.Close()
         End Try
