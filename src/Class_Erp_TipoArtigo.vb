@@ -48,12 +48,12 @@ Public Class Class_Erp_TipoArtigo
             End Using
 
         Catch ex As Exception
-
+            Throw
         Finally
             cn.Close()
         End Try
 
-        ' Never Nothing: if the query fails, the rows read so far are returned, possibly none.
+        ' Never Nothing: if the query fails, the error is passed on to the caller.
         Return list1
     End Function
 
@@ -90,7 +90,7 @@ Public Class Class_Erp_TipoArtigo
             End Using
 
         Catch ex As Exception
-
+            Throw
         Finally
             cn.Close()
         End Try
