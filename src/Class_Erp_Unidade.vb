@@ -55,6 +55,7 @@ Public Class Class_Erp_Unidade
                 dr.Close()
             End Using
         Catch ex As Exception
+            Throw
         Finally
             connPrivate.Close()
         End Try
@@ -93,6 +94,7 @@ Public Class Class_Erp_Unidade
                 dr.Close()
             End Using
         Catch ex As Exception
+            Throw
         Finally
             connPrivate.Close()
         End Try
@@ -231,7 +233,10 @@ Public Class Class_Erp_Unidade
 
             If Not validate_save(conn, trans) Then Return False
 
-            Select Case isNew(conn, trans)
+            Dim novo As Boolean = isNew(conn, trans)
+            If Not String.IsNullOrEmpty(message) Then Return result
+
+            Select Case novo
                 Case True
                     result = insert(conn, trans)
                 Case False
@@ -342,7 +347,7 @@ Public Class Class_Erp_Unidade
 
                 result = cmd.ExecuteScalar()
             Catch ex As Exception
-                result = Nothing
+                result = False
                 message = ex.Message
             Finally
                 connPrivate.Close()
@@ -367,14 +372,19 @@ Public Class Class_Erp_Unidade
             Try
                 cmd.CommandText = "INSERT INTO Tbl_Unidades_Conversao (strCodUnidade1, strCodUnidade2, fltFator, " _
                                 & "dtmDataRegisto, strUserRegisto) " _
-                                & "VALUES(@Unidade1, @Unidade2, @Fator, GETDATE(), @User)"
+                                & "VALUES(@Unidade1, @Unidade2, @Fator, GETDATE(), @User); " _
+                                & "SELECT CAST(SCOPE_IDENTITY() AS INT)"
 
                 cmd.Parameters.Add("@Unidade1", SqlDbType.NVarChar).Value = Unidade1
                 cmd.Parameters.Add("@Unidade2", SqlDbType.NVarChar).Value = Unidade2
                 cmd.Parameters.Add("@Fator", SqlDbType.Decimal).Value = Fator
                 cmd.Parameters.Add("@User", SqlDbType.NVarChar).Value = Class_SolretorGlobais.GlobalUtilizador
 
-                afected_rows = cmd.ExecuteNonQuery
+                Dim novoId As Object = cmd.ExecuteScalar()
+                If novoId IsNot Nothing AndAlso Not IsDBNull(novoId) Then
+                    Id = CType(novoId, Integer)
+                    afected_rows = 1
+                End If
             Catch ex As Exception
                 message = Mensagens.msg_save_error & vbNewLine & "ERROR: " & ex.Message
                 ' Error 2627 is the SQL Server unique-key violation; it replaces the generic save
