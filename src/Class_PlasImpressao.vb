@@ -26,8 +26,8 @@ Public Class Class_PlasImpressao
 
     ''' <summary>
     ''' Open() sits outside the Try, so a connection failure reaches the caller and no notification
-    ''' is written. Errors after opening only appear in a message box and are not rethrown, and the
-    ''' notification step still runs.
+    ''' is written. Errors after opening appear in a message box and are then rethrown, so the
+    ''' notification step does not run.
     ''' </summary>
     Shared Sub InsertQuery(ByVal codigo As String, ByVal descricao As String)
         Dim sqlConnection1 As New SqlConnection(Class_SolretorGlobais.conexao)
@@ -44,6 +44,7 @@ Public Class Class_PlasImpressao
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Throw
         Finally
             sqlConnection1.Close()
         End Try
@@ -93,6 +94,7 @@ Public Class Class_PlasImpressao
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Throw
         Finally
             sqlConnection1.Close()
         End Try
@@ -161,6 +163,7 @@ Public Class Class_PlasImpressao
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Throw
         Finally
             sqlConnection1.Close()
         End Try
