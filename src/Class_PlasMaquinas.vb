@@ -26,8 +26,8 @@ Public Class Class_PlasMaquinas
 
     ''' <summary>
     ''' New machines are always stored with bitDisponivel '1', which SQL Server converts to bit 1.
-    ''' Open() failures reach the caller. Later errors are only shown in a message box, and the
-    ''' notification step still runs.
+    ''' Open() failures reach the caller. Later errors are only shown in a message box, and a
+    ''' failed insert skips the notification.
     ''' </summary>
     Shared Sub InsertQuery(ByVal codigo As String, ByVal descricao As String, ByVal idOperacao As Integer)
         Dim sqlConnection1 As New SqlConnection(Class_SolretorGlobais.conexao)
@@ -45,6 +45,7 @@ Public Class Class_PlasMaquinas
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Return
         Finally
             sqlConnection1.Close()
         End Try
@@ -56,7 +57,7 @@ Public Class Class_PlasMaquinas
         Try
             cmd.Connection = sqlConnection1
             ' The timestamp is local time, year first, on a 24-hour clock.
-            cmd.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, @descricaoNoti, 'Gestão de Embalamentos', 'Novo tipo de embalamento adicionado', @utilizadorNoti, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')"
+            cmd.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, @descricaoNoti, 'Gestão de Máquinas', 'Nova máquina adicionada', @utilizadorNoti, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')"
 
             cmd.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
             cmd.Parameters.Add("@descricaoNoti", SqlDbType.VarChar).Value = descricao
@@ -93,6 +94,7 @@ Public Class Class_PlasMaquinas
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Return
         Finally
             sqlConnection1.Close()
         End Try
@@ -103,7 +105,7 @@ Public Class Class_PlasMaquinas
         sqlConnection1.Open()
         Try
             cmd.Connection = sqlConnection1
-            cmd.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, @descricaoNoti, 'Gestão de Embalamentos', 'Atualização de tipo de embalamento', @utilizadorNoti, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')"
+            cmd.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, @descricaoNoti, 'Gestão de Máquinas', 'Atualização de máquina', @utilizadorNoti, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')"
 
             cmd.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
             cmd.Parameters.Add("@descricaoNoti", SqlDbType.VarChar).Value = descricao
@@ -164,6 +166,7 @@ Public Class Class_PlasMaquinas
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Return
         Finally
             sqlConnection1.Close()
         End Try
@@ -174,7 +177,7 @@ Public Class Class_PlasMaquinas
         sqlConnection1.Open()
         Try
             cmd.Connection = sqlConnection1
-            cmd.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, @descricaoNoti, 'Gestão de Embalamentos', 'Remoção de tipo de embalamento', @utilizadorNoti, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')"
+            cmd.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, @descricaoNoti, 'Gestão de Máquinas', 'Remoção de máquina', @utilizadorNoti, '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "')"
 
             cmd.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
             cmd.Parameters.Add("@descricaoNoti", SqlDbType.VarChar).Value = descricao
