@@ -26,7 +26,7 @@ Public Class Class_PlasMateriasPrimas
 
     ''' <summary>
     ''' Open() failures reach the caller and skip the notification. Errors after opening are only
-    ''' shown in a message box, and the notification is still inserted.
+    ''' shown in a message box, and a failed insert skips the notification.
     ''' </summary>
     Shared Sub InsertQuery(ByVal codigo As String, ByVal descricao As String)
         Dim sqlConnection1 As New SqlConnection(Class_SolretorGlobais.conexao)
@@ -43,6 +43,7 @@ Public Class Class_PlasMateriasPrimas
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Return
         Finally
             sqlConnection1.Close()
         End Try
@@ -89,6 +90,7 @@ Public Class Class_PlasMateriasPrimas
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Return
         Finally
             sqlConnection1.Close()
         End Try
@@ -158,6 +160,7 @@ Public Class Class_PlasMateriasPrimas
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Return
         Finally
             sqlConnection1.Close()
         End Try
