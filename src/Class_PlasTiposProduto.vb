@@ -52,6 +52,7 @@ Public Class Class_PlasTiposProduto
 
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+            Exit Sub
         Finally
             cn.Close()
         End Try
@@ -108,6 +109,7 @@ Public Class Class_PlasTiposProduto
             command.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+            Exit Sub
         Finally
             cn.Close()
         End Try
@@ -181,6 +183,7 @@ Public Class Class_PlasTiposProduto
             command.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+            Exit Sub
         Finally
             cn.Close()
         End Try
@@ -194,11 +197,11 @@ Public Class Class_PlasTiposProduto
 
             command.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, " &
                                   "strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, " &
-                                  "@descricaoNoti, 'Gestão de Matérias Primas', " &
-                                  "'Remoção de tipo de matérias prima', @utilizadorNoti, '" +
+                                  "@descricaoNoti, 'Gestão de Produtos', " &
+                                  "'Remoção de tipo de produto', @utilizadorNoti, '" +
                                   Format(Now(), "yyyy-MM-dd HH:mm:ss") + "')"
 
-            command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
+            command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = If(codigo, "")
             command.Parameters.Add("@descricaoNoti", SqlDbType.VarChar).Value = descricao
             command.Parameters.Add("@utilizadorNoti", SqlDbType.VarChar).Value = If(Class_SolretorGlobais.GlobalUtilizador, "")
 
