@@ -24,9 +24,9 @@ Public Class Class_SolretorArmazem
     Property afected_rows As Integer = 0
 
     ''' <summary>
-    ''' Loads the row whose StrCodigo equals codigo. If no row matches, reading the empty reader
-    ''' throws inside GetData and is swallowed, so the other properties keep whatever values they
-    ''' had before.
+    ''' Loads the row whose StrCodigo equals codigo. If no row matches, id is reset to 0, reading the
+    ''' empty reader throws inside GetData and is swallowed, so the other properties keep whatever
+    ''' values they had before.
     ''' </summary>
     Public Sub Find(codigo)
 
@@ -214,9 +214,9 @@ Public Class Class_SolretorArmazem
 
             sqlCommand.Connection = sqlConnection
 
-            ' DISTINCT applies to the (IntNivel, StrCodigo) pair. A level shared by several
-            ' location codes is returned once per code. Levels come highest first.
-            sqlCommand.CommandText = "SELECT DISTINCT IntNivel, StrCodigo " &
+            ' DISTINCT applies to IntNivel alone. A level shared by several location codes is
+            ' returned once. Levels come highest first.
+            sqlCommand.CommandText = "SELECT DISTINCT IntNivel " &
                                      "FROM Tbl_ArmazensLocalizacoes " &
                                      "WHERE StrCodArmazem = @Armazem AND StrEstante = @Estante " &
                                                  " AND StrPosicao = @Posicao" &
@@ -611,8 +611,8 @@ Public Class Class_SolretorArmazem
 
     ''' <summary>
     ''' Fills the object from the row matching _codigo, overwriting _id as well. Fields whose column
-    ''' is NULL keep their current in-memory value. Errors, including no matching row, are
-    ''' swallowed.
+    ''' is NULL keep their current in-memory value. No matching row resets _id to 0. Errors,
+    ''' including no matching row, are swallowed.
     ''' </summary>
     Private Sub GetData()
 
@@ -634,7 +634,9 @@ Public Class Class_SolretorArmazem
             sqlCommand.Parameters.Add("@Codigo", SqlDbType.NVarChar).Value = _codigo
 
             sqlReader = sqlCommand.ExecuteReader
-            sqlReader.Read()
+            If Not sqlReader.Read() Then
+                _id = 0
+            End If
 
             _id = sqlReader("intId")
             _codigo = sqlReader("StrCodigo")
