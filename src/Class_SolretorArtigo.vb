@@ -237,8 +237,8 @@ Public Class Class_SolretorArtigo
             End Try
         End Sub
         ''' <summary>
-        ''' Deletes every dimension row of the article. Any error is caught and ignored, and nothing
-        ''' is returned.
+        ''' Deletes every dimension row of the article. Any error is passed on to the caller, and
+        ''' nothing is returned.
         ''' </summary>
         Public Shared Sub LimparDimensoes(artigo As String)
             Dim conn As New SqlConnection(Class_SolretorGlobais.conexao)
@@ -251,6 +251,7 @@ Public Class Class_SolretorArtigo
                 cmd.Parameters.Add("@Artigo", SqlDbType.NVarChar).Value = artigo
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
+                Throw
 
             Finally
                 conn.Close()
@@ -1276,7 +1277,8 @@ Public Class Class_SolretorArtigo
 
         ' Dimensions are written only after the article row has been saved.
         If resultado Then
-            GravaDimensoes()
+            resultado = GravaDimensoes()
+            If Not resultado Then strErro = "ERROR: Erro ao gravar as dimensões do artigo"
         End If
 
         Return resultado
@@ -1286,17 +1288,23 @@ Public Class Class_SolretorArtigo
     ''' <summary>
     ''' Replaces the article's dimensions. All stored rows for Codigo are deleted first, then each
     ''' entry of Dimensoes is inserted. Dimensao.grava only inserts and never updates, so the old
-    ''' rows must be gone before the loop. Always returns True. A dimension that fails keeps its
-    ''' reason in its own message.
+    ''' rows must be gone before the loop. Returns False when the delete or any insert fails. A
+    ''' dimension that fails keeps its reason in its own message.
     ''' </summary>
     Private Function GravaDimensoes() As Boolean
         ' The delete runs on its own connection, separate from each insert that follows.
-        Dimensao.LimparDimensoes(Codigo)
+        Try
+            Dimensao.LimparDimensoes(Codigo)
+        Catch ex As Exception
+            Return False
+        End Try
+        Dim ok As Boolean = True
         For Each d In Dimensoes
             If Not d.grava() Then
+                ok = False
             End If
         Next
-        Return True
+        Return ok
     End Function
 
 
