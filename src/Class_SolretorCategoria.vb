@@ -20,7 +20,7 @@ Public Class Class_SolretorCategoria
     ''' <summary>
     ''' Returns all categories, or only those with bitEliminado = 0 when mostrarEliminados is False.
     ''' Only id, codigo, descricao and eliminado are filled; the audit fields keep their defaults.
-    ''' On any error the list read so far is returned, possibly empty.
+    ''' Any error is passed on to the caller.
     ''' </summary>
     Public Shared Function GetLista(Optional mostrarEliminados As Boolean = False, Optional conn As SqlConnection = Nothing, Optional trans As SqlTransaction = Nothing) As List(Of Class_SolretorCategoria)
 
@@ -74,7 +74,7 @@ Public Class Class_SolretorCategoria
             '
             '  caso ocorra um erro
         Catch ex As Exception
-
+            Throw
         Finally
             ' Only the default connection is closed here; a passed conn stays open and belongs to
             ' the caller.
@@ -118,21 +118,22 @@ Public Class Class_SolretorCategoria
             '
             '  executar comando sql
             Using dr As SqlDataReader = cmd.ExecuteReader
-                ' The result of Read is not checked. With no matching code, the first field read
-                ' throws and the catch keeps the defaults, so id = 0 means not found.
-                dr.Read()
-                With categoria
-                    .id = dr("intId")
-                    .codigo = dr("StrCodigo")
-                    .descricao = dr("StrDescricao")
-                    .eliminado = dr("BitEliminado")
-                End With
+                ' With no matching code nothing is read and the defaults are kept, so id = 0
+                ' means not found.
+                If dr.Read() Then
+                    With categoria
+                        .id = dr("intId")
+                        .codigo = dr("StrCodigo")
+                        .descricao = dr("StrDescricao")
+                        .eliminado = dr("BitEliminado")
+                    End With
+                End If
                 dr.Close()
             End Using
             '
             '  caso ocorra um erro
         Catch ex As Exception
-
+            Throw
         Finally
             c.Close()
         End Try
