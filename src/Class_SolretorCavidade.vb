@@ -92,7 +92,7 @@ Public Class Class_SolretorCavidade
             '
             '  caso ocorra um erro
         Catch ex As Exception
-
+            Throw
         Finally
             c.Close()
         End Try
@@ -155,7 +155,7 @@ Public Class Class_SolretorCavidade
             '
             '  caso ocorra um erro
         Catch ex As Exception
-
+            Throw
         Finally
             c.Close()
         End Try
@@ -261,7 +261,9 @@ Public Class Class_SolretorCavidade
         End If
         '
         '  validar se é novo
-        Select Case isNew(conn, trans)
+        Dim novo As Boolean = isNew(conn, trans)
+        If message <> String.Empty Then Exit Function
+        Select Case novo
             Case True
                 '
                 '   insert
@@ -301,7 +303,7 @@ Public Class Class_SolretorCavidade
     End Function
 
     ''' <summary>
-    ''' Returns True when no cavity has _codigo. On error it sets message and returns Nothing.
+    ''' Returns True when no cavity has _codigo. On error it sets message and returns False.
     ''' </summary>
     Private Function isNew(Optional conn As SqlConnection = Nothing, Optional trans As SqlTransaction = Nothing) As Boolean
         Dim resultado As Boolean? = True
@@ -348,7 +350,7 @@ Public Class Class_SolretorCavidade
             c.Close()
         End Try
         '   
-        Return resultado
+        Return resultado.GetValueOrDefault()
     End Function
 
     ''' <summary>
