@@ -72,6 +72,7 @@ Public Class Class_SolretorColoracao
             End Using
 
         Catch ex As Exception
+            Throw
 
         Finally
             local_conn.Close()
@@ -162,6 +163,9 @@ Public Class Class_SolretorColoracao
         End If
 
         Dim is_new As Boolean? = Me.isNew(conn, trans)
+        If Not String.IsNullOrEmpty(message) Then
+            Return False
+        End If
 
         If is_new Then
 
@@ -280,7 +284,7 @@ Public Class Class_SolretorColoracao
             local_conn.Close()
         End Try
 
-        Return result.Value
+        Return result.GetValueOrDefault()
 
     End Function
 
@@ -346,14 +350,14 @@ Public Class Class_SolretorColoracao
         Try
             ' When _Anulado is False this clears dtmDataAnulacao and strUserAnulacao and stamps
             ' the alteration date and user, so saving a soft-deleted item with Anulado = False
-            ' restores it. When True it stamps the annulment instead and leaves the alteration
-            ' fields as stored. strCodigo is never changed here.
+            ' restores it. When True it stamps the annulment unless the row is already annulled,
+            ' and leaves the alteration fields as stored. strCodigo is never changed here.
             comm.CommandText = "UPDATE Tbl_Coloracoes SET strDescricao = @Descricao, strPantone = @Pantone, " &
                                     If(Not _Anulado, "dtmDataAlteracao = GETDATE(), ", "") &
                                     If(Not _Anulado, "strUserAlteracao = @User, ", "") &
                                     "bitAnulado = @Eliminado, " &
-                                    "dtmDataAnulacao = " & If(_Anulado, "GETDATE()", "NULL") & ", " &
-                                    "strUserAnulacao = @UserEliminado " &
+                                    "dtmDataAnulacao = " & If(_Anulado, "CASE WHEN bitAnulado = 1 THEN dtmDataAnulacao ELSE GETDATE() END", "NULL") & ", " &
+                                    "strUserAnulacao = " & If(_Anulado, "CASE WHEN bitAnulado = 1 THEN strUserAnulacao ELSE @UserEliminado END", "@UserEliminado") & " " &
                                     "WHERE intId = @ID"
             comm.Parameters.Add("@Descricao", SqlDbType.VarChar).Value = _Descricao
             comm.Parameters.Add("@Pantone", SqlDbType.VarChar).Value = _Pantone
@@ -449,7 +453,10 @@ Public Class Class_SolretorColoracao
             comm.Parameters.Add("@Codigo", SqlDbType.VarChar).Value = _Codigo
 
             Using reader As SqlDataReader = comm.ExecuteReader
-                reader.Read()
+                If Not reader.Read() Then
+                    Me._Id = 0
+                    Return
+                End If
 
                 Me._Id = reader("intId")
                 Me._Codigo = reader("strCodigo")
@@ -460,16 +467,22 @@ Public Class Class_SolretorColoracao
                 Me._DataRegisto = reader("dtmDataRegisto")
                 Me._UserRegisto = reader("strUserRegisto")
 
-                ' The alteration and annulment fields are only assigned when the row has them set.
+                ' The alteration and annulment fields are cleared when the row does not have them set.
                 If Not IsDBNull(reader("dtmDataAlteracao")) Then
                     Me._DataAlteracao = reader("dtmDataAlteracao")
                     Me._UserAlteracao = reader("strUserAlteracao")
+                Else
+                    Me._DataAlteracao = Nothing
+                    Me._UserAlteracao = String.Empty
                 End If
 
                 Me._Anulado = reader("bitAnulado")
                 If Me.Anulado Then
                     Me._DataAnulacao = reader("dtmDataAnulacao")
                     Me._UserAnulacao = reader("strUserAnulacao")
+                Else
+                    Me._DataAnulacao = Nothing
+                    Me._UserAnulacao = String.Empty
                 End If
 
                 reader.Close()
