@@ -89,6 +89,8 @@ Public Class Class_SolretorCommon
         Return True
     End Function
 
+    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
+
     Public Shared Function MergeIcons(iconsList As List(Of Icon), padding As Integer) As Icon
         Dim width = 0
         Dim height = 0
@@ -103,12 +105,21 @@ Public Class Class_SolretorCommon
         Dim offset As Integer = 0
         For Each icone As Icon In iconsList
             If offset > 0 Then offset += padding
-            g.DrawImage(icone.ToBitmap(), New Point(offset, 0))
+            Using bmpIcone As Bitmap = icone.ToBitmap()
+                g.DrawImage(bmpIcone, New Point(offset, 0))
+            End Using
             offset += icone.Width
         Next
         g.Save()
+        g.Dispose()
 
-        Return Icon.FromHandle(mergedImage.GetHicon())
+        Dim hIcon As IntPtr = mergedImage.GetHicon()
+        mergedImage.Dispose()
+        Dim iconeTemp As Icon = Icon.FromHandle(hIcon)
+        Dim resultado As Icon = CType(iconeTemp.Clone(), Icon)
+        iconeTemp.Dispose()
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcon)
+        Return resultado
     End Function
 
     Public Shared Function GetAppointmentSeguinte(scheduler As SchedulerControl, apt As Appointment, data As Date, Optional IdAptExcluido As Object = Nothing) As Appointment
@@ -151,8 +162,8 @@ Public Class Class_SolretorCommon
             If Not isOutro Then app.Duration = GetDuracaoReal(listFeriados, listPontes, listFerias, app.Start, intduracaoTicks, trabalhaFDS, trabalhaPontes, trabalhaFeriados, trabalhaFerias, app.ResourceId)
             Dim aptSeg = GetAppointmentSeguinte(scheduler, app, app.End, IDappointment)
             If aptSeg IsNot Nothing Then
-                If app.End >= aptSeg.Start Then
-                    'conflito
+                If app.End <= aptSeg.Start Then
+                    'sem conflito
                     Exit For
                 End If
             End If
@@ -314,6 +325,7 @@ Public Class Class_SolretorCommon
                                      Dim HoraFim As Date = Date.Today.Add(x.Fim)
                                      Dim HoraAtu As Date = Date.Today.Add(momento.TimeOfDay)
                                      If x.Fim < x.Inicio Then HoraFim = HoraFim.AddDays(1)
+                                     If x.Fim < x.Inicio AndAlso HoraAtu < HoraInicio Then HoraAtu = HoraAtu.AddDays(1)
                                      Return HoraAtu >= HoraInicio AndAlso HoraAtu <= HoraFim
                                  End Function)
     End Function
