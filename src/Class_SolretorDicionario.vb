@@ -293,12 +293,11 @@ Public Class Class_SolretorDicionario
             sqlCmd.Parameters.Add("@NomeForm", SqlDbType.NVarChar).Value = nomeForm
 
 
-            ' If no row matches, ExecuteScalar returns Nothing and CType turns it into 0. The
-            ' default of 1 survives only when opening or querying fails, or the column is DBNull.
+            ' If no row matches, ExecuteScalar returns Nothing and CType turns it into 0. A DBNull
+            ' column keeps the default of 1; a failure to open or query reaches the caller.
             intRes = CType(sqlCmd.ExecuteScalar, Integer)
 
-        Catch ex As Exception
-
+        Catch ex As InvalidCastException
         Finally
             sqlConn.Close()
             sqlCmd = Nothing
