@@ -416,7 +416,8 @@ Public Class Class_SolretorEmbalamento
 
     End Function
     ''' <summary>
-    ''' Decides between insert and update by looking the code up in the table, not by id.
+    ''' Decides between insert and update by looking the code up in the table; a loaded object
+    ''' (id set) is updated by id, even when its code was changed to an unused one.
     ''' Afterwards it reloads the row by code, so id and the server-side dates are filled in.
     ''' </summary>
     Public Function grava() As Boolean
@@ -430,11 +431,12 @@ Public Class Class_SolretorEmbalamento
         If validate_save() = False Then Return resultado
 
         nNovo = isNew()
+        If Me.message <> String.Empty Then nNovo = Nothing
         ' If isNew failed, neither branch runs, resultado stays False and message holds the
         ' exception text.
-        If nNovo = True Then
+        If nNovo = True AndAlso Me._id = 0 Then
             resultado = Me.insert
-        ElseIf nNovo = False Then
+        ElseIf nNovo.HasValue Then
             ' The code exists in the table but this object was never loaded from it, for
             ' example an item from GetLista or a new entry reusing a code. Refusing here keeps
             ' the existing row from being overwritten.
@@ -599,7 +601,7 @@ Public Class Class_SolretorEmbalamento
             _conn = Nothing
         End Try
 
-        Return resultado
+        Return resultado.GetValueOrDefault(False)
 
     End Function
     Private Function insert() As Boolean
