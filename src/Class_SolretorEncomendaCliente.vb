@@ -68,12 +68,13 @@ Public Class Class_SolretorEncomendaCliente
     Public Shared Function GetListaLinhaComponentesView(NumDoc As String, Posicao As Integer?) As DataTable
         Dim sql As String = "SELECT CodPai AS [Artigo], CodComponente AS [Componente], DescComponente AS [Descrição] " &
             "FROM USR_SOLRETOR3_VIEW_RequisicoesArtigos " &
-            "WHERE NumDoc = @NumDoc AND Posicao = " & If(Posicao.HasValue, Posicao.Value, DBNull.Value)
+            "WHERE NumDoc = @NumDoc AND Posicao = @Posicao"
         Dim _dataTable As New DataTable
 
         Try
             Dim adapt As New SqlDataAdapter(sql, Class_SolretorGlobais.conexao)
             adapt.SelectCommand.Parameters.Add("@NumDoc", SqlDbType.NVarChar).Value = If(NumDoc, String.Empty)
+            adapt.SelectCommand.Parameters.Add("@Posicao", SqlDbType.Int).Value = If(Posicao.HasValue, CObj(Posicao.Value), DBNull.Value)
             _dataTable.Locale = CultureInfo.InvariantCulture
             adapt.Fill(_dataTable)
         Catch ex As SqlException
@@ -148,9 +149,10 @@ Public Class Class_SolretorEncomendaCliente
                 cmd.Parameters.Add("@TipoDoc", SqlDbType.NVarChar).Value = _tipodoc
                 cmd.Parameters.Add("@Ano", SqlDbType.NVarChar).Value = _ano
                 ' With no matching line the result is Nothing and _qtd stays 0. A NULL value or
-                ' any failure is caught and also gives 0.
+                ' any failure is caught, its message is shown and 0 is returned.
                 _qtd = cmd.ExecuteScalar
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             Finally
                 conn.Close()
                 cmd = Nothing
