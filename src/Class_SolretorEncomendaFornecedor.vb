@@ -425,7 +425,7 @@ Public Class Class_SolretorEncomendaFornecedor
             ' Both statements run as one batch on one command, so afected_rows is their sum, e.g.
             ' 1 header row + 1 status row = 2. The registration date comes from the server clock
             ' through GETDATE().
-            cmd.CommandText = "INSERT INTO Mov_EncomendasFornecedor_Cab (strCodEmp, strTipoDoc, strAno, intNumero, strNumero, strHash, dtmDataRegisto, strUserRegisto, dtmData, intIdEstado, strCodFornecedor, strNomeFornecedor, strPropostaFornecedor, strCodMoeda, strNomeMoeda, fltCambio, intContrato, intDiasPag, strCondicaoPag, strMeioPag, strPedidoCotacao, strObs, fltTotal, strNumExterno) VALUES (@CodigoEmp, @TipoDoc, @Ano, @NumeroInt, @Numero, @Hash, GETDATE(), @User, @Data, @Estado, @CodFornecedor, @NomeFornecedor, @PropFornecedor, @CodMoeda, @NomeMoeda, @Cambio, @Contrato, @DiasPag, @CondPag, @MeioPag, @PedidoCotacao, @Observacoes, @Total, @NumExterno)" & vbNewLine &
+            cmd.CommandText = "INSERT INTO Mov_EncomendasFornecedor_Cab (strCodEmp, strTipoDoc, strAno, intNumero, strNumero, strHash, dtmDataRegisto, strUserRegisto, dtmData, intIdEstado, strCodFornecedor, strNomeFornecedor, strPropostaFornecedor, strCodMoeda, strNomeMoeda, fltCambio, intContrato, intDiasPag, strCondicaoPag, strMeioPag, strPedidoCotacao, strObs, fltTotal, strNumExterno, dtmDataEntregaPrevista) VALUES (@CodigoEmp, @TipoDoc, @Ano, @NumeroInt, @Numero, @Hash, GETDATE(), @User, @Data, @Estado, @CodFornecedor, @NomeFornecedor, @PropFornecedor, @CodMoeda, @NomeMoeda, @Cambio, @Contrato, @DiasPag, @CondPag, @MeioPag, @PedidoCotacao, @Observacoes, @Total, @NumExterno, @DataEntPrevista)" & vbNewLine &
                              "INSERT INTO Mov_EncomendasFornecedor_Estados (intIdEstado, dtmDataRegisto, strUserRegisto, strHash, strObs) VALUES(@Estado, GETDATE(), @User, @Hash, @ObsEstado)"
             cmd.Parameters.Add("@CodigoEmp", SqlDbType.NVarChar).Value = _CodEmp
             cmd.Parameters.Add("@TipoDoc", SqlDbType.NVarChar).Value = _TipoDoc
@@ -437,6 +437,7 @@ Public Class Class_SolretorEncomendaFornecedor
             cmd.Parameters.Add("@Data", SqlDbType.Date).Value = _Data
             ' validate_save has already rejected a missing Estado; .Value would throw on Nothing.
             cmd.Parameters.Add("@Estado", SqlDbType.Int).Value = _Estado.Value
+            cmd.Parameters.Add("@DataEntPrevista", SqlDbType.Date).Value = If(_DataEntPrevista IsNot Nothing, _DataEntPrevista, DBNull.Value)
             cmd.Parameters.Add("@ObsEstado", SqlDbType.NVarChar).Value = Me.ObsEstado
             cmd.Parameters.Add("@CodFornecedor", SqlDbType.NVarChar).Value = _CodFornecedor
             cmd.Parameters.Add("@NomeFornecedor", SqlDbType.NVarChar).Value = _NomeFornecedor
@@ -495,14 +496,15 @@ Public Class Class_SolretorEncomendaFornecedor
         Try
             cn.Open()
             cmd.Connection = cn
-            cmd.CommandText = "UPDATE Mov_EncomendasFornecedor_Cab SET dtmData = @Data, strPropostaFornecedor = @PropFornecedor, strCodMoeda = @CodMoeda, strNomeMoeda = @NomeMoeda, fltCambio = @Cambio, intDiasPag = @DiasPag, strCondicaoPag = @CondPag, strMeioPag = @MeioPag, strPedidoCotacao = @PedidoCotacao, strObs = @Observacoes, dtmDataAlteracao = GETDATE(), strUserAlteracao = @User, fltTotal = @Total, strNumExterno = @NumExterno WHERE strNumero = @Numero" & vbNewLine &
-                              "IF NOT EXISTS (SELECT TOP 1 * FROM Mov_EncomendasFornecedor_Estados WHERE intIdEstado = @Estado AND strObs = @ObsEstado ORDER BY dtmDataRegisto DESC) INSERT INTO Mov_EncomendasFornecedor_Estados (intIdEstado, dtmDataRegisto, strUserRegisto, strHash, strObs) VALUES (@Estado, GETDATE(), @User, @Hash, @ObsEstado)"
+            cmd.CommandText = "UPDATE Mov_EncomendasFornecedor_Cab SET dtmData = @Data, strPropostaFornecedor = @PropFornecedor, dtmDataEntregaPrevista = @DataEntPrevista, strCodMoeda = @CodMoeda, strNomeMoeda = @NomeMoeda, fltCambio = @Cambio, intDiasPag = @DiasPag, strCondicaoPag = @CondPag, strMeioPag = @MeioPag, strPedidoCotacao = @PedidoCotacao, strObs = @Observacoes, dtmDataAlteracao = GETDATE(), strUserAlteracao = @User, fltTotal = @Total, strNumExterno = @NumExterno WHERE strNumero = @Numero" & vbNewLine &
+                              "IF NOT EXISTS (SELECT TOP 1 * FROM Mov_EncomendasFornecedor_Estados WHERE strHash = @Hash AND intIdEstado = @Estado AND strObs = @ObsEstado ORDER BY dtmDataRegisto DESC) INSERT INTO Mov_EncomendasFornecedor_Estados (intIdEstado, dtmDataRegisto, strUserRegisto, strHash, strObs) VALUES (@Estado, GETDATE(), @User, @Hash, @ObsEstado)"
             cmd.Parameters.Add("@Numero", SqlDbType.NVarChar).Value = _Numero_Str
             cmd.Parameters.Add("@NumExterno", SqlDbType.NVarChar).Value = _NumExterno
             cmd.Parameters.Add("@Data", SqlDbType.Date).Value = _Data
             ' The status row takes the Hash stored with the header, so it attaches to the same
             ' order even when the in-memory Hash is blank.
             cmd.Parameters.Add("@Hash", SqlDbType.NVarChar).Value = GetHash(_Numero_Str)
+            cmd.Parameters.Add("@DataEntPrevista", SqlDbType.Date).Value = If(_DataEntPrevista IsNot Nothing, _DataEntPrevista, DBNull.Value)
             cmd.Parameters.Add("@Estado", SqlDbType.Int).Value = _Estado
             cmd.Parameters.Add("@ObsEstado", SqlDbType.NVarChar).Value = ObsEstado
             cmd.Parameters.Add("@CodFornecedor", SqlDbType.NVarChar).Value = _CodFornecedor
@@ -633,7 +635,8 @@ Public Class Class_SolretorEncomendaFornecedor
                               "FROM Mov_EncomendasFornecedor_Cab c " &
                               "JOIN Mov_EncomendasFornecedor_Estados e " &
                               "ON c.strHash = e.strHash " &
-                              "WHERE strNumero = @Numero"
+                              "WHERE strNumero = @Numero " &
+                              "ORDER BY e.dtmDataRegisto DESC"
             cmd.Parameters.Add("@Numero", SqlDbType.NVarChar).Value = _Numero_Str
             dr = cmd.ExecuteReader
             dr.Read()
@@ -1156,8 +1159,7 @@ Public Class Class_SolretorEncomendaFornecedor
 
     ''' <summary>
     ''' True when any order of this company and type sorts before the given one under the
-    ''' nine-character comparison. A non-numeric ano makes CInt throw before the query runs, and the
-    ''' method returns False.
+    ''' nine-character comparison.
     ''' </summary>
     Public Shared Function HasPreviousDoc(ByVal codEmp As String, ByVal tipoDoc As String, ByVal ano As String, ByVal numero As Integer) As Boolean
         Dim result As Boolean = False
@@ -1171,7 +1173,7 @@ Public Class Class_SolretorEncomendaFornecedor
             cmd.CommandText = "SELECT CASE WHEN EXISTS (SELECT TOP 1 strHash FROM Mov_EncomendasFornecedor_Cab WHERE strCodEmp = @CodigoEmp AND strTipoDoc = @TipoDoc AND RIGHT(strNumero, 9) < @NumeroEnc) THEN CAST(1 AS BIT) ELSE CAST(0 AS BIT) END"
             cmd.Parameters.Add("@CodigoEmp", SqlDbType.NVarChar).Value = codEmp
             cmd.Parameters.Add("@TipoDoc", SqlDbType.NVarChar).Value = tipoDoc
-            cmd.Parameters.Add("@Ano", SqlDbType.NVarChar).Value = CInt(ano)
+            cmd.Parameters.Add("@Ano", SqlDbType.NVarChar).Value = ano
             cmd.Parameters.Add("@NumeroEnc", SqlDbType.NVarChar).Value = Class_SolretorEncomendaFornecedor.GetStrNumero(ano, numero)
             result = cmd.ExecuteScalar()
         Catch ex As Exception
@@ -1447,8 +1449,8 @@ Public Class Class_SolretorEncomendaFornecedor
         End Function
 
         ''' <summary>
-        ''' Saves the line, reloads it, then inserts one Detalhe per row of Detalhes. Existing
-        ''' details are not removed here; GravarDetalhes is the path that clears them first. A
+        ''' Saves the line, reloads it, then deletes the stored details and inserts one Detalhe per
+        ''' row of Detalhes. A
         ''' failing detail stops the loop with its message, but the reload below still runs.
         ''' </summary>
         Public Function Grava() As Boolean
@@ -1471,6 +1473,9 @@ Public Class Class_SolretorEncomendaFornecedor
             GetData()
 
             If result Then
+
+                ' ELIMINAR DETALHES
+                Detalhe.EliminarDetalhes(_TipoDoc & "-" & GetStrNumero(_Ano, _Numero_Int), _Linha)
 
                 For Each d As DataRow In Detalhes.Rows
                     Dim det As New Detalhe
@@ -1752,7 +1757,7 @@ Public Class Class_SolretorEncomendaFornecedor
                 cmd.Parameters.Add("@CodIva", SqlDbType.NVarChar).Value = _CodIva
                 cmd.Parameters.Add("@Iva", SqlDbType.Decimal).Value = _IVA
                 cmd.Parameters.Add("@Total", SqlDbType.Decimal).Value = _TotalLinha
-                cmd.Parameters.Add("@DataEntrega", SqlDbType.Date).Value = _DataEntrega
+                cmd.Parameters.Add("@DataEntrega", SqlDbType.Date).Value = If(_DataEntrega IsNot Nothing, _DataEntrega, DBNull.Value)
                 cmd.Parameters.Add("@Requisicao", SqlDbType.NVarChar).Value = _Requisicao
                 cmd.Parameters.Add("@Requisitante", SqlDbType.NVarChar).Value = _Requisitante
                 cmd.Parameters.Add("@Parcial", SqlDbType.Bit).Value = _Parcial
@@ -1850,7 +1855,7 @@ Public Class Class_SolretorEncomendaFornecedor
             Try
                 cn.Open()
                 cmd.Connection = cn
-                cmd.CommandText = "SELECT intId, strCodEmp, strTipoDoc, strAno, intNumero, intLinha, strHashCab, intPosicao, strCodArtigo, strDescricaoArtigo, strCodUnidade, fltQtd, fltQtdAnulada, fltPrecoUnitario, " &
+                cmd.CommandText = "SELECT intId, strCodEmp, strTipoDoc, strAno, intNumero, intLinha, strHashCab, intPosicao, strCodArtigo, strDescricaoArtigo, strCodUnidade, intCasasDecimaisUN, fltQtd, fltQtdAnulada, fltPrecoUnitario, " &
                                   "fltDesconto, fltDescontoValor, strCodIVA, fltIVA, fltTotalLinha, dtmDataEntrega, strRequisicao, strRequisitante, updateStamp, bitParcial, fltQtdRequisitada, " &
                                   "dtmDataRegisto, strUserRegisto, dtmDataAlteracao, strUserAlteracao, intPosicaoOriginal, fltQtdOriginal, bitEliminado, dtmDataEliminado, strUserEliminado, strDescricaoComplementar, strCodCategoria " &
                                   "FROM Mov_EncomendasFornecedor_Lin " &
@@ -1890,6 +1895,9 @@ Public Class Class_SolretorEncomendaFornecedor
                 _DescricaoComplementar = CStr(dr("strDescricaoComplementar"))
                 _CodCategoria = CStr(dr("strCodCategoria"))
                 _TimeStamp = dr("updateStamp")
+                _Parcial = CBool(dr("bitParcial"))
+                _QtdRequisitada = CDec(dr("fltQtdRequisitada"))
+                _CasasDecimais = CInt(dr("intCasasDecimaisUN"))
 
                 '# CONTROLO
                 _DataRegisto = dr("dtmDataRegisto")
@@ -2193,8 +2201,8 @@ Public Class Class_SolretorEncomendaFornecedor
                 afected_rows = cmd.ExecuteNonQuery
                 result = True
             Catch ex As Exception
-                ' No message is set on failure, so a caller that copies message gets an empty
-                ' string.
+                message = Mensagens.msg_save_error & vbNewLine &
+                          "ERROR: " & ex.Message
                 result = False
             Finally
                 cn.Close()
