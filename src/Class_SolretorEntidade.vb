@@ -51,8 +51,8 @@ Public Class Class_SolretorEntidade
         Dim SQLConn As New SqlConnection(Class_SolretorGlobais.conexao)
         Dim SQLComm As SqlCommand = New SqlCommand
         Dim SQLDataReader As SqlDataReader
-        ' Any error, including a failed Open, ends the read. The rows added so far, possibly none,
-        ' are still returned and nothing is reported to the caller.
+        ' Any error, including a failed Open, ends the read and is passed on to the caller
+        ' after the connection is closed.
         Try
             'Abre SQL Server Connection
             SQLConn.Open()
@@ -71,6 +71,7 @@ Public Class Class_SolretorEntidade
             End While
             SQLDataReader.Close()
         Catch ex As Exception
+            Throw
         Finally
             'Fecha ligação à Base de Dados
             SQLConn.Close()
