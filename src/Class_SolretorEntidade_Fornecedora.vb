@@ -42,7 +42,7 @@ Public Class Class_SolretorEntidade_Fornecedora
         Dim SQLComm As SqlCommand = New SqlCommand
         Dim SQLDataReader As SqlDataReader
 
-        ' Any error ends the read. The rows already added, possibly none, are returned.
+        ' Any error ends the read and is passed on to the caller.
         Try
             SQLConn.Open()
             SQLComm.Connection = SQLConn
@@ -62,6 +62,7 @@ Public Class Class_SolretorEntidade_Fornecedora
             SQLDataReader.Close()
 
         Catch ex As Exception
+            Throw
         Finally
             SQLConn.Close()
             SQLDataReader = Nothing
