@@ -154,6 +154,7 @@ Public Class Class_SolretorEquipamento
             SQLDataReader.Close()
 
         Catch ex As Exception
+            Throw
         Finally
             'Close connection to database
             SQLConn.Close()
@@ -317,7 +318,10 @@ Public Class Class_SolretorEquipamento
 
         ' isNew queries by intId, so an object whose id is not in the table is inserted even when
         ' its id is not 0.
-        Select Case isNew()
+        Dim novo As Boolean = isNew()
+        If message <> String.Empty Then Return False
+
+        Select Case novo
             Case True
                 result = insert()
             Case False
@@ -422,7 +426,7 @@ Public Class Class_SolretorEquipamento
             result = SQLComm.ExecuteScalar
 
         Catch ex As Exception
-            result = Nothing
+            result = False
             message = ex.Message
         Finally
             'Close connection to database
