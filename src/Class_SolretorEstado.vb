@@ -244,7 +244,7 @@ Public Class Class_SolretorEstado
         Try
             conn.Open()
             comm.Connection = conn
-            comm.CommandText = "SELECT intIdEstado FROM Mov_RequisicoesPedidoCotacao_Estados WHERE strNumDoc = @NumDoc ORDER BY intId DESC"
+            comm.CommandText = "SELECT intIdEstado, strObs FROM Mov_RequisicoesPedidoCotacao_Estados WHERE strNumDoc = @NumDoc ORDER BY intId DESC"
             comm.Parameters.Add("@NumDoc", SqlDbType.NVarChar).Value = NumDoc
 
             reader = comm.ExecuteReader()
@@ -278,7 +278,7 @@ Public Class Class_SolretorEstado
         Try
             conn.Open()
             comm.Connection = conn
-            comm.CommandText = "SELECT intIdEstado FROM Mov_PedidosCotacao_Estados WHERE strNumDoc = @NumDoc ORDER BY intId DESC"
+            comm.CommandText = "SELECT intIdEstado, strObs FROM Mov_PedidosCotacao_Estados WHERE strNumDoc = @NumDoc ORDER BY intId DESC"
             comm.Parameters.Add("@NumDoc", SqlDbType.NVarChar).Value = NumDoc
 
             reader = comm.ExecuteReader()
