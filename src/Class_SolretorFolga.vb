@@ -380,7 +380,7 @@ Public Class Class_SolretorFolga
       dr = cmd.ExecuteReader
 
       ' When no row matches, Read returns False and the first field access throws. That exception
-      ' is caught, so the fields keep their earlier values.
+      ' is passed on to the caller, and the fields keep their earlier values.
       dr.Read()
 
       ' The fields are assigned in order, so a failure on one column leaves the columns before it
@@ -400,13 +400,13 @@ Public Class Class_SolretorFolga
         _DataRegisto = dr("dtmDataRegisto")
         _UserRegisto = dr("strUserRegisto")
       Catch ex As Exception
-
+        Throw
       End Try
 
       dr.Close()
 
     Catch ex As Exception
-
+      Throw
     Finally
 
       cn.Close()
