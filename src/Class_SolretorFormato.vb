@@ -101,6 +101,7 @@ Public Class Class_SolretorFormato
 
         'Se id for novo é um insert, senão update
         Dim novo As Boolean? = isNew()
+        If Not String.IsNullOrEmpty(Me.message) Then Return res
         ' The existence test is by code, not by Id. A loaded record whose Codigo was changed to an
         ' unused code is inserted as a new format. Update only runs for a code that is already
         ' stored.
@@ -124,7 +125,7 @@ Public Class Class_SolretorFormato
 
         End If
 
-        If res Then GravarDimensoes()
+        If res Then res = GravarDimensoes()
 
         If res Then
             If Me.afected_rows > 0 Then
@@ -148,15 +149,17 @@ Public Class Class_SolretorFormato
 
         ' Items are saved under their own Formato, not Me.Codigo, so each must carry the format
         ' code. Removal and each insert use separate connections. An item whose grava fails stays
-        ' removed, and the failure is not reported.
+        ' removed, and the failure is reported with the item's message.
+        Dim ok As Boolean = True
         For Each dimensaoItem As Dimensao In Me._Dimensoes
             If Not dimensaoItem.grava Then
-
+                ok = False
+                Me.message = dimensaoItem.message
             End If
         Next
 
-        ' Always True, whatever the items returned.
-        Return True
+        ' False when any item failed.
+        Return ok
 
     End Function
 
@@ -286,7 +289,7 @@ Public Class Class_SolretorFormato
             conn = Nothing
         End Try
 
-        Return res
+        Return res.GetValueOrDefault(False)
 
     End Function
 
@@ -934,16 +937,16 @@ Public Class Class_SolretorFormato
                 ' a.intId takes the link row's id. Formula is not read and keeps its current
                 ' value.
                 cmd.CommandText = "SELECT a.intId, " &
-                                  "strCodFormato, " &
-                                  "strCodDimensao, " &
-                                  "strDescDimensao, " &
-                                  "intNumDimensao, " &
-                                  "bitFixa, " &
-                                  "bitVariavel, " &
-                                  "strCodUnidade " &
+                                  "a.strCodFormato, " &
+                                  "a.strCodDimensao, " &
+                                  "a.strDescDimensao, " &
+                                  "a.intNumDimensao, " &
+                                  "a.bitFixa, " &
+                                  "a.bitVariavel, " &
+                                  "d.strCodUnidade " &
                                   "FROM Tbl_Formatos_Dimensoes a " &
-                                  "JOIN Tbl_Dimensoes ON strCodigo = strCodDimensao " &
-                                  "WHERE strCodFormato = @Formato AND strCodDimensao = @Dimensao"
+                                  "JOIN Tbl_Dimensoes d ON d.strCodigo = a.strCodDimensao " &
+                                  "WHERE a.strCodFormato = @Formato AND a.strCodDimensao = @Dimensao"
 
                 cmd.Parameters.Add("@Formato", SqlDbType.NVarChar).Value = _Formato
                 cmd.Parameters.Add("@Dimensao", SqlDbType.NVarChar).Value = _Codigo
