@@ -139,6 +139,8 @@ Public Class Class_SolretorHorario
         Dim strSQL As String
         Dim rs As SqlDataReader
 
+        _turnos.Clear()
+
         strSQL = "SELECT * FROM Tbhorarios_turnos WHERE col_horario_id = " & _id
 
         rs = ExecuteReader(strSQL, CommandType.Text)
@@ -206,7 +208,9 @@ Public Class Class_SolretorHorario
 
         If idHorario = -1 Then Exit Sub
 
-        Dim rs As Boolean = ExecuteNonQuery("select * from TbHorarios_Turnos where col_Horario =  " & idHorario & "  And col_turno_codigo = '" & Replace(turno.Codigo, "'", "''") & "'")
+        Dim rsTurno As SqlDataReader = ExecuteReader("select * from TbHorarios_Turnos where col_horario_id =  " & idHorario & "  And col_turno_codigo = '" & Replace(turno.Codigo, "'", "''") & "'", CommandType.Text)
+        Dim rs As Boolean = rsTurno.Read()
+        rsTurno.Close()
 
         If Not rs Then
             str_erro = "Ocorreu um erro ao adicionar o turno"
