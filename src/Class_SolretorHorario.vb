@@ -393,7 +393,7 @@ Public Class Class_SolretorHorario
         ' The shift links are written only after the header row has been inserted or updated. They
         ' are not part of that header statement.
         If ret Then ' Se correu ok
-            GravaTurnos()
+            ret = GravaTurnos()
         End If
 
         ' Volta a carregar os dados da base de dados
@@ -638,8 +638,8 @@ Public Class Class_SolretorHorario
             sql_con.Open()
 
             sql_cmd.Connection = sql_con
-            ' Looks up by code, not intId. When no row matches, Read returns False and each Item
-            ' call throws.
+            ' Looks up by code, not intId. When no row matches, Read returns False, Id is reset to 0
+            ' and each Item call throws.
             sql_cmd.CommandText = "SELECT intId, strCodigo, strDescricao, " +
                                     "dtmDataRegisto, strUserRegisto, " +
                                     "dtmDataAlteracao, strUserAlteracao, " +
@@ -648,7 +648,7 @@ Public Class Class_SolretorHorario
                                   "WHERE strCodigo = @Codigo"
             sql_cmd.Parameters.Add("@Codigo", SqlDbType.VarChar).Value = _Codigo
             sql_reader = sql_cmd.ExecuteReader()
-            sql_reader.Read()
+            If Not sql_reader.Read() Then _Id = 0
 
             ' Each group sits in its own Try. A NULL or missing column leaves the previous field
             ' values, and both fields of the pair keep them because the user assignment follows
