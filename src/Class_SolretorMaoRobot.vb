@@ -367,7 +367,13 @@ Public Class Class_SolretorMaoRobot
 
         ' The link check counts every row in Tbl_Moldes_MaosRobot for this code, including links
         ' whose bitEliminado is 1, which GetListaByMolde does not return.
-        If isInMolde() Then
+        Dim associado As Boolean = isInMolde()
+
+        If Not String.IsNullOrEmpty(message) Then
+            Return resultado
+        End If
+
+        If associado Then
 
             ' The default button is No, so pressing Enter keeps the links and stops the deletion.
             If MsgBox("Esta mão de robot está associada a um ou mais moldes. Pretende desassociá-las?",
@@ -376,6 +382,10 @@ Public Class Class_SolretorMaoRobot
 
                 ' Vamos desassociar e continuar a função
                 desassociarMaoRobot()
+
+                If Not String.IsNullOrEmpty(message) Then
+                    Return resultado
+                End If
 
             Else
 
@@ -421,13 +431,17 @@ Public Class Class_SolretorMaoRobot
         ' code was changed to one not yet in the table goes to insert().
         Dim novo As Boolean? = isNew()
 
+        If Not String.IsNullOrEmpty(message) Then
+            Return resultado
+        End If
+
         If novo Then
             resultado = insert()
         ElseIf Not novo Then
-            ' The code exists but _id is still 0, so this object was not loaded from that row (for
-            ' example one taken from GetLista). It is refused as a duplicate code instead of being
-            ' updated.
-            If _id = 0 Then
+            ' The code exists but belongs to another row, or _id is still 0 so this object was not
+            ' loaded from that row (for example one taken from GetLista). It is refused as a
+            ' duplicate code instead of being updated.
+            If _id = 0 OrElse getDados(_codigo).id <> _id Then
                 message = Class_SolretorMaoRobot.Mensagens.msg_save_error & vbNewLine &
                           "Código já existente."
                 Return resultado
@@ -477,7 +491,7 @@ Public Class Class_SolretorMaoRobot
             tmp_SQLconnection = Nothing
         End Try
 
-        Return resultado
+        Return resultado.GetValueOrDefault(True)
 
     End Function
 
@@ -623,10 +637,10 @@ Public Class Class_SolretorMaoRobot
             tmp_SQLComand.CommandText = strSQL
             tmp_SQLComand.Parameters.Add("@Codigo", SqlDbType.VarChar).Value = If(_codigo, String.Empty)
             tmp_DataReader = tmp_SQLComand.ExecuteReader
-            tmp_DataReader.Read()
+            If Not tmp_DataReader.Read() Then _id = 0
 
-            ' If no row has this code, reading the first column throws and the outer catch ignores
-            ' it. The fields then keep their previous values; only a matching row replaces them.
+            ' If no row has this code, the id is reset to 0, reading the first column throws and the
+            ' outer catch ignores it. The other fields then keep their previous values.
             _id = tmp_DataReader("intId")
             _codigo = tmp_DataReader("strCodigo")
             _descricao = tmp_DataReader("strDescricao")
@@ -695,7 +709,7 @@ Public Class Class_SolretorMaoRobot
             tmp_SQLconnection = Nothing
         End Try
 
-        Return resultado
+        Return resultado.GetValueOrDefault(True)
 
     End Function
 
@@ -715,6 +729,8 @@ Public Class Class_SolretorMaoRobot
             tmp_SQLComand.ExecuteNonQuery()
 
         Catch ex As Exception
+            message = Class_SolretorMaoRobot.Mensagens.msg_delete_error & vbNewLine &
+                      "ERROR: " & ex.Message
 
         Finally
             tmp_SQLconnection.Close()
