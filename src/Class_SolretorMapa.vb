@@ -44,6 +44,7 @@ Public Class Class_SolretorMapa
             IdMapa = CType(sqlComm.ExecuteScalar(), Integer)
 
         Catch ex As Exception
+            IdMapa = 0
 
         Finally
             sqlConn.Close()
@@ -120,7 +121,12 @@ Public Class Class_SolretorMapa
             Return False
         End If
 
-        If isNew() Then
+        Dim novo As Boolean = isNew()
+        If Not String.IsNullOrEmpty(message) Then
+            Return False
+        End If
+
+        If novo Then
             If Not ExisteFamilia() Then
                 CriarFamilia()
             End If
@@ -131,6 +137,10 @@ Public Class Class_SolretorMapa
         End If
 
         Class_SolretorMapa.GetId(_Id, Familia, Nome)
+        If grava AndAlso _Id < 1 Then
+            message = Mensagens.msg_save_error
+            grava = False
+        End If
 
         If grava Then
             grava = GravarColunasIdentificadoras()
@@ -193,9 +203,10 @@ Public Class Class_SolretorMapa
 
         Next
 
-        Me.Permissoes.AddRange(permissoesPai)
+        Dim todasPermissoes As New List(Of Permissao)(Me.Permissoes)
+        todasPermissoes.AddRange(permissoesPai)
 
-        For Each itemPermissao In Me.Permissoes
+        For Each itemPermissao In todasPermissoes
             If itemPermissao.IdMapa < 1 Then
                 itemPermissao.IdMapa = Me.Id
             End If
@@ -346,7 +357,7 @@ Public Class Class_SolretorMapa
             sqlConn = Nothing
         End Try
 
-        Return check.Value
+        Return check.GetValueOrDefault()
     End Function
 
     Public Function elimina() As Boolean
@@ -420,10 +431,11 @@ Public Class Class_SolretorMapa
             sqlConn.Open()
             sqlComm.Connection = sqlConn
 
-            sqlComm.CommandText = "SELECT intId, strQuery FROM Tbl_Mapas_Listagens WHERE strFamiliaMapa = @Familia AND strNomeMapa = @NomeMapa" + If(IdPerfil.HasValue, " AND intId IN (SELECT intIdMapa FROM Tbl_Mapas_Perfis)", "")
+            sqlComm.CommandText = "SELECT intId, strQuery FROM Tbl_Mapas_Listagens WHERE strFamiliaMapa = @Familia AND strNomeMapa = @NomeMapa" + If(IdPerfil.HasValue, " AND intId IN (SELECT intIdMapa FROM Tbl_Mapas_Perfis WHERE intIdPerfil = @IdPerfil)", "")
 
             sqlComm.Parameters.Add("@Familia", SqlDbType.NVarChar).Value = Me.Familia
             sqlComm.Parameters.Add("@NomeMapa", SqlDbType.NVarChar).Value = Me.Nome
+            If IdPerfil.HasValue Then sqlComm.Parameters.Add("@IdPerfil", SqlDbType.Int).Value = IdPerfil.Value
 
             dr = sqlComm.ExecuteReader
 
@@ -440,7 +452,8 @@ Public Class Class_SolretorMapa
             dr.Close()
 
         Catch ex As Exception
-
+            Mapa.message = ex.Message
+            message = ex.Message
         Finally
             sqlConn.Close()
 
@@ -622,7 +635,7 @@ Public Class Class_SolretorMapa
 
             Return True
         End Function
-        Private Function isNew() As Boolean
+        Private Function isNew() As Boolean?
             Dim check As Boolean? = True
 
             Dim sqlConn As New SqlConnection(Class_SolretorGlobais.conexao)
@@ -651,7 +664,7 @@ Public Class Class_SolretorMapa
                 sqlConn = Nothing
             End Try
 
-            Return check.Value
+            Return check
         End Function
 
         Public Function insert() As Boolean
@@ -903,7 +916,7 @@ Public Class Class_SolretorMapa
 
             Return True
         End Function
-        Private Function isNew() As Boolean
+        Private Function isNew() As Boolean?
             Dim check As Boolean? = True
 
             Dim sqlConn As New SqlConnection(Class_SolretorGlobais.conexao)
@@ -929,7 +942,7 @@ Public Class Class_SolretorMapa
                 sqlConn = Nothing
             End Try
 
-            Return check.Value
+            Return check
         End Function
         Public Function insert() As Boolean
             insert = False
@@ -989,8 +1002,10 @@ Public Class Class_SolretorMapa
 
                 sqlComm.Parameters.Add("@NomeFiltro", SqlDbType.NVarChar).Value = _NomeFiltro
                 sqlComm.Parameters.Add("@UserAlteracao", SqlDbType.NVarChar).Value = Class_SolretorGlobais.GlobalUtilizador
-                sqlComm.Parameters.Add("@UserEliminado", SqlDbType.NVarChar).Value = If(_Eliminado = True, Class_SolretorGlobais.GlobalUtilizador, Nothing)
-                sqlComm.Parameters.Add("@DataEliminado", SqlDbType.NVarChar).Value = If(_Eliminado = True, "GETDATE()", Nothing)
+                sqlComm.Parameters.Add("@UserEliminado", SqlDbType.NVarChar).Value = If(_Eliminado = True, CObj(Class_SolretorGlobais.GlobalUtilizador), DBNull.Value)
+                sqlComm.Parameters.Add("@DataEliminado", SqlDbType.DateTime).Value = If(_Eliminado = True, CObj(DateTime.Now), DBNull.Value)
+                sqlComm.Parameters.Add("@Coluna", SqlDbType.NVarChar).Value = _NomeColuna
+                sqlComm.Parameters.Add("@IdMapa", SqlDbType.Int).Value = _IdMapa
                 sqlComm.Parameters.Add("@bitEliminado", SqlDbType.NVarChar).Value = _Eliminado
                 sqlComm.Parameters.Add("@Obrigatorio", SqlDbType.Bit).Value = _Obrigatorio
 
@@ -1222,7 +1237,7 @@ Public Class Class_SolretorMapa
 
             Return True
         End Function
-        Private Function isNew() As Boolean
+        Private Function isNew() As Boolean?
             Dim check As Boolean? = True
 
             Dim sqlConn As New SqlConnection(Class_SolretorGlobais.conexao)
@@ -1236,7 +1251,7 @@ Public Class Class_SolretorMapa
 
                 sqlComm.Parameters.Add("@Coluna", SqlDbType.NVarChar).Value = NomeColuna
                 sqlComm.Parameters.Add("@IdMapa", SqlDbType.NVarChar).Value = IdMapa
-                sqlComm.Parameters.Add("@Formulario", SqlDbType.NVarChar).Value = IdMapa
+                sqlComm.Parameters.Add("@Formulario", SqlDbType.NVarChar).Value = NomeFormulario
                 check = CType(sqlComm.ExecuteScalar(), Boolean?)
 
             Catch ex As Exception
@@ -1249,7 +1264,7 @@ Public Class Class_SolretorMapa
                 sqlConn = Nothing
             End Try
 
-            Return check.Value
+            Return check
         End Function
         Public Function insert() As Boolean
             insert = False
@@ -1306,8 +1321,10 @@ Public Class Class_SolretorMapa
                 sqlComm.CommandText = "UPDATE Tbl_Mapas_Colunas_Identificadoras SET strUserAlteracao = @UserAlteracao, dtmDataAlteracao = GETDATE(), strUserEliminado = @UserEliminado, dtmDataEliminado = @DataEliminado, bitEliminado = @bitEliminado WHERE strNomeColuna = @Coluna AND intIdMapa = @IdMapa"
 
                 sqlComm.Parameters.Add("@UserAlteracao", SqlDbType.NVarChar).Value = Class_SolretorGlobais.GlobalUtilizador
-                sqlComm.Parameters.Add("@UserEliminado", SqlDbType.NVarChar).Value = If(Eliminado = True, Class_SolretorGlobais.GlobalUtilizador, Nothing)
-                sqlComm.Parameters.Add("@DataEliminado", SqlDbType.NVarChar).Value = If(Eliminado = True, "GETDATE()", Nothing)
+                sqlComm.Parameters.Add("@UserEliminado", SqlDbType.NVarChar).Value = If(Eliminado = True, CObj(Class_SolretorGlobais.GlobalUtilizador), DBNull.Value)
+                sqlComm.Parameters.Add("@DataEliminado", SqlDbType.DateTime).Value = If(Eliminado = True, CObj(DateTime.Now), DBNull.Value)
+                sqlComm.Parameters.Add("@Coluna", SqlDbType.NVarChar).Value = NomeColuna
+                sqlComm.Parameters.Add("@IdMapa", SqlDbType.Int).Value = IdMapa
                 sqlComm.Parameters.Add("@bitEliminado", SqlDbType.NVarChar).Value = Eliminado
 
                 afected = sqlComm.ExecuteNonQuery()
