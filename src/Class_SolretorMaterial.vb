@@ -73,6 +73,7 @@ Public Class Class_SolretorMaterial
         If Not validate_save() Then Return ret
 
         Dim novo As Boolean? = isNew()
+        If Not String.IsNullOrEmpty(message) Then Return ret
         ' isNew returns a plain Boolean, so exactly one of these branches runs.
         If novo Then
             ret = insert()
@@ -88,7 +89,7 @@ Public Class Class_SolretorMaterial
         End If
 
         If ret Then
-            GravarTipos()
+            ret = GravarTipos()
             If afected_rows > 0 Then
             End If
         End If
@@ -109,15 +110,17 @@ Public Class Class_SolretorMaterial
         ' Each Tipo is stored under its own Material value. A Tipo whose Material differs from
         ' this Codigo is saved under another material and will not come back in Tipos after the
         ' reload.
+        Dim ok As Boolean = True
         For Each _tipo In Tipos
-            ' A failing subtype does not stop the loop or change the result. Its error is only in
-            ' that Tipo's message.
+            ' A failing subtype does not stop the loop, but it makes the result False and its
+            ' error is copied to message.
             If Not _tipo.grava Then
-
+                ok = False
+                message = Mensagens.msg_save_error & vbCrLf & _tipo.message
             End If
         Next
 
-        Return True
+        Return ok
     End Function
 
     ''' <summary>
@@ -231,7 +234,7 @@ Public Class Class_SolretorMaterial
             conn = Nothing
         End Try
 
-        Return ret
+        Return ret.GetValueOrDefault()
     End Function
 
     Private Function insert() As Boolean
@@ -617,7 +620,7 @@ Public Class Class_SolretorMaterial
                 conn = Nothing
             End Try
 
-            Return ret
+            Return ret.GetValueOrDefault()
         End Function
 
         ''' <summary>
@@ -631,7 +634,9 @@ Public Class Class_SolretorMaterial
 
             If Not validate_save() Then Return ret
 
-            If isNew() Then
+            Dim novo As Boolean = isNew()
+            If Not String.IsNullOrEmpty(message) Then Return ret
+            If novo Then
                 ret = insert()
             Else
                 ret = update()
@@ -705,13 +710,14 @@ Public Class Class_SolretorMaterial
                 SqlCom.Connection = conn
 
                 SqlCom.CommandText = "UPDATE Tbl_Materiais_Tipos " &
-                    "SET strDescricao = @Descricao, fltDensidade = @Densidade, dtmDataAlteracao = GETDATE(), strUserAlteracao = @User " &
+                    "SET strDescricao = @Descricao, fltDensidade = @Densidade, bitDefault = @Default, dtmDataAlteracao = GETDATE(), strUserAlteracao = @User " &
                     "WHERE intId = @Id"
                 ' The update matches by Id, so the object must have been loaded, with Id set, for
-                ' a row to change. bitDefault is not part of this update.
+                ' a row to change.
                 SqlCom.Parameters.Add("@Id", SqlDbType.Int).Value = _Id
                 SqlCom.Parameters.Add("@Descricao", SqlDbType.NVarChar).Value = _Descricao
                 SqlCom.Parameters.Add("@Densidade", SqlDbType.Decimal).Value = _Densidade
+                SqlCom.Parameters.Add("@Default", SqlDbType.Bit).Value = _Default
                 SqlCom.Parameters.Add("@User", SqlDbType.NVarChar).Value = Class_SolretorGlobais.GlobalUtilizador
                 afected_rows = SqlCom.ExecuteNonQuery
                 ret = True
