@@ -550,7 +550,7 @@ Public Class Class_SolretorMolde
                                 & "strDescricao AS [col_desc_maquina], " _
                                 & "CASE WHEN EXISTS(SELECT strMaquina FROM Tbl_Moldes_Maquina WHERE strMaquina = strCodigo AND strMolde = @Molde) " _
                                     & "   THEN (SELECT dtmDataRegisto FROM Tbl_Moldes_Maquina WHERE strMaquina = strCodigo AND strMolde = @Molde) " _
-                                    & "   ELSE '' END AS [col_data], " _
+                                    & "   ELSE NULL END AS [col_data], " _
                                 & "CASE WHEN EXISTS(SELECT strMaquina FROM Tbl_Moldes_Maquina WHERE strMaquina = strCodigo AND strMolde = @Molde) " _
                                     & "   THEN (SELECT strUserRegisto FROM Tbl_Moldes_Maquina WHERE strMaquina = strCodigo AND strMolde = @Molde) " _
                                     & "   ELSE '' END AS [col_user], " _
