@@ -119,7 +119,7 @@ Public Class Class_SolretorOperacao
 #Region "Static Methods"
 
     ''' <summary>
-    ''' Loads into this instance. With no row for the code, the previous values stay, Id included.
+    ''' Loads into this instance. With no row for the code, Id is reset to 0 and the other values stay.
     ''' </summary>
     Public Sub Find(codigo)
         Me.Codigo = codigo
@@ -365,7 +365,13 @@ Public Class Class_SolretorOperacao
 
         'Tipo de gravação.
 
-        Select Case isNew()
+        Dim novo As Boolean = isNew()
+
+        If Not String.IsNullOrEmpty(message) Then
+            Return result
+        End If
+
+        Select Case novo
 
             ' isNew looks up Codigo, not Id. Giving a loaded operation a code not yet in the table
             ' therefore inserts a new row and leaves the old one. The update branch only runs when
@@ -478,7 +484,7 @@ Public Class Class_SolretorOperacao
             result = oCommand.ExecuteScalar
 
         Catch ex As Exception
-            result = Nothing
+            result = False
             message = ex.Message
 
         Finally
@@ -660,12 +666,12 @@ Public Class Class_SolretorOperacao
 
             oReader = oCommand.ExecuteReader
 
-            oReader.Read()
+            If Not oReader.Read() Then Me._Id = 0
 
-            ' The result of Read is not checked. With no row for this code, the first access
-            ' throws, the Try swallows it, and every property keeps its previous value, Id
-            ' included. Each group has its own Try, so a NULL in one group, such as the alteration
-            ' date of a never-edited row, only stops that group.
+            ' With no row for this code, Id is reset to 0, the first access throws, the Try
+            ' swallows it, and every other property keeps its previous value. Each group has its
+            ' own Try, so a NULL in one group, such as the alteration date of a never-edited row,
+            ' only stops that group.
             Try
                 Me._Id = oReader("intId")
                 Me._Codigo = oReader("strCodigo")
@@ -675,6 +681,7 @@ Public Class Class_SolretorOperacao
                 Me._Externo = oReader("bitExterno")
                 Me._TempoSetup = oReader("intTempoSetup")
                 Me._QtdMinRentavel = oReader("fltQtdMinRentavel")
+                Me._Seccao = oReader("intSeccao")
 
             Catch ex As Exception
 
@@ -998,7 +1005,13 @@ Public Class Class_SolretorOperacao
 
             Me.Id = GetDados(Me.Artigo, Me.Operacao, Me.kg).Id
 
-            Select Case isNew()
+            Dim novo As Boolean = isNew()
+
+            If Not String.IsNullOrEmpty(message) Then
+                Return result
+            End If
+
+            Select Case novo
 
                 Case True
 
@@ -1106,7 +1119,7 @@ Public Class Class_SolretorOperacao
                 result = oCommand.ExecuteScalar
 
             Catch ex As Exception
-                result = Nothing
+                result = False
                 message = ex.Message
 
             Finally
@@ -1205,7 +1218,7 @@ Public Class Class_SolretorOperacao
                 oCommand.Parameters.Add("@Exclusivo", SqlDbType.Bit).Value = Me.Exclusivo
                 oCommand.Parameters.Add("@User", SqlDbType.VarChar).Value = GlobalUtilizador
                 oCommand.Parameters.Add("@Eliminado", SqlDbType.Bit).Value = Me.Eliminado
-                oCommand.Parameters.Add("@UserEliminado", SqlDbType.VarChar).Value = If(Eliminado, GlobalUtilizador, "NULL")
+                oCommand.Parameters.Add("@UserEliminado", SqlDbType.VarChar).Value = If(Eliminado, CObj(GlobalUtilizador), DBNull.Value)
                 oCommand.Parameters.Add("@Id", SqlDbType.Int).Value = Me.Id
 
                 afected_rows = oCommand.ExecuteNonQuery()
