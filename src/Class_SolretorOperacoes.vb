@@ -7,7 +7,7 @@ Imports System.Data.Common
 
 ''' <summary>
 ''' Each method opens its own connection from Class_SolretorGlobais.conexao and closes it before
-''' returning. Errors are shown in a message box and not rethrown.
+''' returning. Errors are shown in a message box; a failed insert, update or delete is then rethrown.
 ''' </summary>
 Public Class Class_SolretorOperacoes
     'Variavel global para guardar o objecto command.
@@ -53,6 +53,7 @@ Public Class Class_SolretorOperacoes
             cmnd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Throw
         Finally
             'Fechar conexao
             cmn.Close()
@@ -102,6 +103,7 @@ Public Class Class_SolretorOperacoes
             cmnd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Throw
         Finally
             'Fechar conexao
             cmn.Close()
@@ -114,7 +116,7 @@ Public Class Class_SolretorOperacoes
         Try
             ' The @id, @codigo and @descricao parameters stay attached to cmnd, so the
             ' notification uses distinct names. This insert runs even when the UPDATE matched no
-            ' row or raised an error.
+            ' row.
             cmnd.Connection = cmn
             cmnd.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, @descricaoNoti, 'Gestão de Operações', 'Atualização de tipo de operação', @utilizadorNoti, @dataNoti)"
             cmnd.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
@@ -181,6 +183,7 @@ Public Class Class_SolretorOperacoes
             cmnd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message + vbNewLine + ex.StackTrace)
+            Throw
         Finally
             'Fechar conexao
             cmn.Close()
@@ -192,7 +195,7 @@ Public Class Class_SolretorOperacoes
         'Executar o comando
         Try
             ' The parameters from the DELETE remain on cmnd, hence the separate *Noti names. The
-            ' notification is written even if the DELETE failed or removed nothing.
+            ' notification is written even if the DELETE removed nothing.
             cmnd.Connection = cmn
             cmnd.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, @descricaoNoti, 'Gestão de Operações', 'Remoção de tipo de operação', @utilizadorNoti, @dataNoti)"
             cmnd.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
