@@ -454,9 +454,8 @@ Public Class Class_SolretorOrdem
                 " WHERE strMaquina = @Maquina AND dtmDataInicio <= @Data AND dtmDataFim > @Data" &
                 ") THEN CAST(1 AS BIT) ELSE CAST(0 AS BIT) END"
             cmd.Parameters.Add("@Maquina", SqlDbType.NVarChar).Value = maquina
-            ' SqlDbType.Date drops the time, so the check is made at midnight of that day whatever
-            ' time [data] holds.
-            cmd.Parameters.Add("@Data", SqlDbType.Date).Value = [data]
+            ' SqlDbType.DateTime keeps the time, so the check is made at the moment [data] holds.
+            cmd.Parameters.Add("@Data", SqlDbType.DateTime).Value = [data]
             retorno = cmd.ExecuteScalar
         Catch ex As Exception
 
@@ -1283,6 +1282,8 @@ Public Class Class_SolretorOrdem
                 dataAdapter.Fill(retorno)
             Catch ex As SqlException
                 MsgBox(ex.Message)
+            Finally
+                cn.Close()
             End Try
 
             Return retorno
@@ -1395,7 +1396,7 @@ Public Class Class_SolretorOrdem
 
             Dim novo As Boolean? = isNew()
 
-            If Not validate_save(novo) Then Return False
+            If Not String.IsNullOrEmpty(message) OrElse Not validate_save(novo) Then Return False
 
             If novo Then
                 retorno = insert()
@@ -1416,7 +1417,7 @@ Public Class Class_SolretorOrdem
         ''' <summary>
         ''' True when no production row holds the hash.
         ''' </summary>
-        Private Function isNew() As Boolean
+        Private Function isNew() As Boolean?
             Dim retorno As Boolean? = True
             Dim cn As New SqlConnection(conexao)
             Dim cmd As New SqlCommand()
