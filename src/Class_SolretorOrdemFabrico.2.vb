@@ -86,7 +86,14 @@ Partial Public Class Class_SolretorOrdemFabrico
             ' When DataLimite is Nothing, the column is set to NULL.
             command.Parameters.Add("@DataLimite", SqlDbType.Date).Value = If(DataLimite, DBNull.Value)
             ' Stored as 100 ns ticks; for example, 2 h 30 min is 90,000,000,000.
-            command.Parameters.Add("@DuracaoTicks", SqlDbType.BigInt).Value = Duracao.Ticks
+            ' Duracao holds the net duration, so the interruptions are added back to store the total.
+            Dim duracaoTotal As TimeSpan = Duracao
+            If Interrupcoes IsNot Nothing Then
+                For Each I As Interrupcao In Interrupcoes
+                    duracaoTotal = duracaoTotal.Add(I.Duracao)
+                Next
+            End If
+            command.Parameters.Add("@DuracaoTicks", SqlDbType.BigInt).Value = duracaoTotal.Ticks
 
             command.Parameters.Add("@Alteracao_User", SqlDbType.VarChar).Value = Class_SolretorGlobais.GlobalUtilizador
 
@@ -230,12 +237,9 @@ Partial Public Class Class_SolretorOrdemFabrico
                 TrabalhaPontes = reader("bitTrabalhaPontes")
                 TrabalhaFeriados = reader("bitTrabalhaFeriados")
 
-                ' If dtmDataInicio or dtmDataFim is NULL, the conversion throws and the rest of
-                ' this block is skipped without notice, so Duracao keeps its previous value.
+                ' If dtmDataInicio or dtmDataFim is NULL, the conversion throws after Duracao is
+                ' set and the rest of this block is skipped without notice.
                 Try
-                    DataInicio = reader("dtmDataInicio")
-                    DataFim = reader("dtmDataFim")
-
                     ' Net duration is the stored total minus every interruption. For example, 8 h
                     ' stored with interruptions of 30 min and 15 min gives 7 h 15 min.
                     Duracao = TimeSpan.FromTicks(reader("intDuracaoTicks"))
@@ -243,6 +247,9 @@ Partial Public Class Class_SolretorOrdemFabrico
                     For Each I As Interrupcao In Interrupcoes
                         Duracao = Duracao.Subtract(I.Duracao)
                     Next
+
+                    DataInicio = reader("dtmDataInicio")
+                    DataFim = reader("dtmDataFim")
 
                 Catch ex As Exception
 
@@ -334,7 +341,7 @@ Partial Public Class Class_SolretorOrdemFabrico
                 ' the first number is 1. The inner Catch also yields 1 if the conversion fails. An
                 ' error elsewhere returns 0.
                 ret = CInt(command.ExecuteScalar) + 1
-            Catch ex As Exception
+            Catch ex As InvalidCastException
                 ret = 1
             End Try
 
