@@ -18,8 +18,8 @@ Partial Public Class Class_SolretorOrdemFabrico
                 novo_solretor.TipoDoc = _TipoDoc
                 novo_solretor.Ano = _Ano
                 novo_solretor.Numero = _Numero_Int
-                ' If a column is missing or DBNull, the assignment throws and is swallowed; the
-                ' fields not yet set keep their defaults and the record is still saved.
+                ' If a column is missing or DBNull (other than the notes), the assignment throws
+                ' and the packaging is not saved.
                 Try
                     novo_solretor.CodArtigo = _Artigo
                     novo_solretor.CodEmb = R.Item("CodEmb")
@@ -28,10 +28,11 @@ Partial Public Class Class_SolretorOrdemFabrico
                     novo_solretor.Etiquetas = R.Item("Etiquetas")
                     novo_solretor.Logistico = R.Item("Logistico")
                     novo_solretor.Eliminado = R.Item("Eliminado")
-                    novo_solretor.Observacoes = R.Item("Observacoes")
+                    novo_solretor.Observacoes = If(IsDBNull(R.Item("Observacoes")), "", R.Item("Observacoes"))
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, vbCritical, "CYBEZO")
+                    Return False
                 End Try
                 ' Saving stops at the first failure. Rows saved before it stay saved unless the
                 ' caller's transaction is rolled back.
@@ -463,12 +464,12 @@ Partial Public Class Class_SolretorOrdemFabrico
                 cmd.Connection = connSQL
                 ' The value is 3600 / (intCiclos × fltTempoCiclo). For example, 2 cycles of 30
                 ' gives 3600 / 60 = 60. The float casts avoid integer division, and the row with
-                ' the largest value is returned.
+                ' the smallest value is returned.
                 cmd.CommandText = "SELECT TOP 1 CAST(3600 AS float) / CAST(l.intCiclos*c.fltTempoCiclo AS float) AS [Cadencia]" &
                             " FROM Mov_OrdensFabrico_Lin l JOIN Mov_OrdensFabrico_Cab c" &
                             " ON l.strHashCab = c.strHash" &
                             " GROUP BY l.intCiclos, c.fltTempoCiclo, c.strHash" &
-                            " HAVING c.strHash = @Hash ORDER BY [Cadencia] DESC"
+                            " HAVING c.strHash = @Hash ORDER BY [Cadencia] ASC"
 
                 cmd.Parameters.Add("@Hash", SqlDbType.NVarChar).Value = hash_ordem
 
@@ -498,7 +499,7 @@ Partial Public Class Class_SolretorOrdemFabrico
                 ' The reject percentage is QtdQuebras / (QtdQuebras + QtdProduzida) × 100. For
                 ' example, 50 breaks and 950 produced gives 5. The row is picked by the most
                 ' breaks, not by the highest percentage.
-                cmd.CommandText = "SELECT TOP 1 (CAST(QtdQuebras AS float) / (CAST(QtdQuebras AS float) + CAST(QtdProduzida AS float))) * CAST(100 AS float) AS fltRejeicao FROM USR_SOLRETOR3_VIEW_OrdensFabrico_Producao " &
+                cmd.CommandText = "SELECT TOP 1 (CAST(QtdQuebras AS float) / NULLIF(CAST(QtdQuebras AS float) + CAST(QtdProduzida AS float), 0)) * CAST(100 AS float) AS fltRejeicao FROM USR_SOLRETOR3_VIEW_OrdensFabrico_Producao " &
                                   "WHERE strHashCab = @Hash ORDER BY QtdQuebras DESC"
 
                 cmd.Parameters.Add("@Hash", SqlDbType.NVarChar).Value = hash_ordem
@@ -520,8 +521,7 @@ Partial Public Class Class_SolretorOrdemFabrico
         Partial Public Class Embalamento
 
             ''' <summary>
-            ''' These defaults are what gets saved for any field that TratarEmbalamentos could not
-            ''' read from its source row.
+            ''' These are the defaults of a new packaging record.
             ''' </summary>
             Public Property Id As Integer = 0
             Public Property HashOF As String = String.Empty
