@@ -67,6 +67,7 @@ Partial Public Class Class_SolretorOrdemFabrico
                 ' The conn and trans are passed on so the existence check, the write and the
                 ' reload all run inside the caller's transaction and see its uncommitted rows.
                 Dim SqlInsert As Boolean? = isNew(conn, trans)
+                If Not String.IsNullOrEmpty(message) Then Return False
 
                 ' A new line that is already flagged as deleted is not inserted. The result stays
                 ' False and message stays empty.
@@ -167,7 +168,7 @@ Partial Public Class Class_SolretorOrdemFabrico
                     conn2 = Nothing
                 End Try
 
-                Return bNew.Value
+                Return bNew.GetValueOrDefault()
 
             End Function
 
@@ -444,7 +445,7 @@ Partial Public Class Class_SolretorOrdemFabrico
                 cmd.Connection = If(conn, conn2)
                 If trans IsNot Nothing Then cmd.Transaction = trans
 
-                Dim dr As SqlDataReader
+                Dim dr As SqlDataReader = Nothing
 
                 Try
                     ' There is no filter on bitEliminado, so soft-deleted lines are included.
@@ -490,8 +491,8 @@ Partial Public Class Class_SolretorOrdemFabrico
                             Catch ex As Exception
                             End Try
 
-                            ' If this conversion fails, the outer Catch ends the loop. The list is
-                            ' returned with the rows read so far.
+                            ' If this conversion fails, the outer Catch ends the loop and the
+                            ' error is passed on to the caller.
                             .Eliminado = CBool(dr("Eliminado"))
                             Try
                                 .DataEliminado = CType(dr("DataEliminado"), Date?)
@@ -507,7 +508,9 @@ Partial Public Class Class_SolretorOrdemFabrico
 
                     dr.Close()
                 Catch ex As Exception
+                    Throw
                 Finally
+                    If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
                     conn2.Close()
                     dr = Nothing
                     cmd = Nothing
