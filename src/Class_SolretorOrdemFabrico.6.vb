@@ -244,8 +244,8 @@ Partial Public Class Class_SolretorOrdemFabrico
             Dim cmd As New SqlCommand()
             Dim rd As SqlDataReader
 
-            ' Every exception is swallowed. A failed open returns an empty list, and a failure
-            ' mid-read returns only the rows added before it.
+            ' Every exception is shown in a message box and not rethrown. A failed open returns an
+            ' empty list, and a failure mid-read returns only the rows added before it.
             Try
 
                 'Abre conecção
@@ -300,10 +300,9 @@ Partial Public Class Class_SolretorOrdemFabrico
                     composto.Observacoes = IIf(IsDBNull(rd.Item("strObservacoes")), "", rd.Item("strObservacoes"))
                     composto.Molde = IIf(IsDBNull(rd.Item("strMolde")), "", rd.Item("strMolde"))
                     Try
-                        ' A NULL date turns into "", which cannot convert to Date and throws. The
-                        ' empty Catch then leaves DataRegisto as Nothing and also skips the next
-                        ' line, so UserRegisto stays empty even when its column has a value.
-                        composto.DataRegisto = IIf(IsDBNull(rd.Item("dtmDataRegisto")), "", rd.Item("dtmDataRegisto"))
+                        ' A NULL date becomes Nothing, so DataRegisto stays empty and UserRegisto
+                        ' is still read.
+                        composto.DataRegisto = IIf(IsDBNull(rd.Item("dtmDataRegisto")), Nothing, rd.Item("dtmDataRegisto"))
                         composto.UserRegisto = IIf(IsDBNull(rd.Item("strUserRegisto")), "", rd.Item("strUserRegisto"))
                     Catch ex As Exception
                     End Try
@@ -315,6 +314,7 @@ Partial Public Class Class_SolretorOrdemFabrico
 
 
             Catch ex As Exception
+                MsgBox(ex.Message)
             Finally
 
                 ' This closes the connection on every path. When an exception interrupts the read,
@@ -392,6 +392,7 @@ Partial Public Class Class_SolretorOrdemFabrico
             Catch ex As Exception
                 ' Any error reports the row as existing, so grava skips the insert instead of
                 ' attempting it.
+                message = Mensagens.msg_save_error & vbCrLf & "ERROR: " & ex.Message
                 resultado = False
             Finally
                 'Fecha conecção e liberta comando.
@@ -413,8 +414,8 @@ Partial Public Class Class_SolretorOrdemFabrico
 
             'Declara resultado,afected_rows e inicializa a false
             Dim resultado As Boolean = False
-            ' This only inserts. When the key already exists, or isNew fails, nothing is written,
-            ' the result is False and message is not set. getdata still runs afterwards and
+            ' This only inserts. When the key already exists, or isNew fails, nothing is written
+            ' and the result is False; message is set only when isNew fails. getdata still runs afterwards and
             ' reloads the stored row into this object. afected_rows is reset here but message is
             ' not, so message may still hold text from an earlier call.
             afected_rows = 0
@@ -467,8 +468,9 @@ Partial Public Class Class_SolretorOrdemFabrico
                 Return False
             End If
 
-            ' This fails without setting message, so the caller sees whatever message held before.
+            ' There is no specific message for an invalid number, so the generic save error is used.
             If _Numero < 1 Then
+                message = Mensagens.msg_save_error
                 Return False
             End If
 
@@ -622,18 +624,15 @@ Partial Public Class Class_SolretorOrdemFabrico
                         _Preco = rd.Item("fltPreco")
                         _Unidade = IIf(IsDBNull(rd.Item("strCodUnidade")), "", rd.Item("strCodUnidade"))
                         _Estufa = rd.Item("bitEstufa")
-                        ' Unlike GetCompostos, these two columns have no DBNull check. A NULL
-                        ' throws into the outer Catch, which leaves the fields above already
-                        ' overwritten and the fields below with their old values.
-                        _EstufaTemperatura = rd.Item("fltEstufaTemperatura")
-                        _EstufaTempo = rd.Item("intEstufaTempo")
+                        ' As in GetCompostos, a NULL in these two columns becomes 0.
+                        _EstufaTemperatura = IIf(IsDBNull(rd.Item("fltEstufaTemperatura")), 0, rd.Item("fltEstufaTemperatura"))
+                        _EstufaTempo = IIf(IsDBNull(rd.Item("intEstufaTempo")), 0, rd.Item("intEstufaTempo"))
                         _Observacoes = IIf(IsDBNull(rd.Item("strObservacoes")), "", rd.Item("strObservacoes"))
                         _Molde = IIf(IsDBNull(rd.Item("strMolde")), "", rd.Item("strMolde"))
                         Try
-                            ' As in GetCompostos, a NULL date throws on the "" fallback, so
-                            ' _DataRegisto keeps its previous value and _UserRegisto is not read
-                            ' at all.
-                            _DataRegisto = IIf(IsDBNull(rd.Item("dtmDataRegisto")), "", rd.Item("dtmDataRegisto"))
+                            ' As in GetCompostos, a NULL date becomes Nothing and _UserRegisto is
+                            ' still read.
+                            _DataRegisto = IIf(IsDBNull(rd.Item("dtmDataRegisto")), Nothing, rd.Item("dtmDataRegisto"))
                             _UserRegisto = IIf(IsDBNull(rd.Item("strUserRegisto")), "", rd.Item("strUserRegisto"))
                         Catch ex As Exception
                         End Try
