@@ -239,8 +239,8 @@ Partial Public Class Class_SolretorOrdemFabrico
 
             ''' <summary>
             ''' Returns the lines of one order. Null key strings are sent as empty strings rather
-            ''' than DBNull. Any error is swallowed: the list holds only the rows read before it,
-            ''' and is empty if the connection or query failed.
+            ''' than DBNull. Any error is passed on to the caller, so a returned list holds every
+            ''' row read for the order.
             ''' </summary>
             Public Shared Function GetLinhas(ByVal codEmp As String, ByVal tipoDoc As String, ByVal ano As String, ByVal numero As Integer, Optional incluirEliminadas As Boolean = False) As List(Of Linha)
 
@@ -335,6 +335,7 @@ Partial Public Class Class_SolretorOrdemFabrico
                     reader.Close()
 
                 Catch ex As Exception
+                    Throw
                 Finally
                     ' Runs on every path; the returned list is never Nothing.
                     conn.Close()
@@ -379,14 +380,37 @@ Partial Public Class Class_SolretorOrdemFabrico
                 End Try
             End Function
             ''' <summary>
-            ''' Uses this line's order key. Componente is not part of the lookup.
+            ''' Uses this line's full key, Componente included.
             ''' </summary>
             Public Function GetTimeStamp() As Byte()
-                Return GetTimeStamp(_CodEmp, _TipoDoc, _Ano, _Numero)
+                GetTimeStamp = Nothing
+                Dim conn As New SqlClient.SqlConnection(Class_SolretorGlobais.conexao)
+                Dim cmd As New SqlClient.SqlCommand
+                Try
+                    conn.Open()
+                    cmd.Connection = conn
+                    With cmd
+                        .CommandText = "SELECT updateStamp FROM Mov_OrdensFabrico_Formula " &
+                            "WHERE strCodEmp = @CodEmp AND strTipoDoc = @TipoDoc AND strAno = @Ano AND intNumero = @Numero AND strComponente = @Componente"
+
+                        .Parameters.Add("@CodEmp", SqlDbType.VarChar).Value = If(_CodEmp, "")
+                        .Parameters.Add("@TipoDoc", SqlDbType.VarChar).Value = If(_TipoDoc, "")
+                        .Parameters.Add("@Ano", SqlDbType.VarChar).Value = If(_Ano, "")
+                        .Parameters.Add("@Numero", SqlDbType.Int).Value = _Numero
+                        .Parameters.Add("@Componente", SqlDbType.VarChar).Value = If(_Componente, "")
+                    End With
+                    GetTimeStamp = CType(cmd.ExecuteScalar, Byte())
+
+                Catch ex As Exception
+                Finally
+                    conn.Close()
+                    cmd = Nothing
+                    conn = Nothing
+                End Try
             End Function
             ''' <summary>
-            ''' Returns True when no row exists for the five-part key. Any query error returns
-            ''' False, which makes grava take the update path.
+            ''' Returns True when no row exists for the five-part key. Any query error is passed
+            ''' on to the caller.
             ''' </summary>
             Private Function isNew(Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) As Boolean
 
@@ -426,6 +450,7 @@ Partial Public Class Class_SolretorOrdemFabrico
 
                 Catch ex As Exception
                     isNew = False
+                    Throw
                 Finally
                     cn.Close()
                     cmd = Nothing
