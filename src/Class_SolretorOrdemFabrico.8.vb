@@ -137,6 +137,7 @@ Partial Public Class Class_SolretorOrdemFabrico
                         reader.Close()
                     End Using
                 Catch ex As Exception
+                    Throw
                 Finally
                     ' Only the local connection is closed here. A connection passed in stays open
                     ' and remains the caller's to close.
