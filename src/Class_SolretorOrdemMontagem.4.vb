@@ -31,7 +31,7 @@ Partial Public Class Class_SolretorOrdemMontagem
             Try
                 sqlComm.CommandText = "SELECT intId, strCodEmp, strTipoDoc, strAno, intNumero, strCodArtigo, strCodComposto, strOperacao, intIdArtigo, intIdComposto, strHashCab, strNomeComposto, bitIndependente, " &
                                       "fltQtdNecessaria, fltQtdStock, fltQtdFalta, fltQtdProduzir, dtmDataQtds, fltPessoas, intTempoSetup, fltQtdMinRent, fltCustoOperacao, fltTempoPeca, CONVERT(BIT, bitExterno) AS [bitExterno], " &
-                                      "strObsInternas, strObsExternas, bitSelecionada, updateStamp, strHashIndependente, strNrDocIndependente, fltFator, bitEliminado " &
+                                      "strObsInternas, strObsExternas, bitSelecionada, updateStamp, strHashIndependente, strNrDocIndependente, fltFator, bitEliminado, dtmDataEliminado, strUserEliminado " &
                                       "FROM Mov_OrdensMontagem_Arvore " &
                                       "WHERE strCodEmp = @CodEmp AND strTipoDoc = @TipoDoc AND strAno = @Ano AND intNumero = @Numero" & If(ApenasSelecionados, " AND bitSelecionada = 1", "")
                 sqlComm.Parameters.Add("@CodEmp", SqlDbType.NVarChar).Value = codEmp
@@ -63,7 +63,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                         linha.QtdStock = CType(reader("fltQtdStock"), Decimal)
                         linha.QtdFalta = CType(reader("fltQtdFalta"), Decimal)
                         linha.QtdProduzir = CType(reader("fltQtdProduzir"), Decimal)
-                        linha.DataQtds = CType(reader("dtmDataQtds"), DateTime?)
+                        linha.DataQtds = If(IsDBNull(reader("dtmDataQtds")), Nothing, CType(reader("dtmDataQtds"), DateTime?))
                         linha.Selecionada = CType(reader("bitSelecionada"), Boolean)
                         linha.Operacao = CType(reader("strOperacao"), String)
                         linha.HashCab = CType(reader("strHashCab"), String)
@@ -265,7 +265,7 @@ Partial Public Class Class_SolretorOrdemMontagem
 
                 If Not l_indep.elimina(conn, trans) Then
                     Me.message = l_indep.message
-                    Exit For
+                    Return res
                 End If
             Next
 
@@ -316,8 +316,8 @@ Partial Public Class Class_SolretorOrdemMontagem
 
         ''' <summary>
         ''' A line is identified by company, type, year, number, article, composite and operation.
-        ''' Returns True when no such row exists. On error it returns False, which sends grava down
-        ''' the update path.
+        ''' Returns True when no such row exists. On error the exception is passed on to the
+        ''' caller.
         ''' </summary>
         Private Function isNew(Optional conn As SqlConnection = Nothing, Optional trans As SqlTransaction = Nothing) As Boolean
             Dim res As Boolean = True
@@ -343,7 +343,7 @@ Partial Public Class Class_SolretorOrdemMontagem
 
                 res = CType(sqlComm.ExecuteScalar(), Boolean)
             Catch ex As Exception
-                res = False
+                Throw
             Finally
                 sqlConn.Close()
                 sqlComm = Nothing
@@ -385,7 +385,10 @@ Partial Public Class Class_SolretorOrdemMontagem
                         iom.Hash = HashIndependente
 
                         iom = iom.GetDados(conn, trans)
-                        iom.elimina(conn, trans)
+                        If Not iom.elimina(conn, trans) Then
+                            Me.message = iom.message
+                            Return res
+                        End If
                         ' The hash is cleared before update so the stored row stops pointing at
                         ' the removed order.
                         _HashIndependente = ""
@@ -401,11 +404,11 @@ Partial Public Class Class_SolretorOrdemMontagem
 
                         'se existe doc independente, atualiza-o
                         If Not String.IsNullOrWhiteSpace(_HashIndependente) Then
-                            AtualizarDocumentoIndependente(conn, trans)
+                            If Not AtualizarDocumentoIndependente(conn, trans) Then res = False
 
                         Else
                             'cria o primeiro documento independente para esta linha do PAI
-                            TratarNovoIndependente(conn, trans)
+                            If Not TratarNovoIndependente(conn, trans) Then res = False
                         End If
                     Else
                         ' A planned order counts as success, so packaging records are still saved.
@@ -444,8 +447,8 @@ Partial Public Class Class_SolretorOrdemMontagem
                 embalamento.Ano = _Ano
                 embalamento.Numero = _Numero
 
-                ' A missing or invalid column ends the copying silently. The fields after it keep
-                ' their defaults, and the record is still saved.
+                ' A missing or invalid column shows a message box and returns False, and the
+                ' record is not saved.
                 Try
                     embalamento.CodArtigo = _Artigo
                     embalamento.CodEmb = CType(row("CodEmb"), String)
@@ -455,8 +458,10 @@ Partial Public Class Class_SolretorOrdemMontagem
                     embalamento.Etiquetas = CType(row("Etiquetas"), Boolean)
                     embalamento.Logistico = CType(row("Logistico"), Boolean)
                     embalamento.Eliminado = CType(row("Eliminado"), Boolean)
-                    embalamento.Observacoes = CType(row("Observacoes"), String)
+                    embalamento.Observacoes = CType(If(IsDBNull(row("Observacoes")), "", row("Observacoes")), String)
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Critical, "CYBEZO")
+                    Return False
                 End Try
 
                 If Not embalamento.grava(conn, trans) Then
