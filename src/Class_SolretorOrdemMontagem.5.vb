@@ -224,7 +224,9 @@ Partial Public Class Class_SolretorOrdemMontagem
                 ' Only the first row is read; the seven key columns are expected to identify a
                 ' single row.
                 Using reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
-                    reader.Read()
+                    If Not reader.Read() Then
+                        Throw New InvalidOperationException("Linha não encontrada.")
+                    End If
 
                     _Id = reader.Item("intId")
                     _CodEmp = reader.Item("strCodEmp")
@@ -242,13 +244,14 @@ Partial Public Class Class_SolretorOrdemMontagem
                     _QtdStock = reader.Item("fltQtdStock")
                     _QtdFalta = reader.Item("fltQtdFalta")
                     _QtdProduzir = reader.Item("fltQtdProduzir")
-                    _DataQtds = CType(reader.Item("dtmDataQtds"), Global.System.Nullable(Of Date))
+                    _DataQtds = If(IsDBNull(reader.Item("dtmDataQtds")), Nothing, CType(reader.Item("dtmDataQtds"), Global.System.Nullable(Of Date)))
                     _Selecionada = reader.Item("bitSelecionada")
                     _Operacao = reader.Item("strOperacao")
                     _HashCab = reader.Item("strHashCab")
                     _Pessoas = reader.Item("fltPessoas")
                     _TempoSetup = reader.Item("intTempoSetup")
                     _QtdMinRentavel = reader.Item("fltQtdMinRent")
+                    _PrecoUnitario = reader.Item("fltCustoOperacao")
                     _TempoPeca = reader.Item("fltTempoPeca")
                     _Externo = reader.Item("bitExterno")
                     ' The packaging set is loaded for this article and order while the reader is
@@ -265,6 +268,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                     reader.Close()
                 End Using
             Catch ex As Exception
+                message = "Erro ao ler linha." & vbNewLine & "ERROR: " & ex.Message
             Finally
                 cn.Close()
                 cmd = Nothing
@@ -313,14 +317,14 @@ Partial Public Class Class_SolretorOrdemMontagem
             Try
                 cn.Open()
                 cm.Connection = cn
-                cm.CommandText = "SELECT TOP 1 MAX(COALESCE((QtdQuebras/(QtdQuebras+QtdProduzida))*100, 0)) AS fltRejeicao " _
+                cm.CommandText = "SELECT TOP 1 COALESCE(MAX(COALESCE((QtdQuebras/NULLIF(QtdQuebras+QtdProduzida, 0))*100, 0)), 0) AS fltRejeicao " _
                                & "FROM USR_SOLRETOR3_VIEW_OrdensFabrico_Producao " _
                                & "WHERE strHashCab = @Hash"
 
                 cm.Parameters.Add("@Hash", SqlDbType.NVarChar).Value = hash_ordem
 
-                ' When the order has no rows, MAX returns NULL and the DBNull cannot convert to
-                ' Decimal. The Catch then leaves perc_rej at 0, and any other error also returns
+                ' When the order has no rows, MAX returns NULL and the outer COALESCE turns it
+                ' into 0. Any other error leaves perc_rej at 0 and also returns
                 ' 0.
                 perc_rej = cm.ExecuteScalar()
             Catch ex As Exception
@@ -354,6 +358,10 @@ Partial Public Class Class_SolretorOrdemMontagem
             ' Loading first keeps every other column at its stored value, because the update
             ' writes all non-key columns from the object.
             mLinha.getdata(Nothing, Nothing)
+            If Not String.IsNullOrEmpty(mLinha.message) Then
+                message = mLinha.message
+                Return False
+            End If
             With mLinha
                 .DocGerado = Documento
                 'grava
@@ -584,7 +592,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                     cn.Open()
                     cm.Connection = cn
                     ' The artigo argument is compared with strCodOperacao in the view. Any error
-                    ' is swallowed and reported as False.
+                    ' is passed on to the caller.
                     cm.CommandText = "SELECT CASE WHEN EXISTS (SELECT TOP 1 * FROM USR_SOLRETOR3_VIEW_OrdensMontagem_Embalamentos WHERE strTipoDoc = @TipoDoc AND strAno = @Ano AND intNumero = @Numero AND strCodOperacao = @Artigo) THEN CAST(1 AS BIT) ELSE CAST(0 AS BIT) END"
 
                     cm.Parameters.Add("@Artigo", SqlDbType.NVarChar).Value = artigo
@@ -594,7 +602,7 @@ Partial Public Class Class_SolretorOrdemMontagem
 
                     has_embalamento = cm.ExecuteScalar()
                 Catch ex As Exception
-
+                    Throw
                 Finally
                     cn.Close()
                     cm = Nothing
