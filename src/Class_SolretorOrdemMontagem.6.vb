@@ -65,7 +65,9 @@ Partial Public Class Class_SolretorOrdemMontagem
                 'efetua a eliminação
                 elimina = delete()
 
-                If elimina AndAlso afected_rows > 0 Then
+                If elimina AndAlso afected_rows = 0 Then
+                    elimina = False
+                    message = Mensagens.msg_delete_error
                 End If
 
 
@@ -288,7 +290,8 @@ Partial Public Class Class_SolretorOrdemMontagem
 
 
                     ' The result of Read is not checked. When no row matches, the first column
-                    ' read throws and the outer Catch leaves every field with its previous value.
+                    ' read throws; the outer Catch keeps the error text in message and clears the
+                    ' deleted flag, and the other fields keep their previous value.
                     Using dr1 As SqlDataReader = cmd1.ExecuteReader()
                         dr1.Read()
                         'DADOS GERAIS ------------------------------------------------------------------------------------------------------------- ''
@@ -305,7 +308,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                             _Numero = dr1("intNumero")
                             _CodArtigo = dr1("strCodOperacao")
                             _Capacidade = dr1("fltCapacidade")
-                            _Observacoes = dr1("strObservacoes")
+                            _Observacoes = If(IsDBNull(dr1("strObservacoes")), "", dr1("strObservacoes"))
                             _Etiquetas = dr1("bitEtiquetas")
                             _Logistico = dr1("bitLogistico")
                         Catch ex As Exception
@@ -346,7 +349,8 @@ Partial Public Class Class_SolretorOrdemMontagem
                     End Using
 
                 Catch ex As Exception
-
+                    _Eliminado = False
+                    message = ex.Message
                 Finally
                     conn1.Close()
                     cmd1 = Nothing
@@ -459,7 +463,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                             Try
                                 .Id = dr1("ID")
                                 .CodEmb = If(IsDBNull(dr1("CodEmb")), "", dr1("CodEmb"))
-                                .TipoEmb = dr1("TipoEmb")
+                                .TipoEmb = If(IsDBNull(dr1("TipoEmb")), "", dr1("TipoEmb"))
                                 .Capacidade = dr1("Capacidade")
                                 .Observacoes = If(IsDBNull(dr1("Observacoes")), "", dr1("Observacoes"))
                                 .Etiquetas = dr1("Etiquetas")
@@ -491,7 +495,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                     End While
                     dr1.Close()
                 Catch ex As Exception
-
+                    MsgBox(ex.Message)
                 Finally
                     conn1.Close()
                     dr1 = Nothing
