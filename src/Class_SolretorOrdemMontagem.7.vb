@@ -314,8 +314,8 @@ Partial Public Class Class_SolretorOrdemMontagem
                                              tipoDoc As String, ano As String, numero As Integer,
                                              Optional ByVal incluirEliminadas As Boolean = False,
                                              Optional ByVal conn As SqlConnection = Nothing, Optional ByVal trans As SqlTransaction = Nothing) As List(Of Linha)
-                ' Any error while opening, querying or reading is swallowed, so an empty list can
-                ' mean either that the document has no lines or that the query failed.
+                ' Any error while opening, querying or reading is passed on to the caller, so an
+                ' empty list means that the document has no lines.
                 Dim linhas As New List(Of Linha)
                 Dim db1 As New SqlConnection(Class_SolretorGlobais.conexao)
                 Dim dc1 As New SqlCommand
@@ -358,8 +358,8 @@ Partial Public Class Class_SolretorOrdemMontagem
                             Dim linha As New Linha
 
                             ' These assignments have no inner Try. A NULL in any of these columns
-                            ' throws, the outer Catch ends the loop, and the caller gets only the
-                            ' lines read before that row.
+                            ' throws, and the outer Catch passes the error on to the caller
+                            ' instead of returning a partial list.
                             linha.Id = dr1("intId")
                             linha.CodEmp = dr1("strCodEmp")
                             linha.TipoDoc = dr1("strTipoDoc")
@@ -419,6 +419,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                     End Using
 
                 Catch ex As Exception
+                    Throw
                 Finally
                     db1.Close()
 
@@ -444,8 +445,8 @@ Partial Public Class Class_SolretorOrdemMontagem
                                          artigo As String, composto As String, operacao As String,
                                          Optional ByVal conn As SqlConnection = Nothing, Optional ByVal trans As SqlTransaction = Nothing) As Integer
 
-                ' Returns 0 when no row matches or on any error, because ExecuteScalar then yields
-                ' Nothing, or the assignment is never reached. If several rows match,
+                ' Returns 0 when no row matches, because ExecuteScalar then yields Nothing. Any
+                ' error is passed on to the caller. If several rows match,
                 ' ExecuteScalar returns the intId of whichever row comes first.
                 Dim id As Integer = 0
 
@@ -478,6 +479,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                     id = dc1.ExecuteScalar
 
                 Catch ex As Exception
+                    Throw
                 Finally
                     db1.Close()
 
@@ -491,8 +493,8 @@ Partial Public Class Class_SolretorOrdemMontagem
             ''' <summary>
             ''' Always runs on its own connection, outside any transaction. It filters by document
             ''' only, not by line, so it returns the updateStamp of the first row the query yields
-            ''' for that document. It returns Nothing when there are no rows or an error occurs, and
-            ''' a DBNull fails the DirectCast and is caught.
+            ''' for that document. It returns Nothing when there are no rows or the value is DBNull,
+            ''' and any error is passed on to the caller.
             ''' </summary>
             Public Shared Function GetTimeStamp(codEmp As String, tipoDoc As String, ano As String, numero_Int As Integer) As Byte()
                 Dim value() As Byte = Nothing
@@ -510,8 +512,9 @@ Partial Public Class Class_SolretorOrdemMontagem
                     comm.Parameters.Add("@Ano", SqlDbType.VarChar).Value = ano
                     comm.Parameters.Add("@Numero", SqlDbType.Int).Value = numero_Int
 
-                    value = DirectCast(comm.ExecuteScalar, Byte())
+                    value = TryCast(comm.ExecuteScalar, Byte())
                 Catch ex As Exception
+                    Throw
                 Finally
                     conn.Close()
 
@@ -537,8 +540,8 @@ Partial Public Class Class_SolretorOrdemMontagem
 
             ''' <summary>
             ''' Returns True when no row has this _Id. A line still at the constructor's Id of 0
-            ''' counts as new as long as no row has intId 0. On any error it returns False, which
-            ''' sends grava down the update path.
+            ''' counts as new as long as no row has intId 0. Any error is passed on to the caller,
+            ''' so grava does not go down either path.
             ''' </summary>
             Private Function isNew(Optional ByVal conn As SqlConnection = Nothing, Optional ByVal trans As SqlTransaction = Nothing) As Boolean
                 isNew = True
@@ -569,7 +572,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                     isNew = dc1.ExecuteScalar()
 
                 Catch ex As Exception
-                    isNew = False
+                    Throw
                 Finally
                     db1.Close()
 
