@@ -80,6 +80,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                         sdr.Close()
                     End Using
                 Catch ex As Exception
+                    Throw
                 Finally
                     myconn.Close()
                     myCmd = Nothing
