@@ -335,7 +335,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                                  Optional ByVal trans As SqlClient.SqlTransaction = Nothing) As Boolean
 
         ' ANULA OS REGISTOS ANTERIORES
-        AnularArvoreAnterior()
+        If Not AnularArvoreAnterior() Then Return False
 
         For Each i In LinhasFormula
 
@@ -445,7 +445,7 @@ Partial Public Class Class_SolretorOrdemMontagem
 
         afected_rows = 0
 
-        If Not validate_save() Then Return ret
+        If Not validate_save(conn, trans) Then Return ret
 
         ' isNew reports False when its query fails, so a lookup error sends the save down the
         ' update path rather than inserting a duplicate header.
@@ -455,7 +455,7 @@ Partial Public Class Class_SolretorOrdemMontagem
 
             ret = insert(conn, trans)
 
-            If PlaneamentoSimplificado Then
+            If ret AndAlso PlaneamentoSimplificado Then
                 Dim solretorPlanSimp As Class_SolretorPlaneamentoSimplificado = New Class_SolretorPlaneamentoSimplificado With {
                     .NumeroDoc = Numero_Str, .HashDoc = Hash, .Posto = "PT" & "1".PadLeft(3, "0"c), .QtdProduzir = Qtd}
                 ret = solretorPlanSimp.grava(conn, trans)
@@ -467,9 +467,9 @@ Partial Public Class Class_SolretorOrdemMontagem
             ' A difference means the planning entry must be created or removed.
             Dim change_status As Boolean = Not PlaneamentoSimplificado = IsPlaneamentoSimplificado(hsh, conn, trans)
 
-            ret = update()
+            ret = update(conn, trans)
 
-            If change_status Then
+            If ret AndAlso change_status Then
                 Dim solretorPlanSimp As New Class_SolretorPlaneamentoSimplificado
                 If PlaneamentoSimplificado Then
                     With solretorPlanSimp
@@ -500,11 +500,13 @@ Partial Public Class Class_SolretorOrdemMontagem
 
             TrataEstado(conn, trans)
 
-            ' ret is True at this point, so each comparison tests for success, and every later
-            ' step runs only if the step before it succeeded.
-            If ret = TrataLinhasFormula(conn, trans) Then
-                If ret = TrataLinhas(conn, trans) Then
-                    TrataLinhasConsumo(conn, trans)
+            ' Each step's result is kept in ret, and every later step runs only if the step
+            ' before it succeeded.
+            ret = TrataLinhasFormula(conn, trans)
+            If ret Then
+                ret = TrataLinhas(conn, trans)
+                If ret Then
+                    ret = TrataLinhasConsumo(conn, trans)
                 End If
             End If
             If afected_rows > 0 Then
@@ -554,7 +556,8 @@ Partial Public Class Class_SolretorOrdemMontagem
         ret = delete(eliminar, conn, trans)
 
         If ret Then
-            If ret = AnularDocsIndependentes(conn, trans) Then
+            ret = AnularDocsIndependentes(conn, trans)
+            If ret Then
                 If afected_rows > 0 Then
                 End If
             End If
