@@ -101,7 +101,10 @@ Public Class Class_SolretorPedidoCotacao
                 ' each save.
                 f.NumDoc = Numero_Str
                 grava = f.grava(conn, trans)
-                If Not grava Then Exit For
+                If Not grava Then
+                    message = f.message
+                    Exit For
+                End If
             Next
         End If
 
@@ -124,6 +127,11 @@ Public Class Class_SolretorPedidoCotacao
                     ' Links the requisition line, found by NumDocRequisicao and PosDocRequisicao,
                     ' to this quotation request.
                     Dim test As Boolean = Class_SolretorRequisicao.Linha.SetDocPedidoCot(l.NumDocRequisicao, l.PosDocRequisicao, Numero_Str, conn, trans)
+                    If Not test Then
+                        grava = False
+                        message = Mensagens.msg_save_error
+                        Exit For
+                    End If
                 End If
             Next
         End If
@@ -186,7 +194,7 @@ Public Class Class_SolretorPedidoCotacao
                 .Adjudicado = x("Adjudicado")
                 .NumEncFornecedor = If(IsDBNull(x("Nº Encomenda")), "", x("Nº Encomenda"))
                 ' Insert or update is chosen per row by Cotacao.isNew, which matches on document,
-                ' supplier, D1 to D4 and their names.
+                ' supplier, article, D1 to D4 and their names.
                 TrataCotacoes = .grava(conn, trans)
             End With
             ' Stops at the first failing row and reports its message. Rows saved before it stay
@@ -260,7 +268,7 @@ Public Class Class_SolretorPedidoCotacao
         ElseIf Numero < 1 Then
             message = Mensagens.msg_invalid_nr
             Return False
-        ElseIf String.IsNullOrWhiteSpace(Data) Then
+        ElseIf Data = Date.MinValue Then
             message = Mensagens.msg_invalid_data
             Return False
         ElseIf isNew(conn, trans) AndAlso Linhas.Count < 1 Then
@@ -703,9 +711,9 @@ Public Class Class_SolretorPedidoCotacao
 
             Try
                 ' When the year has no documents, ExecuteScalar returns Nothing, CInt(Nothing) is
-                ' 0, and the result is 1. The inner Catch also falls back to 1 on a failed read.
+                ' 0, and the result is 1. The inner Catch also falls back to 1 on a value that cannot convert.
                 ultimo = CInt(cmd.ExecuteScalar()) + 1
-            Catch ex As Exception
+            Catch ex As InvalidCastException
                 ultimo = 1
             End Try
 
@@ -1172,7 +1180,7 @@ Public Class Class_SolretorPedidoCotacao
 
                 Command.CommandText = "SELECT intPosicao " & _
                                       "FROM Mov_PedidosCotacao_Lin " & _
-                                      "WHERE strNumero = @NumDoc"
+                                      "WHERE strNumeroCab = @NumDoc"
 
                 Command.Parameters.Add("@NumDoc", SqlDbType.NVarChar).Value = NumDoc
 
@@ -1678,7 +1686,7 @@ Public Class Class_SolretorPedidoCotacao
                     With Command
                         .Connection = Connection
 
-                        .CommandText = "SELECT bitEliminado FROM Mov_PedidosCotacao_Lin WHERE strNumero = @Numero AND intPosicao = @Posicao"
+                        .CommandText = "SELECT bitEliminado FROM Mov_PedidosCotacao_Lin WHERE strNumeroCab = @Numero AND intPosicao = @Posicao"
                         .Parameters.Add("@Numero", SqlDbType.NVarChar).Value = NumDoc
                         .Parameters.Add("@Posicao", SqlDbType.Int).Value = Posicao
 
@@ -2661,8 +2669,8 @@ Public Class Class_SolretorPedidoCotacao
 
     ''' <summary>
     ''' One quoted row per supplier and item (Detalhe = False) or per dimension variant (Detalhe =
-    ''' True). A stored record is found by document, supplier, D1 to D4 and NomeD1 to NomeD4 only.
-    ''' Rows that agree on these are treated as the same quote, whatever their article or D5 to D7.
+    ''' True). A stored record is found by document, supplier, article, D1 to D4 and NomeD1 to NomeD4
+    ''' only. Rows that agree on these are treated as the same quote, whatever their D5 to D7.
     ''' </summary>
     Public Class Cotacao
 
@@ -2730,7 +2738,7 @@ Public Class Class_SolretorPedidoCotacao
                                       "dtmDataEntrega, bitAdjudicado, strNumEncFornecedor, dtmDataRegisto, strUserRegisto, " & _
                                       "dtmDataAlteracao, strUserAlteracao, bitEliminado, dtmDataEliminado, strUserEliminado " & _
                                       "FROM Mov_PedidosCotacao_Cotacoes " & _
-                                      "WHERE strNumPedidoCot = @Numero AND strCodFornecedor = @Fornecedor " & _
+                                      "WHERE strNumPedidoCot = @Numero AND strCodFornecedor = @Fornecedor AND strCodArtigo = @CodArtigo " & _
                                       "AND fltD1 = @D1 AND fltD2 = @D2 AND fltD3 = @D3 AND fltD4 = @D4 " & _
                                       "AND strNomeD1 = @NomeD1 AND strNomeD2 = @NomeD2 AND strNomeD3 = @NomeD3 AND strNomeD4 = @NomeD4"
                 cmd.Parameters.Add("@Numero", SqlDbType.NVarChar).Value = NumPedidoCot
@@ -2743,6 +2751,7 @@ Public Class Class_SolretorPedidoCotacao
                 cmd.Parameters.Add("@NomeD2", SqlDbType.NVarChar).Value = NomeD2
                 cmd.Parameters.Add("@NomeD3", SqlDbType.NVarChar).Value = NomeD3
                 cmd.Parameters.Add("@NomeD4", SqlDbType.NVarChar).Value = NomeD4
+                cmd.Parameters.Add("@CodArtigo", SqlDbType.NVarChar).Value = CodArtigo
 
                 Using dataReader As SqlDataReader = cmd.ExecuteReader()
                     dataReader.Read()
@@ -2868,7 +2877,7 @@ Public Class Class_SolretorPedidoCotacao
                 cmd.CommandText = "SELECT " & _
                                   "CASE WHEN EXISTS " & _
                                   "(SELECT TOP 1 * FROM Mov_PedidosCotacao_Cotacoes " & _
-                                    "WHERE strNumPedidoCot = @Numero AND strCodFornecedor = @Fornecedor " & _
+                                    "WHERE strNumPedidoCot = @Numero AND strCodFornecedor = @Fornecedor AND strCodArtigo = @CodArtigo " & _
                                       "AND fltD1 = @D1 AND strNomeD1 = @NomeD1 AND fltD2 = @D2 AND strNomeD2 = @NomeD2 " & _
                                       "AND fltD3 = @D3 AND strNomeD3 = @NomeD3 AND fltD4 = @D4 AND strNomeD4 = @NomeD4) " & _
                                   "THEN CAST(0 AS BIT) ELSE CAST(1 AS BIT) END"
@@ -2883,6 +2892,7 @@ Public Class Class_SolretorPedidoCotacao
                 cmd.Parameters.Add("@NomeD3", SqlDbType.NVarChar).Value = NomeD3
                 cmd.Parameters.Add("@D4", SqlDbType.Decimal).Value = D4
                 cmd.Parameters.Add("@NomeD4", SqlDbType.NVarChar).Value = NomeD4
+                cmd.Parameters.Add("@CodArtigo", SqlDbType.NVarChar).Value = CodArtigo
 
                 ret = cmd.ExecuteScalar()
 
@@ -2995,7 +3005,7 @@ Public Class Class_SolretorPedidoCotacao
                 cmd.CommandText = "UPDATE Mov_PedidosCotacao_Cotacoes " & _
                                   "SET bitAdjudicado = @Adjudicado, fltValor = @Valor, dtmDataEntrega = @DataEntrega, " & _
                                   "dtmDataAlteracao = GETDATE(), strUserAlteracao = @User " & _
-                                  "WHERE strNumPedidoCot = @Numero AND strCodFornecedor = @Fornecedor " & _
+                                  "WHERE strNumPedidoCot = @Numero AND strCodFornecedor = @Fornecedor AND strCodArtigo = @CodArtigo " & _
                                   "AND fltD1 = @D1 AND strNomeD1 = @NomeD1 AND fltD2 = @D2 AND strNomeD2 = @NomeD2 " & _
                                   "AND fltD3 = @D3 AND strNomeD3 = @NomeD3 AND fltD4 = @D4 AND strNomeD4 = @NomeD4"
 
@@ -3015,6 +3025,7 @@ Public Class Class_SolretorPedidoCotacao
                 cmd.Parameters.Add("@NomeD6", SqlDbType.NVarChar).Value = NomeD6
                 cmd.Parameters.Add("@D7", SqlDbType.Decimal).Value = D7
                 cmd.Parameters.Add("@NomeD7", SqlDbType.NVarChar).Value = NomeD7
+                cmd.Parameters.Add("@CodArtigo", SqlDbType.NVarChar).Value = CodArtigo
                 cmd.Parameters.Add("@Valor", SqlDbType.Decimal).Value = Valor
                 cmd.Parameters.Add("@DataEntrega", SqlDbType.Date).Value = If(DataEntrega Is Nothing, DBNull.Value, DataEntrega)
                 cmd.Parameters.Add("@Adjudicado", SqlDbType.Bit).Value = Adjudicado
