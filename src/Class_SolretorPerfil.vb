@@ -26,9 +26,9 @@ Public Class Class_SolretorPerfil
     ''' <remarks></remarks>
     Public Sub Novo()
 
+        Dim conn As New SqlConnection
         Try
             Dim StrQuery As String
-            Dim conn As New SqlConnection
             conn.ConnectionString = Class_SolretorGlobais.conexaolog
             conn.Open()
             Dim cmd As New SqlCommand
@@ -43,6 +43,8 @@ Public Class Class_SolretorPerfil
 
         Catch ex As Exception
             MsgBox("Erro: " & ex.Message & vbLf & "Fonte:" & ex.Source & vbLf & "Detalhe:" & ex.StackTrace)
+        Finally
+            conn.Close()
         End Try
     End Sub
 
@@ -52,9 +54,9 @@ Public Class Class_SolretorPerfil
     ''' <remarks></remarks>
     Public Sub Remove()
 
+        Dim conn As New SqlConnection
         Try
             Dim StrQuery As String
-            Dim conn As New SqlConnection
             conn.ConnectionString = Class_SolretorGlobais.conexaolog
             conn.Open()
             Dim cmd As New SqlCommand
@@ -68,6 +70,8 @@ Public Class Class_SolretorPerfil
 
         Catch ex As Exception
             MsgBox("Erro: " & ex.Message & vbLf & "Fonte:" & ex.Source & vbLf & "Detalhe:" & ex.StackTrace)
+        Finally
+            conn.Close()
         End Try
     End Sub
 
@@ -150,6 +154,7 @@ Public Class Class_SolretorPerfil
             myCmd.Parameters.Add("@Pass", SqlDbType.NVarChar).Value = pass
             myResult = myCmd.ExecuteScalar
         Catch ex As Exception
+            MsgBox("Erro: " & ex.Message & vbLf & "Fonte:" & ex.Source & vbLf & "Detalhe:" & ex.StackTrace)
         Finally
             myconn.Close()
             myCmd = Nothing
@@ -181,6 +186,7 @@ Public Class Class_SolretorPerfil
             myCmd.Parameters.Add("@Pass", SqlDbType.NVarChar).Value = pass
             myResult = myCmd.ExecuteScalar
         Catch ex As Exception
+            MsgBox("Erro: " & ex.Message & vbLf & "Fonte:" & ex.Source & vbLf & "Detalhe:" & ex.StackTrace)
         Finally
             myconn.Close()
             myCmd = Nothing
@@ -212,6 +218,7 @@ Public Class Class_SolretorPerfil
             myCmd.Parameters.Add("@Pass", SqlDbType.NVarChar).Value = pass
             myResult = myCmd.ExecuteScalar
         Catch ex As Exception
+            MsgBox("Erro: " & ex.Message & vbLf & "Fonte:" & ex.Source & vbLf & "Detalhe:" & ex.StackTrace)
         Finally
             myconn.Close()
             myCmd = Nothing
