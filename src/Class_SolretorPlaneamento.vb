@@ -243,7 +243,7 @@ Public Class Class_SolretorPlaneamento
         Dim ocn As New SqlConnection(conexao)
         Dim ocm As New SqlCommand
         ocn.Open()
-        Dim trn As SqlTransaction = ocn.BeginTransaction
+        Dim trn As SqlTransaction = If(conn Is Nothing, ocn.BeginTransaction, Nothing)
 
         ocm.Connection = If(conn Is Nothing, ocn, conn)
         ocm.Transaction = If(trans Is Nothing, trn, trans)
@@ -290,6 +290,7 @@ Public Class Class_SolretorPlaneamento
             versao = ocm.ExecuteScalar
 
         Catch ex As Exception
+            Throw
         Finally
             ocn.Close()
         End Try
@@ -398,7 +399,7 @@ Public Class Class_SolretorPlaneamento
 
         Dim primeiroDiaSemana As DayOfWeek = scheduler.FirstDayOfWeek
         Dim inicio As Date = scheduler.Start
-        Dim offset As Integer = inicio.DayOfWeek - primeiroDiaSemana
+        Dim offset As Integer = (inicio.DayOfWeek - primeiroDiaSemana + 7) Mod 7
 
         If CDate(inicio.AddDays(-offset)) > scheduler.LimitInterval.Start Then
             inicio = inicio.AddDays(-offset)
@@ -602,6 +603,7 @@ Public Class Class_SolretorPlaneamento
 
             ' Desenhar Número da OF
             If rOF.Width <= rectBorder.Width Then e.Cache.DrawString(strNumero, font, objInfoArgs.Appearance.GetForeBrush(e.Cache), rOF, StringFormat.GenericDefault)
+            font.Dispose()
 
             ' Reduzir a barra e desenhar o nome do produto
             rectCabecalho.Width = rectCabecalho.Width - rOF.Width
@@ -630,7 +632,10 @@ Public Class Class_SolretorPlaneamento
         descricao = String.Join(" / ", lstArtigos) & If(String.IsNullOrWhiteSpace(codMolde), "", " (" & codMolde & ")") & If(dLimite.HasValue, " || " & CType(dLimite.Value, Date).ToString("dd-MMM"), "") & " || MO: " & FormatNumber(operadores, 2)
         Dim strOutro As String = objInfoArgs.Appointment.Description
         Dim strClipped As String = If(isOutro, strOutro, descricao)
-        Dim sizeOutro As SizeF = e.Graphics.MeasureString(strClipped, New Font(objInfoArgs.Appearance.Font.FontFamily, objInfoArgs.Appearance.Font.Size, System.Drawing.FontStyle.Bold))
+        Dim sizeOutro As SizeF
+        Using fontOutro As New Font(objInfoArgs.Appearance.Font.FontFamily, objInfoArgs.Appearance.Font.Size, System.Drawing.FontStyle.Bold)
+            sizeOutro = e.Graphics.MeasureString(strClipped, fontOutro)
+        End Using
 
         ' Desenhar Imagem à direita: Iniciado / Concluido
         If Not isOutro Then
@@ -673,7 +678,7 @@ Public Class Class_SolretorPlaneamento
                 Try : resultIcon = MergeIcons(lstIcons, 5) : Catch ex As Exception : End Try
 
                 ' The merged operator icons are right-aligned on the second row.
-                rOperadores = New Rectangle(rectBorder.X + rectBorder.Width - resultIcon.Width, rectBorder.Y + alturaLinha, resultIcon.Width, resultIcon.Height)
+                If resultIcon IsNot Nothing Then rOperadores = New Rectangle(rectBorder.X + rectBorder.Width - resultIcon.Width, rectBorder.Y + alturaLinha, resultIcon.Width, resultIcon.Height)
                 If resultIcon IsNot Nothing Then e.Cache.Graphics.DrawIcon(resultIcon, rOperadores)
 
             End If
@@ -717,7 +722,9 @@ Public Class Class_SolretorPlaneamento
 
             ' GenericTypographic avoids the extra padding of the default format, so the text
             ' starts right at the icon edge.
-            e.Cache.DrawString(strClipped, New Font(objInfoArgs.Appearance.Font.FontFamily, objInfoArgs.Appearance.Font.Size, System.Drawing.FontStyle.Bold), objInfoArgs.Appearance.GetForeBrush(e.Cache), rectOutro, StringFormat.GenericTypographic)
+            Using fontDescricao As New Font(objInfoArgs.Appearance.Font.FontFamily, objInfoArgs.Appearance.Font.Size, System.Drawing.FontStyle.Bold)
+                e.Cache.DrawString(strClipped, fontDescricao, objInfoArgs.Appearance.GetForeBrush(e.Cache), rectOutro, StringFormat.GenericTypographic)
+            End Using
 
         End If
 
@@ -880,7 +887,7 @@ Public Class Class_SolretorPlaneamento
             e.Graphics.DrawString(labelEficiencia & FormatNumber(fltEficienciaReal, 2) & "%", font, appearance.GetForeBrush(e.Cache), pointEficiencia)
 
             Dim pointRejeicao As New PointF(pointEficiencia.X + szEficiencia.Width + espessuraRet, pointOF.Y)
-            If fltRejeicaoReal > fltRejeicaoMax Then font = New Font(appearance.Font, FontStyle.Bold)
+            font = If(fltRejeicaoReal > fltRejeicaoMax, New Font(appearance.Font, FontStyle.Bold), appearance.Font)
             e.Graphics.DrawString(labelRejeicao & FormatNumber(fltRejeicaoReal, 2), font, appearance.GetForeBrush(e.Cache), pointRejeicao)
 
         End If
