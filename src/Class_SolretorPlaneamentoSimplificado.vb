@@ -402,7 +402,7 @@ Public Class Class_SolretorPlaneamentoSimplificado
     End Sub
     ''' <summary>
     ''' A station counts as busy while any line on it is neither concluded nor soft-deleted. If the
-    ''' query throws, the result stays True.
+    ''' query throws, the error reaches the caller.
     ''' </summary>
     Private Function IsPostoDisponivel(Optional ByVal conn As SqlClient.SqlConnection = Nothing, Optional ByVal trans As SqlClient.SqlTransaction = Nothing) As Boolean
         Dim success As Boolean = True
@@ -421,6 +421,7 @@ Public Class Class_SolretorPlaneamentoSimplificado
             sql_command.Parameters.Add("@Posto", SqlDbType.NVarChar).Value = _Posto
             success = sql_command.ExecuteScalar()
         Catch ex As Exception
+            Throw
         Finally
             sql_conn.Close()
             sql_command = Nothing
@@ -584,6 +585,7 @@ Public Class Class_SolretorPlaneamentoSimplificado
             sql_command.Parameters.Add("@Numero", SqlDbType.NVarChar).Value = Numero
             success = sql_command.ExecuteScalar()
         Catch ex As Exception
+            success = True
         Finally
             sql_conn.Close()
             sql_command = Nothing
