@@ -64,6 +64,7 @@ Public Class Class_SolretorPosicao
             objDataReader.Close()
 
         Catch ex As Exception
+            Throw
         Finally
             objConnection.Close()
             objDataReader = Nothing
