@@ -215,7 +215,7 @@ Public Class Class_SolretorRequisicao
             Return False
         End If
 
-        If String.IsNullOrWhiteSpace(Data) Then
+        If Data = Date.MinValue Then
             message = Mensagens.msg_invalid_data
             Return False
         End If
@@ -520,13 +520,13 @@ Public Class Class_SolretorRequisicao
                     UserEliminado = sqlReader.Item("strUserEliminado")
                 End If
 
-                ' Replaces the in-memory lines with the stored ones, soft-deleted lines included.
-                Linhas = Linha.GetLista(Numero_Str, conn, trans)
                 ' validate_save compares this stamp on the next save. After another user's change,
                 ' the document has to be reloaded before it can be saved.
                 UpdateStamp = sqlReader.Item("updateStamp")
 
             End Using
+            ' Replaces the in-memory lines with the stored ones, soft-deleted lines included.
+            Linhas = Linha.GetLista(Numero_Str, conn, trans)
         Catch ex As Exception
         Finally
             conn2.Close()
@@ -651,7 +651,7 @@ Public Class Class_SolretorRequisicao
             ' stored number of 41 gives 42.
             Try
                 res = CInt(sqlComm.ExecuteScalar) + 1
-            Catch ex As Exception
+            Catch ex As InvalidCastException
                 res = 1
             End Try
         Catch ex As Exception
