@@ -270,7 +270,7 @@ Public Class Class_SolretorSSCC
 
         Dim command As New SqlCommand
 
-        Dim _solretor As Integer = 1
+        Dim _solretor As Integer = 0
 
         sqlconnection.Open()
         command.Connection = If(conn, sqlconnection)
@@ -284,8 +284,8 @@ Public Class Class_SolretorSSCC
             command.Parameters.Add("@User", SqlDbType.NVarChar).Value = GlobalUtilizador
             command.Parameters.Add("@CpuId", SqlDbType.NVarChar).Value = CPU_ID
             command.Parameters.Add("@MacAddress", SqlDbType.NVarChar).Value = MacAddress
-            ' If the query fails, the initial 1 is kept; if no row matches, the Nothing result
-            ' converts to 0.
+            ' If the query fails, the initial 0 is kept; if no row matches, the Nothing result
+            ' also converts to 0.
             _solretor = command.ExecuteScalar
         Catch ex As Exception
         Finally
@@ -344,6 +344,10 @@ Public Class Class_SolretorSSCC
             ' row just inserted only as long as the same combination inserts nothing else in
             ' between.
             intIdCabSSCC = GetUltimoId(conn, trans)
+            If intIdCabSSCC <= 0 Then
+                StrErro = "Erro: não foi possível obter o id do SSCC criado."
+                Exit Sub
+            End If
 
             ' PadLeft only widens: id 42 becomes "000000042". An id of more than nine digits keeps
             ' all its digits and lengthens the code.
@@ -468,7 +472,7 @@ Public Class Class_SolretorSSCC
         Try
 
 
-            command.CommandText = "SELECT intIdCabSSCC, strArtigoCodigo, strIA_10_Lote, fltQuantidadeInicial, fltQtdActual FROM Mov_SSCC_Cab WHERE strIA_00_SSCC = @SsccOrigem"
+            command.CommandText = "SELECT intIdCabSSCC, strArtigoCodigo, strIA_10_Lote, fltQuantidadeInicial, fltQtdActual FROM Mov_SSCC_Cab WITH (UPDLOCK, ROWLOCK) WHERE strIA_00_SSCC = @SsccOrigem"
 
             command.Parameters.Add("@SsccOrigem", SqlDbType.NVarChar).Value = SSCC
 
@@ -535,8 +539,9 @@ Public Class Class_SolretorSSCC
 
     Private Shared Function AtualizarQtdAtualByID(IdCabSSCC As Integer, qtd As Decimal, ByRef erro As String, Optional ByVal conn As SqlConnection = Nothing, Optional ByVal trans As SqlTransaction = Nothing) As Boolean
         Dim success As Boolean = True
-        ' A negative result, such as moving 120 out of 100, is refused here. False is returned and
-        ' erro is left as it was, so callers that test only erro do not see it.
+        ' A negative result, such as moving 120 out of 100, is refused here: False is returned and
+        ' erro is set. With no origin (id 0 or less) erro is left as it was.
+        If IdCabSSCC > 0 AndAlso qtd < 0 Then erro = "Erro: a quantidade a retirar excede a quantidade atual do SSCC."
         If IdCabSSCC < 0 OrElse qtd < 0 Then Return False
 
         Dim sqlConn As New SqlConnection(conexao)
@@ -745,7 +750,7 @@ Public Class Class_SolretorSSCC
         ' When conn is given, the caller's connection and transaction are used and commit or
         ' rollback is left to the caller. InternalTrans is committed or rolled back only when the
         ' command runs on this method's own connection.
-        command.Transaction = If(trans, InternalTrans)
+        command.Transaction = If(trans, If(conn Is Nothing, InternalTrans, Nothing))
         Try
             Dim _IdCab As Integer = insertDivisao(SSCCOrigem, QtdRetirar, Utilizador, armazem, localizacao, pesoUnitario, strSSCCLogistico, strErro, command.Connection, command.Transaction)
             ' Errors from the helpers show up only as a non-blank strErro, so strErro must be
@@ -832,7 +837,7 @@ Public Class Class_SolretorSSCC
         Try
 
             sqlconnection1.Open()
-            Dim command As New SqlCommand("SELECT bitEliminado FROM M01_SSCC_Cab WHERE intIdCabSSCC = @IdSSCC", sqlconnection1)
+            Dim command As New SqlCommand("SELECT bitEliminado FROM Mov_SSCC_Cab WHERE intIdCabSSCC = @IdSSCC", sqlconnection1)
             command.Parameters.Add("@IdSSCC", SqlDbType.Int).Value = IdSSCC
             Dim Reader As SqlDataReader = command.ExecuteReader
             Reader.Read()
