@@ -52,6 +52,7 @@ Public Class Class_SolretorSeries
 
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+            Exit Sub
         Finally
             cn.Close()
         End Try
@@ -107,6 +108,7 @@ Public Class Class_SolretorSeries
             command.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+            Exit Sub
         Finally
             cn.Close()
         End Try
@@ -180,6 +182,7 @@ Public Class Class_SolretorSeries
             command.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+            Exit Sub
         Finally
             cn.Close()
         End Try
@@ -197,7 +200,7 @@ Public Class Class_SolretorSeries
                                   "'Remoção de tipo de embalamento', @utilizadorNoti, '" +
                                   Format(Now(), "yyyy-MM-dd HH:mm:ss") + "')"
 
-            command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
+            command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = If(codigo, "")
             command.Parameters.Add("@descricaoNoti", SqlDbType.VarChar).Value = descricao
             command.Parameters.Add("@utilizadorNoti", SqlDbType.VarChar).Value = If(Class_SolretorGlobais.GlobalUtilizador, "")
 
