@@ -44,9 +44,8 @@ Public Class Class_SolretorTipoComponente
     End Property
 
     ''' <summary>
-    ''' Returns active types sorted by code, unless mostrarEliminados is True. Fields here are read
-    ''' without per-field guards, so a NULL in any column ends the loop. The list then holds only
-    ''' the rows read before that one.
+    ''' Returns active types sorted by code, unless mostrarEliminados is True. Each field is read
+    ''' under its own guard, so a NULL in a column leaves that field at its default value.
     ''' </summary>
     Public Shared Function GetLista(Optional mostrarEliminados As Boolean = False) As List(Of Class_SolretorTipoComponente)
         Dim result As New List(Of Class_SolretorTipoComponente)
@@ -62,10 +61,10 @@ Public Class Class_SolretorTipoComponente
             rs = cmd.ExecuteReader
             Do While rs.Read
                 Dim obj As New Class_SolretorTipoComponente
-                obj.id = rs.Item("intId")
-                obj.codigo = rs.Item("strCodigo")
-                obj.descricao = rs.Item("strDescricao")
-                obj.inativo = rs.Item("bitInativo")
+                Try : obj.id = rs.Item("intId") : Catch ex As Exception : End Try
+                Try : obj.codigo = rs.Item("strCodigo") : Catch ex As Exception : End Try
+                Try : obj.descricao = rs.Item("strDescricao") : Catch ex As Exception : End Try
+                Try : obj.inativo = If(IsDBNull(rs.Item("bitInativo")), False, rs.Item("bitInativo")) : Catch ex As Exception : End Try
                 result.Add(obj)
             Loop
             rs.Close()
