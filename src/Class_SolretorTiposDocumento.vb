@@ -419,7 +419,7 @@ Public Class Class_SolretorTiposDocumento
     Private Property afected_rows As Integer = 0
 
     ''' <summary>
-    ''' Lists types for one document kind, ordered by code. Errors are not raised to the caller.
+    ''' Lists types for one document kind, ordered by code. A database error is raised to the caller.
     ''' </summary>
     Public Shared Function GetLista(ByVal mostrarEliminados As Boolean, ByVal disponibilidade As Integer, Optional planeamento As Boolean = False) As List(Of Class_SolretorTiposDocumento)
 
@@ -534,9 +534,9 @@ Public Class Class_SolretorTiposDocumento
                 dr.Close()
             End Try
         Catch ex As Exception
+            Throw
         Finally
-            ' The outer catch swallows every error, so the caller gets whatever rows were read
-            ' before the failure, which may be an empty list.
+            ' The outer catch passes every error on to the caller.
             cnn.Close()
             dr = Nothing
             cmd = Nothing
@@ -574,8 +574,8 @@ Public Class Class_SolretorTiposDocumento
         Dim dispReq As Boolean = False, dispPedCot As Boolean = False
 
         ' Exactly one availability flag ends up 1 and the other six 0. The query below
-        ' therefore matches only defaults available for that single kind; a type flagged for
-        ' two kinds is never counted. A tipo outside 1 to 7 leaves all seven at 0.
+        ' requires that kind's flag and accepts any value for the others, so a type flagged
+        ' for two kinds is counted too. A tipo outside 1 to 7 leaves all seven at 0.
         Select Case tipo
             Case 1
                 dispEnc = True
@@ -603,9 +603,9 @@ Public Class Class_SolretorTiposDocumento
             ' does not block its own save. Deleted types are not counted.
             cmd.CommandText = "SELECT CASE WHEN EXISTS (SELECT TOP 1 * FROM Tbl_TiposDocumentos WHERE intEntidade = '" & Class_SolretorGlobais.StringToQuery(codEntidade) & "' AND bitDefault = 1 " _
                 & If(IDexcecao.HasValue, "AND NOT intId = " & (If(IDexcecao.HasValue, IDexcecao.GetValueOrDefault, Nothing)) & " ", "") _
-                & "AND bitDispEncomendas = " & (If(dispEnc = True, "1", "0")) & " AND bitDispCompras = " & (If(dispComp = True, "1", "0")) & " AND bitDispVendas = " & (If(dispVend = True, "1", "0")) _
-                & " AND bitDispFabrico = " & (If(dispFab = True, "1", "0")) & " AND bitDispMontagem = " & (If(dispMont = True, "1", "0")) & " AND bitDispRequisicoes = " & (If(dispReq = True, "1", "0")) _
-                & " AND bitDispPedidosCotacao = " & (If(dispPedCot = True, "1", "0")) & " AND bitEliminado = 0) THEN CAST(1 AS BIT) ELSE CAST(0 AS BIT) END"
+                & "AND bitDispEncomendas >= " & (If(dispEnc = True, "1", "0")) & " AND bitDispCompras >= " & (If(dispComp = True, "1", "0")) & " AND bitDispVendas >= " & (If(dispVend = True, "1", "0")) _
+                & " AND bitDispFabrico >= " & (If(dispFab = True, "1", "0")) & " AND bitDispMontagem >= " & (If(dispMont = True, "1", "0")) & " AND bitDispRequisicoes >= " & (If(dispReq = True, "1", "0")) _
+                & " AND bitDispPedidosCotacao >= " & (If(dispPedCot = True, "1", "0")) & " AND bitEliminado = 0) THEN CAST(1 AS BIT) ELSE CAST(0 AS BIT) END"
             Result = cmd.ExecuteScalar
         Catch ex As Exception
         Finally
@@ -678,7 +678,7 @@ Public Class Class_SolretorTiposDocumento
                 nomeTabela = "Mov_EncomendasCliente_Cab"
                 Return False
             Case 1
-                nomeTabela = "Mov_EncomendasFornecedor_Cab f, Mov_EncomendasCliente_Cab c"
+                nomeTabela = "Mov_EncomendasFornecedor_Cab f FULL OUTER JOIN Mov_EncomendasCliente_Cab c ON 1 = 0"
             Case 4
                 nomeTabela = "Mov_OrdensFabrico_Cab"
                 Return False
@@ -1067,9 +1067,9 @@ Public Class Class_SolretorTiposDocumento
             ' When defaults exist for the entity and kind, a default's code is returned, the
             ' first row if there are several. Otherwise a type of that entity and kind is
             ' returned, with no ordering applied. No match or an error gives an empty string.
-            cmd.CommandText = "IF EXISTS(SELECT strAbreviatura FROM Tbl_TiposDocumentos WHERE bitDefault = 1 AND intEntidade = " & entidade & If(Not String.IsNullOrWhiteSpace(sqlDisp), " AND " & sqlDisp, "") _
-                & ") SELECT strAbreviatura FROM Tbl_TiposDocumentos WHERE bitDefault = 1 AND intEntidade = " & entidade & If(Not String.IsNullOrWhiteSpace(sqlDisp), " AND " & sqlDisp, "") _
-                & " ELSE SELECT TOP 1 strAbreviatura FROM Tbl_TiposDocumentos WHERE intEntidade = " & entidade & If(Not String.IsNullOrWhiteSpace(sqlDisp), " AND " & sqlDisp, "")
+            cmd.CommandText = "IF EXISTS(SELECT strAbreviatura FROM Tbl_TiposDocumentos WHERE bitDefault = 1 AND bitEliminado = 0 AND intEntidade = " & entidade & If(Not String.IsNullOrWhiteSpace(sqlDisp), " AND " & sqlDisp, "") _
+                & ") SELECT strAbreviatura FROM Tbl_TiposDocumentos WHERE bitDefault = 1 AND bitEliminado = 0 AND intEntidade = " & entidade & If(Not String.IsNullOrWhiteSpace(sqlDisp), " AND " & sqlDisp, "") _
+                & " ELSE SELECT TOP 1 strAbreviatura FROM Tbl_TiposDocumentos WHERE bitEliminado = 0 AND intEntidade = " & entidade & If(Not String.IsNullOrWhiteSpace(sqlDisp), " AND " & sqlDisp, "")
             val = Convert.ToString(cmd.ExecuteScalar)
         Catch ex As Exception
         Finally
@@ -1140,7 +1140,7 @@ Public Class Class_SolretorTiposDocumento
             ' none, it falls back to a non-deleted manufacturing type. ExecuteScalar keeps
             ' only the first row when several are flagged. No match or an error gives an empty
             ' string.
-            cmd.CommandText = "IF EXISTS (SELECT * FROM Tbl_TiposDocumentos WHERE bitDispFabrico = 1 AND bitDefaultDepOFOM = 1 AND bitEliminado = 0) BEGIN    (SELECT strAbreviatura    FROM Tbl_TiposDocumentos    WHERE bitDispFabrico = 1 AND bitDefaultDepOFOM = 1 AND bitEliminado = 0) END ELSE BEGIN    (SELECT TOP 1 strAbreviatura    FROM Tbl_TiposDocumentos    WHERE bitDispFabrico = 1 AND bitEliminado = 0) ORDER BY bitDefault DESC END"
+            cmd.CommandText = "IF EXISTS (SELECT * FROM Tbl_TiposDocumentos WHERE bitDispFabrico = 1 AND bitDefaultDepOFOM = 1 AND bitEliminado = 0) BEGIN    (SELECT strAbreviatura    FROM Tbl_TiposDocumentos    WHERE bitDispFabrico = 1 AND bitDefaultDepOFOM = 1 AND bitEliminado = 0) END ELSE BEGIN    SELECT TOP 1 strAbreviatura    FROM Tbl_TiposDocumentos    WHERE bitDispFabrico = 1 AND bitEliminado = 0 ORDER BY bitDefault DESC END"
 
             TipoDoc = Convert.ToString(cmd.ExecuteScalar)
         Catch ex As Exception
@@ -1167,7 +1167,7 @@ Public Class Class_SolretorTiposDocumento
             ' none, it falls back to a non-deleted manufacturing type. ExecuteScalar keeps
             ' only the first row when several are flagged. No match or an error gives an empty
             ' string.
-            cmd.CommandText = "IF EXISTS (SELECT * FROM Tbl_TiposDocumentos WHERE bitDispFabrico = 1 AND bitDefaultIndepOFOM = 1 AND bitEliminado = 0) BEGIN    (SELECT strAbreviatura    FROM Tbl_TiposDocumentos    WHERE bitDispFabrico = 1 AND bitDefaultIndepOFOM = 1 AND bitEliminado = 0) END ELSE BEGIN    (SELECT TOP 1 strAbreviatura    FROM Tbl_TiposDocumentos    WHERE bitDispFabrico = 1 AND bitEliminado = 0) ORDER BY bitDefault DESC END"
+            cmd.CommandText = "IF EXISTS (SELECT * FROM Tbl_TiposDocumentos WHERE bitDispFabrico = 1 AND bitDefaultIndepOFOM = 1 AND bitEliminado = 0) BEGIN    (SELECT strAbreviatura    FROM Tbl_TiposDocumentos    WHERE bitDispFabrico = 1 AND bitDefaultIndepOFOM = 1 AND bitEliminado = 0) END ELSE BEGIN    SELECT TOP 1 strAbreviatura    FROM Tbl_TiposDocumentos    WHERE bitDispFabrico = 1 AND bitEliminado = 0 ORDER BY bitDefault DESC END"
 
             TipoDoc = Convert.ToString(cmd.ExecuteScalar)
         Catch ex As Exception
@@ -1279,14 +1279,14 @@ Public Class Class_SolretorTiposDocumento
         If Not validate_save() Then
             Return False
         Else
-            ' isNew decides by Id against intId, while update writes by code. A loaded object
+            ' isNew decides by Id against intId, while update writes by Id and code. A loaded object
             ' must carry both its Id and its code, or the update path will not touch the
             ' intended row.
             Select Case isNew()
                 Case True
                     vReturn = insert()
                 Case False
-                    vReturn = update()
+                    vReturn = String.IsNullOrEmpty(message) AndAlso update()
             End Select
             If vReturn Then
                 If afected_rows > 0 Then
@@ -1362,7 +1362,7 @@ Public Class Class_SolretorTiposDocumento
             cmd.Parameters.Add("@ID", SqlDbType.Int).Value = Me.Id
             vReturn = cmd.ExecuteScalar
         Catch ex As Exception
-            vReturn = Nothing
+            vReturn = False
             message = ex.Message
         Finally
             cnn.Close()
@@ -1533,7 +1533,7 @@ Public Class Class_SolretorTiposDocumento
         Try
             cnn.Open()
             cmd.Connection = cnn
-            ' The row is matched by strAbreviatura, not by intId, so a save can never change a
+            ' The row is matched by intId and strAbreviatura together, so a save can never change a
             ' type's code. The SET list leaves out strAbreviatura, bitEliminado and the
             ' registration audit columns, so saving a soft-deleted type leaves it deleted.
             cmd.CommandText = "UPDATE [Tbl_TiposDocumentos] SET " _
@@ -1568,7 +1568,7 @@ Public Class Class_SolretorTiposDocumento
                 & "bitPermiteGravarERPSemConferir = @PermiteGravarERPSemConferir, " _
                 & "dtmDataAlteracao = GETDATE(), " _
                 & "strUserAlteracao = @User " _
-                & "WHERE strAbreviatura = @Codigo"
+                & "WHERE intId = @ID AND strAbreviatura = @Codigo"
             cmd.Parameters.Add("@ID", SqlDbType.Int).Value = Me._Id
             cmd.Parameters.Add("@Codigo", SqlDbType.NVarChar).Value = Me._Codigo
             cmd.Parameters.Add("@Descricao", SqlDbType.NVarChar).Value = Me._Descricao
@@ -1603,7 +1603,8 @@ Public Class Class_SolretorTiposDocumento
             cmd.Parameters.Add("@Eliminado", SqlDbType.Bit).Value = Me._Eliminado
             cmd.Parameters.Add("@User", SqlDbType.NVarChar).Value = Class_SolretorGlobais.GlobalUtilizador
             afected_rows = cmd.ExecuteNonQuery
-            vReturn = True
+            vReturn = afected_rows > 0
+            If Not vReturn Then message = Mensagens.msg_save_error
         Catch ex As Exception
             message = Mensagens.msg_save_error & vbNewLine & "ERROR: " & ex.Message
             If TypeOf ex Is SqlClient.SqlException Then
