@@ -728,14 +728,21 @@ Public Class Class_SolretorTiposDocumentos_Estados
         Try
             sqlConn.Open()
             sqlComm.Connection = sqlConn
-            ' idEstado is an Integer, so the concatenated text is only digits. Only supplier
-            ' order, customer order and production order movements are looked at.
+            ' idEstado is an Integer, so the concatenated text is only digits. Supplier order,
+            ' customer order, production order, assembly order, requisition and quotation request
+            ' movements are looked at.
             sqlComm.CommandText = "SELECT CASE WHEN EXISTS (" &
                 "SELECT intIdEstado FROM Mov_EncomendasFornecedor_Estados WHERE intIdEstado = " & idEstado &
                 " UNION " &
                 "SELECT intIdEstado FROM Mov_EncomendasCliente_Estados WHERE intIdEstado = " & idEstado &
                 " UNION " &
                 "SELECT intIdEstado FROM Mov_OrdensFabrico_Estados WHERE intIdEstado = " & idEstado &
+                " UNION " &
+                "SELECT intIdEstado FROM Mov_OrdensMontagem_Estados WHERE intIdEstado = " & idEstado &
+                " UNION " &
+                "SELECT intIdEstado FROM Mov_RequisicoesPedidoCotacao_Estados WHERE intIdEstado = " & idEstado &
+                " UNION " &
+                "SELECT intIdEstado FROM Mov_PedidosCotacao_Estados WHERE intIdEstado = " & idEstado &
                 " ) THEN CAST(1 AS BIT) ELSE CAST(0 AS BIT) END"
             ok = sqlComm.ExecuteScalar
 
@@ -784,10 +791,10 @@ Public Class Class_SolretorTiposDocumentos_Estados
             sqlConn.Open()
             sqlComm.Connection = sqlConn
             ' The result is inverted: an existing row yields 0, so True means new. A row counts as
-            ' existing if it has this Id within this type, or this type with this description.
+            ' existing if it has this Id, or this type with this description.
             ' Deleted rows count too.
             sqlComm.CommandText = "SELECT CASE WHEN EXISTS " &
-                "(SELECT TOP 1 * FROM Tbl_TiposDocumentos_Estados WHERE (intId = @Id AND strTipoDoc = @TipoDoc) OR (strTipoDoc = @TipoDoc AND strEstado = @Descricao)) " &
+                "(SELECT TOP 1 * FROM Tbl_TiposDocumentos_Estados WHERE (intId = @Id) OR (strTipoDoc = @TipoDoc AND strEstado = @Descricao)) " &
                 "THEN CAST(0 AS BIT) ELSE CAST(1 AS BIT) END"
             sqlComm.Parameters.Add("@Id", SqlDbType.Int).Value = _Id
             sqlComm.Parameters.Add("@TipoDoc", SqlDbType.VarChar).Value = _Tipo_Documento
