@@ -322,6 +322,9 @@ Private Property afected_rows As Int32 = 0
         End If
 
         Dim novo As Boolean? = Me.isNew()
+        If Not String.IsNullOrEmpty(Me.message) Then
+            Return result
+        End If
 
         If novo Then
             result = Me.insert
@@ -342,7 +345,7 @@ Private Property afected_rows As Int32 = 0
 
     ''' <summary>
     ''' A shift blocks deletion only through links to schedules whose bitEliminado is 0. A database
-    ''' error reports False and leaves the exception text in message.
+    ''' error reports True, so deletion is refused, and leaves the exception text in message.
     ''' </summary>
     Private Function IsAssociadoHorario() As Boolean
         Dim existe As Boolean = True
@@ -360,7 +363,7 @@ Private Property afected_rows As Int32 = 0
             existe = sqlComm.ExecuteScalar()
 
         Catch ex As Exception
-            existe = False
+            existe = True
             Me.message = ex.Message
         Finally
             conn.Close()
@@ -424,7 +427,7 @@ Private Property afected_rows As Int32 = 0
     ''' <summary>
     ''' True when no row has this intId, so Id 0 counts as new unless a row with id 0 exists.
     ''' </summary>
-    Private Function isNew() As Boolean
+    Private Function isNew() As Boolean?
         Dim existe As Boolean? = True
 
         Dim conn As New SqlConnection(Class_SolretorGlobais.conexao)
@@ -599,8 +602,8 @@ Private Property afected_rows As Int32 = 0
     End Function
 
     ''' <summary>
-    ''' Loads by code. When no row matches, every field keeps its previous value and no error is
-    ''' raised. A NULL column skips its whole group, so a missing dtmDataAlteracao also leaves
+    ''' Loads by code. When no row matches, Id is reset to 0, every other field keeps its previous
+    ''' value and no error is raised. A NULL column skips its whole group, so a missing dtmDataAlteracao also leaves
     ''' UserAlteracao unchanged.
     ''' </summary>
     Private Sub getData()
@@ -616,7 +619,7 @@ Private Property afected_rows As Int32 = 0
             sqlComm.CommandText = "SELECT intId, strCodigo, strDescricao, tInicio, tFim, dtmDataRegisto, strUserRegisto, dtmDataAlteracao, strUserAlteracao, bitEliminado, dtmDataEliminado, strUserEliminado FROM Tbl_Turnos WHERE strCodigo = @Codigo"
             sqlComm.Parameters.Add("@Codigo", SqlDbType.VarChar).Value = _Codigo
             reader = sqlComm.ExecuteReader
-            reader.Read()
+            If Not reader.Read() Then _Id = 0
 
             Try
                 _Id = CType(reader("intId"), Integer)
