@@ -40,6 +40,7 @@ Public Class Class_SolretorUrgencias
 
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+            Exit Sub
         Finally
             cn.Close()
         End Try
@@ -85,6 +86,7 @@ Public Class Class_SolretorUrgencias
             command.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+            Exit Sub
         Finally
             cn.Close()
         End Try
@@ -144,12 +146,12 @@ Public Class Class_SolretorUrgencias
             ' Rows are matched by code, not by id, so every row with this code is removed. The
             ' description is used only in the notification.
             command.CommandText = "DELETE FROM Tbl_Urgencia WHERE strCodigoUrgencia=@codigo"
-            ' A null code is sent as an empty string. The notification below receives the code
-            ' unchanged.
+            ' A null code is sent as an empty string, here and in the notification below.
             command.Parameters.Add("@codigo", SqlDbType.VarChar).Value = If(codigo, "")
             command.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
+            Exit Sub
         Finally
             cn.Close()
         End Try
@@ -159,7 +161,7 @@ Public Class Class_SolretorUrgencias
         Try
             command.Connection = cn
             command.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, @descricaoNoti, 'Gestão de Urgências', 'Remoção de tipo de urgência', @utilizadorNoti, @dataNoti)"
-            command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
+            command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = If(codigo, "")
             command.Parameters.Add("@descricaoNoti", SqlDbType.VarChar).Value = descricao
             command.Parameters.Add("@utilizadorNoti", SqlDbType.VarChar).Value = If(GlobalUtilizador, "")
             command.Parameters.Add("@dataNoti", SqlDbType.VarChar).Value = Format(Now, "yyyy-MM-dd HH:mm:ss")
