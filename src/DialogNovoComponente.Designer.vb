@@ -768,7 +768,7 @@ Partial Class DialogNovoComponente
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Novo Componente"
-        Me.WindowState = System.Windows.Forms.FormWindowState.Minimized
+        Me.WindowState = System.Windows.Forms.FormWindowState.Normal
         CType(Me.txtCodigo.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.glueTiposMaterial.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.gluevTiposMaterial, System.ComponentModel.ISupportInitialize).EndInit()
