@@ -36,7 +36,7 @@ Public Class FormArmazens
     Private col_desc_armazem As String = "Descrição"
 
     ''' <summary>
-    ''' Starts False, so no row change is accepted until a cell is clicked.
+    ''' Starts False, so no row change is accepted until a cell is clicked, except focusing the initial code.
     ''' </summary>
     Private podeMudarSelecao As Boolean = False
 
@@ -493,7 +493,7 @@ Public Class FormArmazens
                 Dim msg_alterar As String = msg_alterar_linha_ID.Replace("[ID]", CStr(id.Value))
 
                 If MsgBox(msg_alterar, MsgBoxStyle.YesNo, "CYBEZO") <> MsgBoxResult.Yes Then
-                    txtId.Text = ""
+                    txtId.Text = CStr(id.Value)
                     Return
                 End If
             End If
@@ -631,7 +631,7 @@ Public Class FormArmazens
     Private Sub GridView1_BeforeLeaveRow(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles GridView1.BeforeLeaveRow
         ' A row change is allowed only if the last mouse-down landed in a row cell. The flag keeps
         ' its last value and starts False, so until a cell is clicked, any row change that raises
-        ' BeforeLeaveRow is refused, including keyboard moves.
+        ' BeforeLeaveRow is refused, including keyboard moves, except focusing the initial code.
         e.Allow = podeMudarSelecao
     End Sub
 
@@ -679,7 +679,10 @@ Public Class FormArmazens
             Dim row_handle As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
 
             If GridView1.IsValidRowHandle(row_handle) Then
+                Dim pode_mudar As Boolean = podeMudarSelecao
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = row_handle
+                podeMudarSelecao = pode_mudar
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 codigo_inicial = String.Empty
             End If
