@@ -296,7 +296,7 @@ Public Class FormArmazensEstantes
             Dim deleteItem As New DXMenuItem("Eliminar linha", AddressOf MenuContexto_Eliminar) With {.BeginGroup = True}
             ' The menu works on the focused row, not necessarily the row under the pointer. The
             ' delete entry is greyed out for rows already deleted.
-            If GridView1.GetRowCellValue(view.FocusedRowHandle, GridView1.Columns("col_eliminado")) Then deleteItem.Enabled = False
+            If Not IsDBNull(GridView1.GetRowCellValue(view.FocusedRowHandle, GridView1.Columns("col_eliminado"))) AndAlso CBool(GridView1.GetRowCellValue(view.FocusedRowHandle, GridView1.Columns("col_eliminado"))) Then deleteItem.Enabled = False
 
             'Adicionar itens
             DirectCast(e.Menu, DXSubMenuItem).Items.Add(linha)
@@ -620,9 +620,7 @@ Public Class FormArmazensEstantes
             If Not criar Then
                 msg = msg_alterar_linha_ID.Replace("[ID]", id.Value)
                 If Not MsgBox(msg, vbYesNo, "CYBEZO") = vbYes Then
-                    ' Clearing the ID after a refusal means the next Gravar click takes the create
-                    ' path with the same code and description.
-                    txtId.Text = ""
+                    ' After a refusal the ID is kept, so the next Gravar click edits the same record.
                     Exit Sub
                 End If
             End If
@@ -630,8 +628,8 @@ Public Class FormArmazensEstantes
             Dim codigo As String
             Try
                 codigo = txtCodigo.Text
-                ' Only an empty string is rejected here; spaces pass this check.
-                If codigo = "" Then Throw New Exception
+                ' Empty text or text made only of spaces is rejected here.
+                If String.IsNullOrWhiteSpace(codigo) Then Throw New Exception
             Catch ex As Exception
                 MsgBox(msg_cod_n_valido, vbCritical + vbOKOnly, "CYBEZO")
                 txtCodigo.Focus()
@@ -641,7 +639,7 @@ Public Class FormArmazensEstantes
             Dim descricao As String
             Try
                 descricao = txtDescricao.Text
-                If descricao = "" Then Throw New Exception
+                If String.IsNullOrWhiteSpace(descricao) Then Throw New Exception
             Catch ex As Exception
                 MsgBox(msg_descricao_n_valida, vbCritical + vbOKOnly, "CYBEZO")
                 txtDescricao.Focus()
@@ -663,8 +661,8 @@ Public Class FormArmazensEstantes
                     sqlCmm.CommandText = "UPDATE [Tbl_Armazens_Estantes] SET [strCodEstante] = @codigo, [strDescricao] = @descricao, [dtmDataAlteracao] = GETDATE(), [strUserAlteracao] = @utilizador WHERE [intId] = @id"
                     sqlCmm.Parameters.AddWithValue("@id", id.Value)
                 End If
-                ' Text made only of spaces passes the empty checks above and is stored here as
-                ' NULL.
+                ' Text made only of spaces is rejected by the checks above, so no NULL is
+                ' stored here for these fields.
                 sqlCmm.Parameters.AddWithValue("@codigo", If(Not String.IsNullOrWhiteSpace(codigo), CObj(codigo), DBNull.Value))
                 sqlCmm.Parameters.AddWithValue("@descricao", If(Not String.IsNullOrWhiteSpace(descricao), CObj(descricao), DBNull.Value))
                 sqlCmm.Parameters.AddWithValue("@utilizador", Class_SolretorGlobais.GlobalUtilizador)
@@ -744,6 +742,7 @@ Public Class FormArmazensEstantes
             ' again on each reload.
             Dim num As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
             If GridView1.IsValidRowHandle(num) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = num
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 codigo_inicial = String.Empty
