@@ -370,7 +370,7 @@ Public Class FormArmazensLocalizacoes
     ''' This keeps the result of the latest mouse-down and is never reset elsewhere, so row changes
     ''' stay allowed until a mouse-down lands somewhere other than a row cell.
     ''' </summary>
-    Dim podeMudarSelecao As Boolean = False
+    Dim podeMudarSelecao As Boolean = True
     Private Sub GridView1_MouseDown(sender As Object, e As MouseEventArgs) Handles GridView1.MouseDown
         Dim info As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo = GridView1.CalcHitInfo(e.Location)
         If info.InRowCell And e.Button = MouseButtons.Left Then podeMudarSelecao = True Else podeMudarSelecao = False
@@ -522,10 +522,7 @@ Public Class FormArmazensLocalizacoes
 
         If Not insert Then
             Dim msg As String = msg_alterar_linha_ID.Replace("[ID]", _Id)
-            ' Answering No also clears txtId, so a later save of the same fields runs as an
-            ' insert.
             If Not MsgBox(msg, MsgBoxStyle.YesNo, "CYBEZO") = MsgBoxResult.Yes Then
-                txtId.Text = ""
                 Return
             End If
         End If
