@@ -487,7 +487,7 @@ Public Class FormCategorias
     Private Sub GridView1_BeforeLeaveRow(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles GridView1.BeforeLeaveRow
 
         'If mouse is clicked on the cell, allow row change
-        e.Allow = podeMudarSelecao
+        e.Allow = podeMudarSelecao OrElse Windows.Forms.Control.MouseButtons = Windows.Forms.MouseButtons.None
 
     End Sub
     '############################################################
@@ -611,9 +611,6 @@ Public Class FormCategorias
         If Not insert Then
             Dim msg_alterar_com_ID As String = msg_alterar_linha_ID.Replace("[ID]", id_linha)
             If Not MsgBox(msg_alterar_com_ID, MsgBoxStyle.YesNo, "CYBEZO") = MsgBoxResult.Yes Then
-                ' Declining clears the ID, so the next click on Gravar treats the same fields as a
-                ' new item.
-                txtId.Text = ""
                 Exit Sub
             End If
         End If
@@ -624,9 +621,8 @@ Public Class FormCategorias
         ' CÓDIGO
         Try
             codigo = txtCodigo.Text
-            ' Only an empty string is rejected here; spaces are dealt with when the parameters are
-            ' built.
-            If codigo = "" Then Throw New Exception
+            ' An empty code or one made only of spaces is rejected here.
+            If String.IsNullOrWhiteSpace(codigo) Then Throw New Exception
         Catch ex As Exception
             MsgBox(msg_cod_n_valido, MsgBoxStyle.Critical, "CYBEZO")
             txtCodigo.Focus()
@@ -636,7 +632,7 @@ Public Class FormCategorias
         ' Descrição
         Try
             descricao = txtDescricao.Text
-            If descricao = "" Then Throw New Exception
+            If String.IsNullOrWhiteSpace(descricao) Then Throw New Exception
         Catch ex As Exception
             MsgBox(msg_descricao_n_valida, MsgBoxStyle.Critical, "CYBEZO")
             txtDescricao.Focus()
@@ -664,8 +660,6 @@ Public Class FormCategorias
                     & " WHERE [intId] = " & If(id_linha.HasValue, CStr(id_linha), Nothing)
             End If
 
-            ' Text made only of spaces passes the empty check above and is written here as NULL,
-            ' e.g. "   " becomes DBNull.
             objCmd.Parameters.AddWithValue("@codigo", If(Not String.IsNullOrWhiteSpace(codigo), CObj(codigo), DBNull.Value))
             objCmd.Parameters.AddWithValue("@descricao", If(Not String.IsNullOrWhiteSpace(descricao), CObj(descricao), DBNull.Value))
             objCmd.Parameters.AddWithValue("@user", If(GlobalUtilizador, String.Empty))
