@@ -372,6 +372,7 @@ Partial Class FormCavidades
         Me.sbFechar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.sbFechar.Appearance.Font = New System.Drawing.Font("Century Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.sbFechar.Appearance.Options.UseFont = True
+        Me.sbFechar.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.sbFechar.ImageOptions.Image = CType(resources.GetObject("sbFechar.ImageOptions.Image"), System.Drawing.Image)
         Me.sbFechar.ImageOptions.ImageToTextAlignment = DevExpress.XtraEditors.ImageAlignToText.RightCenter
         Me.sbFechar.ImageOptions.ImageToTextIndent = 5
@@ -399,7 +400,7 @@ Partial Class FormCavidades
         Me.sbAtualizar.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.sbAtualizar.Appearance.Font = New System.Drawing.Font("Century Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.sbAtualizar.Appearance.Options.UseFont = True
-        Me.sbAtualizar.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.sbAtualizar.DialogResult = System.Windows.Forms.DialogResult.None
         Me.sbAtualizar.ImageOptions.Image = CType(resources.GetObject("sbAtualizar.ImageOptions.Image"), System.Drawing.Image)
         Me.sbAtualizar.Location = New System.Drawing.Point(195, 406)
         Me.sbAtualizar.Name = "sbAtualizar"
@@ -432,7 +433,7 @@ Partial Class FormCavidades
         Me.Appearance.BackColor = System.Drawing.Color.White
         Me.Appearance.Options.UseBackColor = True
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
-        Me.CancelButton = Me.sbAtualizar
+        Me.CancelButton = Me.sbFechar
         Me.CausesValidation = False
         Me.ClientSize = New System.Drawing.Size(800, 500)
         Me.Controls.Add(Me.lblTitle)
