@@ -208,7 +208,7 @@ Public Class FormCavidades
             txtUtilizado.Enabled = False
         End If
         chkInativo.Enabled = True
-        sbGravar.Enabled = True
+        sbGravar.Enabled = (alterar AndAlso criar)
 
     End Sub
 
@@ -232,6 +232,8 @@ Public Class FormCavidades
         txtTotal.Text = cavidade.total
         txtUtilizado.Text = cavidade.utilizado
         chkInativo.Checked = cavidade.inativo
+
+        DesbloquearControlos()
 
     End Sub
 
@@ -510,7 +512,10 @@ Public Class FormCavidades
         If Not String.IsNullOrWhiteSpace(codigo_inicial) Then
             Dim linha As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
             If GridView1.IsValidRowHandle(linha) Then
+                Dim podiaMudar As Boolean = podeMudarSelecao
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = linha
+                podeMudarSelecao = podiaMudar
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 codigo_inicial = String.Empty
             End If
