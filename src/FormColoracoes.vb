@@ -384,7 +384,7 @@ Public Class FormColoracoes
     End Sub
 
     ''' <summary>
-    ''' Only a left click on a grid cell sets this True. Right clicks, and clicks on headers or
+    ''' A left click on a grid cell, or locating the initial code, sets this True. Right clicks, and clicks on headers or
     ''' empty space, set it False and keep the current row focused.
     ''' </summary>
     Dim podeMudarSelecao As Boolean = False
@@ -411,8 +411,8 @@ Public Class FormColoracoes
         txtCodigo.Enabled = String.IsNullOrEmpty(txtId.Text)
         txtDescricao.Enabled = True
         txtPantone.Enabled = True
-        btnGravar.Enabled = True
-        btnEliminar.Enabled = True
+        btnGravar.Enabled = alterar AndAlso criar
+        btnEliminar.Enabled = eliminar
     End Sub
 
     Private Sub PreencheTextBoxs(ByVal linha As Integer)
@@ -498,7 +498,6 @@ Public Class FormColoracoes
             ' [ID] is replaced by the ID being updated.
             Dim msg As String = msg_alterar_linha_ID.Replace("[ID]", CStr(c.Id))
             If MsgBox(msg, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "CYBEZO") <> MsgBoxResult.Yes Then
-                txtId.Text = String.Empty
                 Exit Sub
             End If
         End If
@@ -564,6 +563,7 @@ Public Class FormColoracoes
         If String.IsNullOrWhiteSpace(codigo_inicial) Then Exit Sub
         Dim row_handle As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
         If GridView1.IsValidRowHandle(row_handle) Then
+            podeMudarSelecao = True
             GridView1.FocusedRowHandle = row_handle
             GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
             codigo_inicial = String.Empty
