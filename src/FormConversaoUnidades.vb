@@ -58,6 +58,10 @@ Public Class FormConversaoUnidades
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ProgressPanel1.Hide()
+
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message, vbCritical + vbOKOnly, "CYBEZO")
+        End If
     End Sub
 
     Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
@@ -155,6 +159,8 @@ Public Class FormConversaoUnidades
         If String.IsNullOrWhiteSpace(unidade1) OrElse String.IsNullOrWhiteSpace(unidade2) Then
             e.ErrorText = "Unidades em falta."
             e.Valid = False
+
+            Exit Sub
         End If
 
         If unidade1 = unidade2 Then
