@@ -302,7 +302,10 @@ Public Class FormEmbalamento
             If cellValueSerie = codigo_inicial Then
 
                 ' Foca nessa linha
+                Dim permitirSelecao As Boolean = podeMudarSelecao
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = i
+                podeMudarSelecao = permitirSelecao
 
             End If
 
@@ -694,7 +697,8 @@ Public Class FormEmbalamento
     End Sub
 
     ''' <summary>
-    ''' Focus may leave the current row only when the latest mouse press on the view was a left
+    ''' Apart from focus set by the form itself, focus may leave the current row only when the
+    ''' latest mouse press on the view was a left
     ''' click inside a row cell. Keyboard navigation is refused until such a click happens. The flag
     ''' is not reset after the move, so it stays open until the next mouse press.
     ''' </summary>
@@ -899,7 +903,6 @@ Public Class FormEmbalamento
             Dim msg As String = msg_alterar_linha_ID.Replace("[ID]", CStr(objeto.id))
 
             If MsgBox(msg, MsgBoxStyle.YesNo, "CYBEZO") = MsgBoxResult.No Then
-                txtId.Text = ""
                 Exit Sub
             End If
 
@@ -964,7 +967,12 @@ Public Class FormEmbalamento
             LimpaTextBoxs()
 
             ' Se for um novo registo coloca na última linha
-            If newItem Then GridView1.MoveLastVisible()
+            If newItem Then
+                Dim permitirSelecao As Boolean = podeMudarSelecao
+                podeMudarSelecao = True
+                GridView1.MoveLastVisible()
+                podeMudarSelecao = permitirSelecao
+            End If
 
         End If
 
@@ -1040,6 +1048,15 @@ Public Class FormEmbalamento
 
         col_tipos_codigo = Class_SolretorDicionario.UpdateText(formName, "col_tipos_codigo")
         col_tipos_descricao = Class_SolretorDicionario.UpdateText(formName, "col_tipos_descricao")
+
+    End Sub
+
+    Private Sub bwDicionario_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwDicionario.RunWorkerCompleted
+
+        ' Atualiza os títulos das colunas dos tipos
+        If gluevTipos.Columns("Key") IsNot Nothing Then gluevTipos.Columns("Key").Caption = col_tipos_codigo
+        If gluevTipos.Columns("Value") IsNot Nothing Then gluevTipos.Columns("Value").Caption = col_tipos_descricao
+        gluevTipos.BestFitColumns()
 
     End Sub
 
