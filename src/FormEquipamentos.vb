@@ -469,7 +469,6 @@ Public Class FormEquipamentos
         If Not nova_linha Then
             Dim msg As String = msg_alterar_linha_ID.Replace("[ID]", id)
             If MsgBox(msg, MsgBoxStyle.YesNo, "CYBEZO") <> vbYes Then
-                txtId.Text = ""
                 Exit Sub
             End If
         End If
