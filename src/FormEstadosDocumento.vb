@@ -83,7 +83,7 @@ Public Class FormEstadosDocumento
         Try
             Lista_TipoDoc = Class_SolretorTiposDocumento.GetLista(False, -1, False)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
         Me.glueTiposDocumentos.Properties.DataSource = New BindingSource(Lista_TipoDoc, Nothing)
         Me.glueTiposDocumentos.Properties.DisplayMember = "Descricao"
@@ -254,7 +254,7 @@ Public Class FormEstadosDocumento
         nivel_necessario = Class_SolretorDicionario.GetNivel(form, Me.btnDuplicarEstados.Name)
         If nivel_user < nivel_necessario Then
             ' CarregarGrelha sets Enabled again from the row count each time the grid loads.
-            Me.btnDuplicarEstados.Enabled = alterar AndAlso criar
+            Me.btnDuplicarEstados.Visible = False
         End If
 
         ' atualizar
@@ -477,6 +477,8 @@ Public Class FormEstadosDocumento
 
         If result Then
             Call BloquearControlos()
+        Else
+            MsgBox(CK.message, MsgBoxStyle.Critical, "CYBEZO")
         End If
 
         ' atualiza a grelha
@@ -546,8 +548,8 @@ Public Class FormEstadosDocumento
     End Sub
 
     ''' <summary>
-    ''' Enables Gravar and Eliminar without looking at criar, alterar or eliminar. Eliminar checks
-    ''' the flag again, and Gravar does so only for inserts.
+    ''' Enables Gravar and Eliminar without looking at criar, alterar or eliminar. Eliminar and
+    ''' Gravar check the flags again.
     ''' </summary>
     Private Sub DesbloquearControlos()
         Me.txtDescricao.Enabled = True
@@ -672,12 +674,14 @@ Public Class FormEstadosDocumento
                 Return
             End If
         Else
+            If alterar = False Then
+                MsgBox(msg_sem_perm_alterar, MsgBoxStyle.Critical, "CYBEZO")
+                Return
+            End If
+
             Dim msg_alterar_linha_ID_local As String = msg_alterar_linha_ID.Replace("[ID]", linha_inicial)
 
             If Not MsgBox(msg_alterar_linha_ID_local, MsgBoxStyle.YesNo, "CYBEZO") = MsgBoxResult.Yes Then
-                ' Clearing txtId means that pressing Gravar again treats the same field values as
-                ' a new record to insert, not as an update of this ID.
-                txtId.Text = ""
                 Exit Sub
             End If
 
@@ -770,7 +774,7 @@ Public Class FormEstadosDocumento
             If Insercao Then
 
                 ' Dá um focus sobre a linha mais abaixo (a ultima linha)
-                If GridView1.DataRowCount > 1 Then
+                If GridView1.DataRowCount > 0 Then
                     GridView1.MoveLastVisible()
                 End If
 
