@@ -56,11 +56,11 @@ Public Class FormEstadosDocumentosDuplicar
 
         Dim list As New List(Of Class_SolretorTiposDocumento)
 
-        ' A load failure is swallowed and leaves the lookup empty.
+        ' A load failure is reported and leaves the lookup empty.
         Try
             list = Class_SolretorTiposDocumento.GetLista(False, -1, False)
         Catch ex As Exception
-
+            MsgBox(ex.Message, vbCritical + vbOKOnly, "CYBEZO")
         End Try
 
         For Each item As Class_SolretorTiposDocumento In list
