@@ -125,10 +125,12 @@ Public Class FormExcecoes
             nivel = Class_SolretorDicionario.GetNivel(form, lblInicio.Name)
             If nivel_form < nivel Then
                 lblInicio.Visible = False
+                dInicio.Visible = False
             End If
             nivel = Class_SolretorDicionario.GetNivel(form, lblFim.Name)
             If nivel_form < nivel Then
                 lblFim.Visible = False
+                dFim.Visible = False
             End If
         End If
 
@@ -373,7 +375,6 @@ Public Class FormExcecoes
         If Not insert Then
             Dim msg_confirm As String = msg_alterar_linha_ID.Replace("[ID]", ID.Value)
             If MsgBox(msg_confirm, vbYesNo, "CYBEZO") <> MsgBoxResult.Yes Then
-                txtId.Text = String.Empty
                 Exit Sub
             End If
         End If
@@ -406,6 +407,7 @@ Public Class FormExcecoes
 
         'verificar se a pessoa introduziu uma data de inicio correta
         Try
+            If String.IsNullOrWhiteSpace(dInicio.EditValue) Then Throw New Exception
             data_inicio = dInicio.DateTime
         Catch ex As Exception
             MsgBox(msg_data_inicio_n_valida, vbCritical + vbOKOnly, "CYBEZO")
@@ -415,6 +417,7 @@ Public Class FormExcecoes
 
         'verificar se a pessoa introduziu uma data de fim correta
         Try
+            If String.IsNullOrWhiteSpace(dFim.EditValue) Then Throw New Exception
             data_fim = dFim.DateTime
         Catch ex As Exception
             MsgBox(msg_data_fim_n_valida, vbCritical + vbOKOnly, "CYBEZO")
