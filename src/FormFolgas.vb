@@ -186,10 +186,10 @@ Public Class FormFolgas
     End Function
 
     ''' <summary>
-    ''' Overrides the permission-based Enabled value: Gravar is on only while changes are pending.
+    ''' Gravar is on only while changes are pending and the profile has the alterar and criar permissions.
     ''' </summary>
     Private Sub ControlaBotaoGravar()
-        btnGravar.Enabled = AlteracoesPendentes()
+        btnGravar.Enabled = AlteracoesPendentes() AndAlso alterar AndAlso criar
     End Sub
 
     Private Sub FormHorarios_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -207,31 +207,28 @@ Public Class FormFolgas
     End Sub
 
     ''' <summary>
-    ''' Saves in a fixed order: deletions, then changes, then additions. Each For Each reads its
-    ''' list once, so reassigning the field inside the loop doesn't cut the loop short. When the
-    ''' loops finish, all three lists are empty.
+    ''' Saves in a fixed order: deletions, then changes, then additions. Each For Each walks a
+    ''' copy of its list and removes each entry once it is saved, so an entry that fails stays
+    ''' pending.
     ''' </summary>
     Private Sub btnGravar_Click(sender As Object, e As EventArgs) Handles btnGravar.Click
 
-        For Each hash As String In lstFolgasEliminadas
+        For Each hash As String In lstFolgasEliminadas.ToArray()
             Dim oFolga As New Class_SolretorFolga
             oFolga.Hash = hash
-            oFolga.elimina()
-            lstFolgasEliminadas = New List(Of String)
+            If oFolga.elimina() Then lstFolgasEliminadas.Remove(hash)
         Next
 
-        For Each apt As Appointment In lstFolgasAlteradas
+        For Each apt As Appointment In lstFolgasAlteradas.ToArray()
             Dim oFolga As New Class_SolretorFolga
             AppointmentToFolga(apt, oFolga)
-            oFolga.grava()
-            lstFolgasAlteradas = New List(Of Appointment)
+            If oFolga.grava() Then lstFolgasAlteradas.Remove(apt)
         Next
 
-        For Each apt As Appointment In lstFolgasAdicionadas
+        For Each apt As Appointment In lstFolgasAdicionadas.ToArray()
             Dim oFolga As New Class_SolretorFolga
             AppointmentToFolga(apt, oFolga)
-            oFolga.grava()
-            lstFolgasAdicionadas = New List(Of Appointment)
+            If oFolga.grava() Then lstFolgasAdicionadas.Remove(apt)
         Next
 
         ControlaBotaoGravar()
@@ -298,6 +295,7 @@ Public Class FormFolgas
             If aptHash IsNot Nothing Then
                 lstFolgasAdicionadas.Remove(aptHash)
             Else
+                lstFolgasAlteradas.RemoveAll(Function(x) x.CustomFields.Item(Class_SolretorFolga.CustomFields.HASH).Equals(hash))
                 lstFolgasEliminadas.Add(hash)
             End If
         Next
