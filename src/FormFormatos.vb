@@ -331,9 +331,14 @@ Public Class FormFormatos
             If MsgBox(msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, "CYBEZO") <> MsgBoxResult.Yes Then Exit Sub
 
             Dim existeErro As Boolean = False
-            ' elimina returns True on error; the grid is reloaded either way.
-            existeErro = Class_SolretorFormato.getDados(id).elimina()
-            If existeErro Then BloquearControlos()
+            ' elimina returns True on success; the grid is reloaded either way.
+            Dim objEliminar = Class_SolretorFormato.getDados(id)
+            existeErro = objEliminar.elimina()
+            If existeErro Then
+                BloquearControlos()
+            Else
+                MsgBox(objEliminar.message, MsgBoxStyle.Critical, "CYBEZO")
+            End If
 
             Me.AtualizarGrelha()
 
@@ -515,8 +520,6 @@ Public Class FormFormatos
 
             Dim msg As String = msg_alterar_linha_ID.Replace("[ID]", objFormato.Id)
             If MsgBox(msg, MsgBoxStyle.YesNo, "CYBEZO") <> MsgBoxResult.Yes Then
-                ' Declining clears the ID, so a later Gravar treats the entry as a new format.
-                txtId.Text = ""
                 Exit Sub
             End If
 
@@ -619,7 +622,10 @@ Public Class FormFormatos
             ' is located.
             Dim linha As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
             If GridView1.IsValidRowHandle(linha) Then
+                Dim podiaMudarSelecao As Boolean = podeMudarSelecao
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = linha
+                podeMudarSelecao = podiaMudarSelecao
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 codigo_inicial = String.Empty
             End If
