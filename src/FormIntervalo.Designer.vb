@@ -180,7 +180,7 @@ Partial Class FormIntervalo
         Me.txtFim.Properties.LookAndFeel.SkinName = "Office 2016 Colorful"
         Me.txtFim.Properties.LookAndFeel.UseDefaultLookAndFeel = False
         Me.txtFim.Properties.Mask.EditMask = "N00"
-        Me.txtFim.Properties.Precision = 1
+        Me.txtFim.Properties.Precision = 0
         Me.txtFim.Size = New System.Drawing.Size(161, 28)
         Me.txtFim.TabIndex = 1
         '
