@@ -258,9 +258,9 @@ Partial Public Class FormMapas
             If selectedNode IsNot Nothing Then
 
                 ' Level 2 nodes have no query of their own and run their parent node's query.
-                ' Other levels use their own query, and a DBNull query becomes an empty string.
+                ' Other levels use their own query. In both cases a DBNull query becomes an empty string.
                 If selectedNode.Level = 2 Then
-                    query = selectedNode.ParentNode.Item("col_query")
+                    query = If(IsDBNull(selectedNode.ParentNode.Item("col_query")), "", selectedNode.ParentNode.Item("col_query"))
                 Else
                     query = If(IsDBNull(selectedNode.Item("col_query")), "", selectedNode.Item("col_query"))
                 End If
