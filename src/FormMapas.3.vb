@@ -386,10 +386,10 @@ SALTA:
         Ficheiro = If(Not String.IsNullOrWhiteSpace(Mapa), Mapa, View)
         Dim dlg As New SaveFileDialog
         dlg.FileName = Ficheiro & " - " & Date.Now.ToString("yyyyMMdd-HHmmss")
-        dlg.Filter = "Excel | *.xls|PDF | *.pdf"
+        dlg.Filter = "Excel | *.xlsx|PDF | *.pdf"
         If dlg.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
         ' The test is case-sensitive, and a name with neither extension exports nothing.
-        If dlg.FileName.EndsWith(".xls") Then
+        If dlg.FileName.EndsWith(".xlsx") Then
             gc_gvMapa.ExportToXlsx(dlg.FileName)
         ElseIf dlg.FileName.EndsWith(".pdf") Then
             gc_gvMapa.ExportToPdf(dlg.FileName)
