@@ -133,7 +133,7 @@ Partial Public Class FormMapas
 
     Private Sub AplicarLayoutMapa(Layout As String)
         ' Reverses the layout text produced by SaveLayoutToStream in btnGravar_Click.
-        Dim byteArray() As Byte = System.Text.Encoding.ASCII.GetBytes(Layout)
+        Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(Layout)
         Dim stream As New IO.MemoryStream(byteArray)
         Me.gc_gvMapa.RestoreLayoutFromStream(stream)
     End Sub
@@ -288,6 +288,9 @@ Partial Public Class FormMapas
                 MsgBox("Selecione um mapa ou vista.", vbOKOnly + vbExclamation, "CYBEZO")
                 Return
             End If
+        Else
+            MsgBox("Selecione um mapa ou vista.", vbOKOnly + vbExclamation, "CYBEZO")
+            Return
         End If
 
         ' aplicarFiltros signals failure with the literal "ERRO" rather than an exception.
@@ -332,7 +335,7 @@ Partial Public Class FormMapas
         fml = gc_gvColunasIdentificadoras.GetFocusedRowCellValue("Coluna")
 
         Dim Header As New DXMenuHeaderItem
-        Header.Caption = gc_gvMapa.GetFocusedRowCellValue(fml & " | " & label)
+        Header.Caption = fml & " | " & label
         Dim itemEliminar As New DXMenuItem("Eliminar Linha", Sub() EliminarColunaIdentificadora())
         itemEliminar.BeginGroup = True
 
@@ -588,8 +591,8 @@ Partial Public Class FormMapas
 
     Private Sub bwGridFiltros_DoWork(sender As Object, e As DoWorkEventArgs) Handles bwGridFiltros.DoWork
 
-        Dim View As String = glueViews.EditValue
-        Dim idMapa As Integer = txtIdMapa.Text
+        Dim View As String = Me.Invoke(New Func(Of Object)(Function() glueViews.EditValue))
+        Dim idMapa As Integer = Me.Invoke(New Func(Of Object)(Function() txtIdMapa.Text))
 
         GridFiltros = GetFiltrosView(View, idMapa)
 
