@@ -218,6 +218,8 @@ Partial Public Class FormMapas
 
     End Sub
 
+    Private resultadoFiltros2Pendente As RunWorkerCompletedEventArgs
+
     Private Sub bwFiltros_DoWork(sender As Object, e As DoWorkEventArgs) Handles bwFiltros.DoWork
         Dim mapaId As Integer = e.Argument
         ' Runs on the worker thread. These fields are read only in RunWorkerCompleted, on the UI
@@ -235,6 +237,13 @@ Partial Public Class FormMapas
         For Each filtro In Filtros
             adicionarFiltros(filtro.TipoColuna, filtro.NomeFiltro, filtro.NomeColuna, filtro.Obrigatorio)
         Next
+
+        ' bwFiltros2 finished first. Its values are applied now that the filter controls exist.
+        If resultadoFiltros2Pendente IsNot Nothing Then
+            Dim pendente As RunWorkerCompletedEventArgs = resultadoFiltros2Pendente
+            resultadoFiltros2Pendente = Nothing
+            bwFiltros2_RunWorkerCompleted(Me.bwFiltros2, pendente)
+        End If
 
         ' bwFiltros and bwFiltros2 both run for the same form. Whichever finishes last shows the
         ' filters tab, so it only appears once both have loaded.
@@ -332,6 +341,12 @@ Partial Public Class FormMapas
     End Sub
 
     Private Sub bwFiltros2_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bwFiltros2.RunWorkerCompleted
+
+        ' The filter controls are created by bwFiltros, so the values wait until it has finished.
+        If Me.bwFiltros.IsBusy Then
+            resultadoFiltros2Pendente = e
+            Return
+        End If
 
         ' Nothing when DoWork returned early or produced fewer than 4 items.
         Dim ls As List(Of Object) = e.Result
