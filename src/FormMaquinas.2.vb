@@ -144,7 +144,7 @@ Partial Public Class FormMaquinas
         btnAddHorario.Text = Class_SolretorDicionario.UpdateText(Nome_Form, btnAddHorario.Name)
 
         ' Página "Exceções"
-        tnpExcecoes.Text = Class_SolretorDicionario.UpdateText(Nome_Form, tnpExcecoes.Name)
+        tnpExcecoes.PageText = Class_SolretorDicionario.UpdateText(Nome_Form, tnpExcecoes.Name)
         gbExcecoes.Text = Class_SolretorDicionario.UpdateText(Nome_Form, gbExcecoes.Name)
 
         ' RunWorkerAsync throws if the worker is still busy, so this method must not run again
