@@ -332,7 +332,7 @@ Partial Public Class FormMaquinas
 
             gluevExcecoes.BestFitColumns()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "CYBEZO")
         End Try
     End Sub
 
