@@ -36,8 +36,6 @@ Partial Public Class FormMaquinas
         If criar = False Then
             pergunta = msg_alterar_linha_ID.Replace("[ID]", objeto.id)
             If MsgBox(pergunta, vbYesNo, "CYBEZO") <> vbYes Then
-                ' Declining clears the Id, so the next save goes down the create path.
-                txtId.Text = String.Empty
                 Exit Sub
             End If
         End If
@@ -89,7 +87,8 @@ Partial Public Class FormMaquinas
         End Try
 
         Try
-            Dim rg As Nullable(Of Integer) = CInt(rgTipo.EditValue)
+            Dim rg As Nullable(Of Integer) = Nothing
+            If rgTipo.EditValue IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(rgTipo.EditValue.ToString) Then rg = CInt(rgTipo.EditValue)
             If rg Is Nothing Then Throw New Exception
             objeto.Tipo = rg
         Catch ex As Exception
