@@ -291,6 +291,7 @@ Partial Public Class FormMoldes
             'ajustar colunas
             gluevMaosRobot.BestFitColumns()
         Catch ex As Exception
+            MsgBox(ex.Message, vbCritical, "CYBEZO")
         End Try
     End Sub
 
