@@ -170,12 +170,20 @@ Partial Public Class FormMoldes
         Catch ex As Exception
         End Try
 
-        colFornecedor = CStr(GridView1.GetRowCellValue(linha, GridView1.Columns("col_fornecedor")))
-        colRefFornecedor = CStr(GridView1.GetRowCellValue(linha, GridView1.Columns("col_ref_fornecedor")))
-        colCentroDatador = CStr(GridView1.GetRowCellValue(linha, GridView1.Columns("col_centro_datador")))
-        colMarca = CStr(GridView1.GetRowCellValue(linha, GridView1.Columns("col_marca")))
-        colBiInjecao = CBool(GridView1.GetRowCellValue(linha, GridView1.Columns("col_bi_injecao")))
-        colDatador = CBool(GridView1.GetRowCellValue(linha, GridView1.Columns("col_datador")))
+        colFornecedor = Convert.ToString(GridView1.GetRowCellValue(linha, GridView1.Columns("col_fornecedor")))
+        colRefFornecedor = Convert.ToString(GridView1.GetRowCellValue(linha, GridView1.Columns("col_ref_fornecedor")))
+        colCentroDatador = Convert.ToString(GridView1.GetRowCellValue(linha, GridView1.Columns("col_centro_datador")))
+        colMarca = Convert.ToString(GridView1.GetRowCellValue(linha, GridView1.Columns("col_marca")))
+        colBiInjecao = False
+        Try
+            colBiInjecao = CBool(GridView1.GetRowCellValue(linha, GridView1.Columns("col_bi_injecao")))
+        Catch ex As Exception
+        End Try
+        colDatador = False
+        Try
+            colDatador = CBool(GridView1.GetRowCellValue(linha, GridView1.Columns("col_datador")))
+        Catch ex As Exception
+        End Try
 
         'atribuicao aos campos do form
         txtId.Text = colID
@@ -310,16 +318,16 @@ Partial Public Class FormMoldes
             Return
         End If
 
-        ' The mould key comes from the detail panel's code box, not from the robot-hand grid, so
-        ' the panel must show the mould whose hands are listed.
-        Dim referencia As String = txtCodigo.Text
+        ' The mould key comes from the focused row of GridView1, the same row the robot-hand grid
+        ' was loaded from.
+        Dim referencia As String = Convert.ToString(GridView1.GetFocusedRowCellValue("col_codigo"))
 
         Dim conn As New SqlClient.SqlConnection(conexao)
         Dim cmd As New SqlClient.SqlCommand
 
-        ' houveErro starts True and becomes False only when opening the connection or running the
-        ' UPDATE throws, so the grid row is marked deleted only after the database accepted the
-        ' change.
+        ' houveErro starts True and becomes False when opening the connection or running the
+        ' UPDATE throws, or when no row was updated, so the grid row is marked deleted only after
+        ' the database accepted the change.
         Dim houveErro As Boolean = True
 
         Try
@@ -334,7 +342,7 @@ Partial Public Class FormMoldes
             cmd.Parameters.AddWithValue("@user", If(GlobalUtilizador, ""))
             cmd.Parameters.AddWithValue("@molde", If(referencia, ""))
             cmd.Parameters.AddWithValue("@mao", If(ref, ""))
-            cmd.ExecuteNonQuery()
+            If cmd.ExecuteNonQuery() = 0 Then houveErro = False
 
         Catch ex As Exception
             MsgBox("ERROR: " & ex.Message & vbNewLine & ex.StackTrace, MsgBoxStyle.Critical, "CYBEZO")
@@ -497,7 +505,8 @@ Partial Public Class FormMoldes
             Dim miInsert As New DXMenuItem("Eliminar linha", AddressOf MenuContexto_Eliminar) With {.BeginGroup = True}
 
             ' Rows already marked deleted cannot be deleted again from the menu.
-            If GridView1.GetRowCellValue(view.FocusedRowHandle, GridView1.Columns("col_eliminado")) Then miInsert.Enabled = False
+            Dim valEliminado = GridView1.GetRowCellValue(view.FocusedRowHandle, GridView1.Columns("col_eliminado"))
+            If Not IsDBNull(valEliminado) AndAlso CBool(valEliminado) Then miInsert.Enabled = False
 
             e.Menu.Items.Add(miTitle)
             e.Menu.Items.Add(miInsert)
