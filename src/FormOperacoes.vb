@@ -437,7 +437,8 @@ Public Class FormOperacoes
     End Sub
 
     ''' <summary>
-    ''' Leaving a row is allowed only if the last mouse-down landed on a row cell. The flag starts
+    ''' Leaving a row is allowed only if the last mouse-down landed on a row cell, or while the
+    ''' initial code is being focused. The flag starts
     ''' False and keeps its value between clicks.
     ''' </summary>
     Private Sub GridView1_BeforeLeaveRow(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles GridView1.BeforeLeaveRow
@@ -499,7 +500,7 @@ Public Class FormOperacoes
         chkExterno.Checked = operacao.Externo
         txtTempoSetup.Text = operacao.TempoSetup
 
-        txtQtdMinRentavel.Text = FormatNumber(operacao.QtdMinRentavel, 2)
+        txtQtdMinRentavel.Text = FormatNumber(operacao.QtdMinRentavel, 2, , , TriState.False)
     End Sub
 
     Private Sub LimpaTextBoxs()
@@ -552,7 +553,6 @@ Public Class FormOperacoes
             Dim msg As String = msg_alterar_linha_ID.Replace("[ID]", CStr(id_to_update.Value))
             If MsgBox(msg, vbYesNo, "CYBEZO") <> vbYes Then
                 'CANCELAR ACTUALIZACAO
-                txtId.Text = ""
                 Exit Sub
             End If
         End If
@@ -698,7 +698,10 @@ Public Class FormOperacoes
             selHandle = GridView1.LocateByValue("col_codigo", codigo_inicial)
 
             If GridView1.IsValidRowHandle(selHandle) Then
+                Dim podeMudarAnterior As Boolean = podeMudarSelecao
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = selHandle
+                podeMudarSelecao = podeMudarAnterior
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 codigo_inicial = String.Empty
             End If
