@@ -404,7 +404,7 @@ Partial Public Class FormPedidosCotacao
         For i = gc_gvArtigos.RowCount - 1 To 0 Step -1 'i >= 0
             ' Rows not chosen were not saved, so they are removed from the grid instead of
             ' reloading it.
-            If Not gc_gvArtigos.IsRowSelected(i) Then
+            If gc_gvArtigos.OptionsSelection.MultiSelect AndAlso Not gc_gvArtigos.IsRowSelected(i) Then
                 gc_gvArtigos.DeleteRow(i)
             End If
         Next
