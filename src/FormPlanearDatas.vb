@@ -67,7 +67,7 @@ Public Class FormPlanearDatas
             If qtd > qtdPend Then
                 qtd = qtdPend
             End If
-            txtQtdPlaneada.Text = FormatNumber(qtd, numCasasDecimais)
+            txtQtdPlaneada.Text = FormatNumber(qtd, numCasasDecimais, GroupDigits:=TriState.False)
         Catch ex As Exception
             ' Text that cannot be converted is reset to zero rather than left for the confirm step
             ' to parse.
