@@ -50,6 +50,7 @@ Partial Public Class FormProduto2
             txtQtdMinRent.Value = 0
             glueMoldes.EditValue = Nothing
             gcEquipamentos.DataSource = Nothing
+            txtObsOperacao.EditValue = String.Empty
         End If
         ' The operation name is set in both branches, so it always follows the focused operation
         ' row.
@@ -363,6 +364,7 @@ Partial Public Class FormProduto2
         If Form.ShowDialog = Windows.Forms.DialogResult.OK Then
             Edit.EditValue = Form.cod
         End If
+        Form.Dispose()
 
     End Sub
 
