@@ -200,7 +200,7 @@ Partial Public Class FormProduto2
             AddHandler mItem.Click, AddressOf MenuContexto_CarregarArtigo
             ContextMenuStrip1.Items.Add(mItem)
 
-            ContextMenuStrip1.Show(e.Location)
+            ContextMenuStrip1.Show(gc_tvArtigos.GridControl, e.Location)
 
         End If
 
