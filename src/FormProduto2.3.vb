@@ -310,10 +310,10 @@ Partial Public Class FormProduto2
                     ' Only stock dimension numbers 1 to 4 map to the grid's D1 to D4 columns. Any
                     ' other number aborts and rolls back the deletion.
                     If numUsado >= 1 AndAlso numUsado <= 4 Then
-                        ' The amount released is the value in the stock dimension's column. For
-                        ' example, with dimension 2 and D2 = 1.2, 1.2 is released before any
-                        ' conversion.
-                        qtdReservada = gc_gvCorte.GetFocusedRowCellValue("D" & numUsado)
+                        ' The amount released is the value in the stock dimension's column times
+                        ' the line's pieces. For example, with dimension 2, D2 = 1.2 and 3 pieces,
+                        ' 3.6 is released before any conversion.
+                        qtdReservada = gc_gvCorte.GetFocusedRowCellValue("D" & numUsado) * gc_gvCorte.GetFocusedRowCellValue("Qtd.")
                     Else
                         Throw New Exception("Componente sem dimensão de stock definida")
                     End If

@@ -105,6 +105,7 @@ Partial Public Class FormProduto2
                     .Rep = txtRep.Text
                     If Not .grava(cn, tr) Then
                         MsgBox("Ocorreu um erro ao tentar inserir componente na árvore." + vbCrLf + "ERRO: " + .message, MsgBoxStyle.Critical, "CYBEZO")
+                        tr.Rollback()
                         Exit Sub
                     End If
                     idComponente = .Id
@@ -181,7 +182,7 @@ Partial Public Class FormProduto2
 
                     Dim SSCC_Stock As String = gc_gvArtigosStock.GetFocusedRowCellValue("SSCC")
                     .DadosCorte.ListaSSCC.Add(SSCC_Stock)
-                    Class_SolretorSSCC.IncrementarQtdReservada(SSCC_Stock, QtdNecessaria, cn, tr)
+                    Class_SolretorSSCC.IncrementarQtdReservada(SSCC_Stock, QtdNecessaria * QtdPecas, cn, tr)
 
                 End If
 
@@ -231,6 +232,8 @@ Partial Public Class FormProduto2
             tr.Rollback()
             ' An exception with a blank message rolls back without showing a box.
             If Not String.IsNullOrWhiteSpace(ex.Message) Then MsgBox(ex.Message, MsgBoxStyle.Critical, "CYBEZO")
+        Finally
+            cn.Dispose()
         End Try
 
     End Sub

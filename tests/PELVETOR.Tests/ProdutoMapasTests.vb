@@ -89,7 +89,7 @@ Public Class ProdutoMapasTests
             Assert.Equal("", String.Join("|", Mensagens))
             ' O SSCC do detalhe grava-se na mesma transação (Class_SolretorComponente.vb GravarListaSSCCs)
             Assert.Equal("T_SSCC1", Escalar("SELECT s.strSSCC FROM Tbl_Artigos_Compostos_Corte_SSCC s JOIN Tbl_Artigos_Compostos_Corte k ON k.intId = s.intIdArtigoCompCorte JOIN Tbl_Artigos_Compostos_Dimensoes d ON d.intId = k.intIdArtigoCompDim WHERE d.strCodArtigo = 'T_P200'"))
-            Assert.Equal(500.0, CDbl(Escalar("SELECT fltQtdReservada FROM Mov_SSCC_Cab WHERE strIA_00_SSCC = 'T_SSCC1'")))
+            Assert.Equal(2000.0, CDbl(Escalar("SELECT fltQtdReservada FROM Mov_SSCC_Cab WHERE strIA_00_SSCC = 'T_SSCC1'")))
 
             CType(Campo(f, "rgStock"), RadioGroup).EditValue = "ENC"
             CType(Campo(f, "dtpDataLimite"), DateEdit).EditValue = Date.Today.AddDays(30)
