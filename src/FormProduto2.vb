@@ -100,8 +100,11 @@ Partial Public Class FormProduto2
                     pdfProcessor.LoadDocument(pdfpath)
                     ' Renders page 1 with its longest edge at 2000 pixels. The bitmap is assigned
                     ' before the processor is disposed.
+                    Dim imagemAnterior = picPDF.Image
                     picPDF.Image = pdfProcessor.CreateBitmap(1, 2000)
+                    If imagemAnterior IsNot Nothing Then imagemAnterior.Dispose()
                 Catch ex As Exception
+                    picPDF.Image = Nothing
                 End Try
             End Using
         End If
@@ -114,8 +117,11 @@ Partial Public Class FormProduto2
             Using pdfProcessor As New DevExpress.Pdf.PdfDocumentProcessor
                 Try
                     pdfProcessor.LoadDocument(imgpath)
+                    Dim imagemAnterior = pic2D.Image
                     pic2D.Image = pdfProcessor.CreateBitmap(1, 2000)
+                    If imagemAnterior IsNot Nothing Then imagemAnterior.Dispose()
                 Catch ex As Exception
+                    pic2D.Image = Nothing
                 End Try
             End Using
         End If
