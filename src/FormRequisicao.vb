@@ -70,11 +70,12 @@ Public Class FormRequisicao
         ' An empty position is returned as 0.
         POSICAO = If(String.IsNullOrWhiteSpace(txtPosicao.Text), 0, txtPosicao.Text)
         ' Both '.' and ',' become the local separator, so "1.5" and "1,5" both parse as 1.5.
-        QTD = CDec(txtQtd.Text.Replace(".", SeparadorDecimal).Replace(",", SeparadorDecimal))
+        Dim QtdTexto As String = txtQtd.Text.Replace(".", SeparadorDecimal).Replace(",", SeparadorDecimal)
+        If IsNumeric(QtdTexto) Then QTD = CDec(QtdTexto)
 
         ' Zero is accepted. On rejection the other public fields are already overwritten, but
         ' DialogResult stays unset.
-        If QTD < 0 Then
+        If Not IsNumeric(QtdTexto) OrElse QTD < 0 Then
             MsgBox("Qtd. não válida.", MsgBoxStyle.Exclamation, "CYBEZO")
             txtQtd.Focus()
             Exit Sub
