@@ -215,7 +215,7 @@ Partial Public Class FormRequisicoes
 
         ' Stock mode and position come from the header fields here, not from the row's own "Nº
         ' Encomenda" and "Pos. Enc.".
-        Dim doc As String = If(String.IsNullOrWhiteSpace(glueDocsDestino.Text), "", glueDocsDestino.Text)
+        Dim doc As String = If(String.IsNullOrWhiteSpace(glueDocsDestino.Text), "STOCK", glueDocsDestino.Text)
         Dim isStock As Boolean = (doc = glueDocsDestino.Properties.NullText)
 
         Dim descricao As String = String.Empty
