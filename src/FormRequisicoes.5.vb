@@ -137,7 +137,7 @@ Partial Public Class FormRequisicoes
             Exit Sub
         End If
 
-        Dim stEliminado As Boolean = CBool(gc_gvArtigos.GetFocusedRowCellValue("Eliminado"))
+        Dim stEliminado As Boolean = CBool(gc_gvArtigos.GetRowCellValue(e.HitInfo.RowHandle, "Eliminado"))
 
         If e.HitInfo.RowHandle < 0 OrElse stEliminado = True Then
             Exit Sub
@@ -278,8 +278,8 @@ Partial Public Class FormRequisicoes
                     glueDocsDestino.EditValue = Nothing
                 End If
             End If
+            glueArtigos.EditValue = Nothing
         End If
-        glueArtigos.EditValue = Nothing
     End Sub
 
     Private Sub btnAlterarEstado_Click(sender As Object, e As EventArgs) Handles btnAlterarEstado.Click
@@ -307,8 +307,8 @@ Partial Public Class FormRequisicoes
 
             ' Both '.' and ',' are turned into the local separator before CDec, so "1.5" and "1,5"
             ' read the same.
-            Dim qtdreq As Decimal = CDec(gc_gvDetalhes.GetRowCellValue(e.RowHandle, "Qtd.").ToString.Replace(".", Class_SolretorGlobais.SeparadorDecimal).Replace(",", Class_SolretorGlobais.SeparadorDecimal))
-            Dim qtdcol As Decimal = CDec(e.FieldValue.ToString.Replace(".", Class_SolretorGlobais.SeparadorDecimal).Replace(",", Class_SolretorGlobais.SeparadorDecimal))
+            Dim qtdreq As Decimal = ParaDecimal(gc_gvDetalhes.GetRowCellValue(e.RowHandle, "Qtd."))
+            Dim qtdcol As Decimal = ParaDecimal(e.FieldValue)
 
             ' The total is the requested quantity times the stock value, summed over rows. For
             ' example, 2 × 3 + 4 × 0.5 = 8.
@@ -317,6 +317,14 @@ Partial Public Class FormRequisicoes
             e.TotalValue = QTD_COL_STOCK
         End If
     End Sub
+
+    Private Shared Function ParaDecimal(valor As Object) As Decimal
+        Dim texto As String = Convert.ToString(valor).Replace(".", Class_SolretorGlobais.SeparadorDecimal).Replace(",", Class_SolretorGlobais.SeparadorDecimal)
+        If String.IsNullOrWhiteSpace(texto) Then
+            Return 0D
+        End If
+        Return CDec(texto)
+    End Function
 
     Private Sub txtNumeroDoc_Enter(sender As Object, e As EventArgs) Handles txtNumeroDoc.Enter
         ' The text is remembered on entry so Leave can tell whether it changed.
