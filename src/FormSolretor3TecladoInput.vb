@@ -36,8 +36,8 @@ Public Class FormSolretor3TecladoInput
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub FormSolretor3TecladoInput_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' The form is disposed on every close, whichever button closed it.
-        Dispose()
+        ' A modeless form is disposed on close; a modal one is left for the caller to read and dispose.
+        If Not Modal Then Dispose()
     End Sub
     ''' <summary>
     ''' Ao abrir o form
@@ -67,8 +67,9 @@ Public Class FormSolretor3TecladoInput
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
-        ' Unlike Cancel, this leaves the typed answer in place; the designer gives this button a
+        ' Like Cancel, this clears the typed answer; the designer gives this button a
         ' Cancel DialogResult.
+        TextBoxResposta.Text = String.Empty
         Close()
     End Sub
 End Class
