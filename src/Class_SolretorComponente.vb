@@ -413,7 +413,7 @@ Public Class Class_SolretorComponente
 
         If isNew(conn, trans) Then
             grava = insert(conn, trans)
-        Else
+        ElseIf String.IsNullOrEmpty(message) Then
             grava = update(conn, trans)
         End If
 
@@ -482,7 +482,7 @@ Public Class Class_SolretorComponente
             result = cmd.ExecuteScalar()
 
         Catch ex As Exception
-            result = Nothing
+            result = False
             message = ex.Message
         Finally
             cn.Close()
@@ -1103,7 +1103,7 @@ Public Class Class_SolretorComponente
 
             If isNew() Then
                 Grava = insert()
-            Else
+            ElseIf String.IsNullOrEmpty(message) Then
                 Grava = update()
             End If
 
@@ -1183,7 +1183,7 @@ Public Class Class_SolretorComponente
                 cmd.Parameters.Add("@CodComposto", SqlDbType.VarChar).Value = _Codigo
                 result = cmd.ExecuteScalar()
             Catch ex As Exception
-                result = Nothing
+                result = False
                 message = ex.Message
             Finally
                 cn.Close()
@@ -1577,7 +1577,7 @@ Public Class Class_SolretorComponente
 
                 If isNew() Then
                     grava = insert()
-                Else
+                ElseIf String.IsNullOrEmpty(message) Then
                     grava = update()
                 End If
 
@@ -1667,7 +1667,7 @@ Public Class Class_SolretorComponente
                     cmd.Parameters.Add("@Equipamento", SqlDbType.NVarChar).Value = Me.Equipamento
                     result = cmd.ExecuteScalar()
                 Catch ex As Exception
-                    result = Nothing
+                    result = False
                     message = ex.Message
                 Finally
                     cn.Close()
