@@ -204,7 +204,7 @@ Public Class Class_SolretorMaquina
     ''' <summary>
     ''' The query returns 1 when no row has this Id, so True means an insert is needed.
     ''' </summary>
-    Private Function isNew() As Boolean
+    Private Function isNew() As Boolean?
         Dim output As Boolean? = True
         Dim conn As New SqlConnection(Class_SolretorGlobais.conexao)
         Dim cmd As New SqlCommand
