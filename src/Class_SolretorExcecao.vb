@@ -55,11 +55,11 @@ Public Class Class_SolretorExcecao
                                "WHERE strCodigo = @Codigo"
             comm.Parameters.Add("@Codigo", SqlDbType.VarChar).Value = _Codigo
             leitor = comm.ExecuteReader()
-            leitor.Read()
+            If Not leitor.Read() Then _Id = 0
 
             ' Each Try group fails on its own. A NULL in a column, or no matching row at all,
             ' makes that group stop at the failing field, and those properties keep whatever
-            ' values they held before.
+            ' values they held before, except Id, which no matching row resets to 0.
             Try : _Id = leitor("intId") : _Codigo = leitor("strCodigo") : _Descricao = leitor("strDescricao")
                 _DataInicio = leitor("dtmDataInicio") : _DataFim = leitor("dtmDataFim")
             Catch ex As Exception : End Try
@@ -132,7 +132,7 @@ Public Class Class_SolretorExcecao
         Return lista
     End Function
 
-    Private Function isNew() As Boolean
+    Private Function isNew() As Boolean?
         Dim bres As Boolean? = True
         Dim conn As New SqlClient.SqlConnection(Class_SolretorGlobais.conexao)
         Dim comm As New SqlClient.SqlCommand
