@@ -485,9 +485,6 @@ Public Class FormArmazensPosicoes
             Dim msgAlertarLinha As String = msg_alterar_linha_ID.Replace("[ID]", idLinha.Value)
             Dim msgRes As MsgBoxResult = MsgBox(msgAlertarLinha, MsgBoxStyle.YesNo, "CYBEZO")
             If msgRes <> MsgBoxResult.Yes Then
-                ' Clearing the ID here means the next Gravar of the same fields runs as an insert,
-                ' not an update.
-                txtId.Text = ""
                 Exit Sub
             End If
         End If
@@ -495,9 +492,8 @@ Public Class FormArmazensPosicoes
         Dim codigo As String
         Try
             codigo = txtCodigo.Text
-            ' Only an empty string is rejected. Whitespace-only text passes this check, but it is
-            ' sent as NULL below, e.g. "   " becomes DBNull.
-            If codigo = "" Then Throw New Exception
+            ' Empty text or text made only of spaces is rejected here.
+            If String.IsNullOrWhiteSpace(codigo) Then Throw New Exception
         Catch ex As Exception
             MsgBox(msg_cod_posicao_n_valido, MsgBoxStyle.Critical, "CYBEZO")
             txtCodigo.Focus()
@@ -507,7 +503,7 @@ Public Class FormArmazensPosicoes
         Dim descricao As String
         Try
             descricao = txtDescricao.Text
-            If descricao = "" Then Throw New Exception
+            If String.IsNullOrWhiteSpace(descricao) Then Throw New Exception
         Catch ex As Exception
             MsgBox(msg_descricao_n_valida, MsgBoxStyle.Critical, "CYBEZO")
             txtDescricao.Focus()
@@ -602,6 +598,7 @@ Public Class FormArmazensPosicoes
 
         Dim index = GridView1.LocateByValue("col_codigo", codigo_inicial)
         If GridView1.IsValidRowHandle(index) Then
+            podeMudarSelecao = True
             GridView1.FocusedRowHandle = index
             GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
             codigo_inicial = String.Empty

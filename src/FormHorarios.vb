@@ -588,7 +588,6 @@ Public Class FormHorarios
         If novo = False Then
             Dim id = msg_alterar_linha_ID.Replace("[ID]", idHorario)
             If MsgBox(id, MsgBoxStyle.YesNo, "CYBEZO") <> MsgBoxResult.Yes Then
-                txtId.Text = String.Empty
                 Exit Sub
             End If
         End If

@@ -437,9 +437,6 @@ Public Class FormMateriais
             Dim msgAlterar As String = msg_alterar_linha_ID.Replace("[ID]", item.Id)
             Dim resultAlterar As MsgBoxResult = MsgBox(msgAlterar, vbYesNo, "CYBEZO")
             If Not resultAlterar = MsgBoxResult.Yes Then
-                ' Declining clears the ID, so pressing Gravar again with the same fields takes the
-                ' new-item path.
-                txtId.Text = ""
                 Exit Sub
             End If
         End If
@@ -498,6 +495,7 @@ Public Class FormMateriais
         If Not String.IsNullOrWhiteSpace(codigo_inicial) Then
             Dim rowHandle As Integer = GridView1.LocateByValue("Código", codigo_inicial)
             If GridView1.IsValidRowHandle(rowHandle) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = rowHandle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 codigo_inicial = String.Empty

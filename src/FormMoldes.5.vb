@@ -86,9 +86,6 @@ Partial Public Class FormMoldes
             Dim msg As String = msg_alterar_linha_ID.Replace("[ID]", CStr(id.Value))
 
             If MsgBox(msg, MsgBoxStyle.YesNo, "CYBEZO") = MsgBoxResult.No Then
-                ' Clearing the id means the next save of this form goes down the insert path
-                ' instead of the update path.
-                txtId.Text = ""
                 Exit Sub
             End If
         End If

@@ -527,9 +527,6 @@ Public Class FormTiposCiclo
         If criarNovo = False Then
             Dim msg As String = msg_alterar_linha_ID.Replace("[ID]", CStr(id.Value))
             If MsgBox(msg, MsgBoxStyle.YesNo, "CYBEZO") <> MsgBoxResult.Yes Then
-                ' Declining clears txtId, so a later Gravar treats the same fields as a new
-                ' record.
-                txtId.Text = ""
                 Return
             End If
         End If

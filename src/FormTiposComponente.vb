@@ -622,8 +622,6 @@ Public Class FormTiposComponente
             Dim result As Integer = MsgBox(str_msg, MsgBoxStyle.YesNo, "CYBEZO")
 
             If (result <> MsgBoxResult.Yes) Then
-                ' Declining clears only the ID box; the other fields keep what was typed.
-                txtId.Text = ""
                 Return
             End If
         End If
@@ -793,6 +791,7 @@ Public Class FormTiposComponente
             Dim rowHandle As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
 
             If (GridView1.IsValidRowHandle(rowHandle)) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = rowHandle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
 

@@ -59,9 +59,6 @@ Partial Public Class FormTiposDocumento
 
             If MsgBox(msg, MsgBoxStyle.YesNo, "CYBEZO") = MsgBoxResult.Yes Then
             Else
-                ' Clearing the id here means a later save of the same fields takes the insert
-                ' path.
-                txtId.Text = ""
                 Exit Sub
             End If
 

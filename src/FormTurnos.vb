@@ -438,9 +438,6 @@ Public Class FormTurnos
             'No caso de alterações o utilizador terá que confirmar
             Dim msg As String = msg_alterar_linha_ID.Replace("[ID]", novoID)
             If MsgBox(msg, MsgBoxStyle.YesNo, "CYBEZO") = MsgBoxResult.No Then
-                ' Clearing the ID means a later Gravar without reselecting a row takes the insert
-                ' path.
-                txtId.Text = String.Empty
                 Exit Sub
             End If
         End If
