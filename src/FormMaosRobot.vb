@@ -208,7 +208,7 @@ Public Class FormMaosRobot
         ' empty or 0. Existing records keep their code.
         txtCodigo.Enabled = (String.IsNullOrEmpty(txtId.Text) Or CInt(txtId.Text) = 0)
         txtDescricao.Enabled = True
-        sbGravar.Enabled = True
+        sbGravar.Enabled = (alterar AndAlso criar)
         sbEliminar.Enabled = True
 
     End Sub
@@ -242,8 +242,8 @@ Public Class FormMaosRobot
         txtCodigo.Text = maoRobot.codigo
         txtDescricao.Text = maoRobot.descricao
 
-        ' This enables Gravar and Eliminar whatever CarregarPermissoes set. From here on,
-        ' permission is enforced by the checks inside the click handlers.
+        ' This enables Eliminar whatever CarregarPermissoes set, and Gravar only with both rights.
+        ' From here on, permission is enforced by the checks inside the click handlers.
         DesbloquearControlos()
 
         'limpa a seleçao da grelha
@@ -303,8 +303,6 @@ Public Class FormMaosRobot
         If Not bolInsercao Then
             strqst = msg_alterar_linha_ID.Replace("[ID]", idGuardado)
             If Not (MsgBox(strqst, vbYesNo, "CYBEZO") = MsgBoxResult.Yes) Then
-                ' A declined edit leaves maoRobot loaded but clears the id shown.
-                Me.txtId.Text = ""
                 Exit Sub
             End If
         End If
@@ -496,7 +494,7 @@ Public Class FormMaosRobot
             eliminarItem.BeginGroup = True
 
             ' Already deleted rows keep the menu but cannot be deleted again.
-            If GridView1.GetRowCellValue(view.FocusedRowHandle, GridView1.Columns("col_eliminado")) Then
+            If Not IsDBNull(GridView1.GetRowCellValue(view.FocusedRowHandle, GridView1.Columns("col_eliminado"))) AndAlso GridView1.GetRowCellValue(view.FocusedRowHandle, GridView1.Columns("col_eliminado")) Then
                 eliminarItem.Enabled = False
             End If
 
