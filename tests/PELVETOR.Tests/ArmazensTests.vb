@@ -47,6 +47,10 @@ Public Class ArmazensTests
             ecra.txtDescricao.Text = "Principal"
             Responder(MsgBoxResult.Yes, Sub() ecra.sbGravar.PerformClick())
             Assert.Equal("Principal", Escalar("SELECT strDescricao FROM Tbl_Armazens WHERE strCodigo = 'W1'"))
+            ' Depois de responder Não, gravar outra vez volta a pedir a confirmação da alteração
+            Focar(ecra, "W1")
+            Responder(MsgBoxResult.No, Sub() ecra.sbGravar.PerformClick())
+            Assert.Single(Responder(MsgBoxResult.Yes, Sub() ecra.sbGravar.PerformClick()))
 
             Focar(ecra, "W2")
             Responder(MsgBoxResult.Yes, Sub() ecra.sbEliminar.PerformClick())
@@ -86,8 +90,10 @@ Public Class ArmazensTests
             Assert.Empty(Novo(ecra, "E1", "Estante 1"))
             Assert.Empty(Novo(ecra, "E2", "Estante 2"))
             Assert.Contains(CStr(Campo(ecra, "msg_exist_item_c_mesmo_codigo")), Novo(ecra, "E1", "Outra").Single())
+            Assert.Equal({CStr(Campo(ecra, "msg_cod_n_valido"))}, Novo(ecra, "   ", "Só espaços"))
             Focar(ecra, "E2")
             ecra.txtDescricao.Text = "Estante dois"
+            Responder(MsgBoxResult.No, Sub() ecra.sbGravar.PerformClick())
             Responder(MsgBoxResult.Yes, Sub() ecra.sbGravar.PerformClick())
             Assert.Equal("Estante dois", Escalar("SELECT strDescricao FROM Tbl_Armazens_Estantes WHERE strCodEstante = 'E2'"))
             Focar(ecra, "E1")
@@ -101,6 +107,7 @@ Public Class ArmazensTests
             Assert.Empty(Novo(ecra, "X", "Posição X"))
             Assert.Empty(Novo(ecra, "Y", "Posição Y"))
             Assert.Contains(CStr(Campo(ecra, "msg_exist_posicao_c_mesmo_codigo")), Novo(ecra, "X", "Outra").Single())
+            Assert.Equal({CStr(Campo(ecra, "msg_cod_posicao_n_valido"))}, Novo(ecra, "   ", "Só espaços"))
             Focar(ecra, "X")
             Responder(MsgBoxResult.Yes, Sub() ecra.sbEliminar.PerformClick())
             Assert.True(CBool(Escalar("SELECT bitEliminado FROM Tbl_Armazens_Posicoes WHERE strCodPosicao = 'X'")))

@@ -46,6 +46,8 @@ Public Class ArtigosTests
             Assert.Single(Clicar(ecra, "sbGravar", DialogResult.OK))
             Escrever(ecra, "txtCodigo", "", "txtDescricao", "Sem código")
             Assert.Single(Clicar(ecra, "sbGravar", DialogResult.OK))
+            Escrever(ecra, "txtCodigo", "   ")
+            Assert.Equal({CStr(Campo(ecra, "msg_cod_n_valido"))}, Clicar(ecra, "sbGravar", DialogResult.OK))
             Assert.Equal(2, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Artigos_Categorias WHERE StrCodigo LIKE 'CA%'")))
 
             Focar(ecra, "col_codigo", "CA1")
@@ -173,6 +175,7 @@ Public Class ArtigosTests
 
             Focar(ecra, "col_codigo", "EPL")
             ecra.txtObs.Text = "Europeia"
+            Clicar(ecra, "sbGravar", DialogResult.No)
             Clicar(ecra, "sbGravar")
             Assert.Equal("Europeia", Escalar("SELECT strObs FROM Tbl_Embalamentos WHERE strCodigo = 'EPL'"))
             Focar(ecra, "col_codigo", "EPL")
@@ -212,6 +215,10 @@ Public Class ArtigosTests
         Using ecra As New FormConversaoUnidades(True)
             ecra.Show()
             Dim gv = CType(Campo(ecra, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
+            gv.AddNewRow()
+            gv.SetRowCellValue(gv.FocusedRowHandle, "Fator", 5D)
+            Assert.Equal({"Unidades em falta."}, Responder(MsgBoxResult.Ok, Sub() Assert.False(gv.UpdateCurrentRow())))
+            gv.CancelUpdateCurrentRow()
             Dim h = gv.LocateByValue("Unidade 1", "M")
             gv.SetRowCellValue(h, "Fator", 4D)
             gv.SetRowCellValue(gv.LocateByValue("Unidade 1", "KG"), "Eliminado", True)

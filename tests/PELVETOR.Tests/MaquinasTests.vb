@@ -112,6 +112,8 @@ Public Class MaquinasTests
             Assert.Equal(2, CInt(Escalar("SELECT intTipo FROM Tbl_Maquinas WHERE strCodigo = 'LQ1'")))
             Assert.Equal("AMQ.01", Escalar("SELECT strLocalizacao FROM Tbl_Maquinas WHERE strCodigo = 'LQ1'"))
             Assert.Equal({CStr(Campo(ecra, "msg_cod_n_valido"))}, Maquina(ecra, "", 1))
+            ecra.sbNovalinha.PerformClick() : ecra.txtCodigo.Text = "MQ0" : ecra.txtDescricao.Text = "Sem tipo"
+            Assert.Equal({CStr(Campo(ecra, "msg_selec_tipo"))}, Responder(MsgBoxResult.Ok, Sub() ecra.sbGravar.PerformClick()))
             Assert.Single(Maquina(ecra, "MQ1", 1))
             Assert.Equal(1, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Maquinas WHERE strCodigo = 'MQ1'")))
 
@@ -231,6 +233,8 @@ Public Class MaquinasTests
             Dim editada = ecra.SchedulerStorage1.CreateAppointment(DevExpress.XtraScheduler.AppointmentType.Normal)
             editada.Assign(ap(0)) : editada.Subject = "Dia de Natal"
             ecra.SchedulerStorage1.ApplyChanges(ap(0), editada)
+            editada.Assign(ap(1)) : editada.Subject = "Ponte editada"
+            ecra.SchedulerStorage1.ApplyChanges(ap(1), editada)
             ap.Remove(ap(1))
             ecra.btnGravar.PerformClick()
             Assert.False(ecra.btnGravar.Enabled)
@@ -267,6 +271,13 @@ Public Class MaquinasTests
             d.btnConfirmar.PerformClick()
             Assert.Equal(40D, d.qtdPlaneada)
             Assert.Equal(Date.Today, d.dataPlaneado)
+        End Using
+        Using d As New FormPlanearDatas(5000, 2000, 2)
+            d.Show()
+            d.txtQtdPlaneada.Text = "1500"
+            Chamar(d, "txtQtdPlaneada_Leave", d, EventArgs.Empty)
+            d.btnConfirmar.PerformClick()
+            Assert.Equal(1500D, d.qtdPlaneada)
         End Using
     End Sub
 

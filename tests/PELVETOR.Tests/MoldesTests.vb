@@ -156,10 +156,13 @@ Public Class MoldesTests
                 Clicar(ecra, "sbGravar")
             Next
             Assert.Equal(1, CInt(Escalar("SELECT COUNT(*) FROM " & tabela & " WHERE strCodigo = 'TX1'")))
+            If tipo Is GetType(FormOperacoes) Then Escalar("UPDATE Tbl_Operacoes SET intSeccao = 3 WHERE strCodigo = 'TX2'")
             Focar(ecra, "TX2")
             Escrever(ecra, "txtDescricao", "Alterada")
+            Clicar(ecra, "sbGravar", MsgBoxResult.No)
             Clicar(ecra, "sbGravar", MsgBoxResult.Yes)
             Assert.Equal("Alterada", Escalar("SELECT strDescricao FROM " & tabela & " WHERE strCodigo = 'TX2'"))
+            If tipo Is GetType(FormOperacoes) Then Assert.Equal(3, CInt(Escalar("SELECT intSeccao FROM Tbl_Operacoes WHERE strCodigo = 'TX2'")))
             Focar(ecra, "TX1")
             Clicar(ecra, "sbEliminar", MsgBoxResult.Yes)
             Assert.True(CBool(Escalar("SELECT " & eliminado & " FROM " & tabela & " WHERE strCodigo = 'TX1'")))

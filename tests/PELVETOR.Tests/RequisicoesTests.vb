@@ -206,6 +206,7 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
                 Assert.Contains("Documento gravado com sucesso!", Clicar(ecra, "btnGuardar"))
             Next
             Assert.Equal(1, CInt(Escalar("SELECT COUNT(*) FROM Mov_PedidosCotacao_Cotacoes WHERE strNumPedidoCot = '" & num & "' AND strCodFornecedor = '" & CStr(tp.GetRowCellValue(1, "Código")) & "' AND fltValor = 4.5")))
+            Assert.Equal(2, gv.RowCount)
             ' o pedido carregado não mostra a coluna de escolha; Novo volta a mostrá-la e as linhas marcadas nela fazem o pedido
             Dim grelha = CType(Campo(gv, "Grelha"), DataGridView)
             Assert.NotEqual("DX$sel", grelha.Columns(0).Name)
@@ -234,6 +235,8 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
             CType(Campo(ecra, "txtQtd"), Control).Text = "-1"
             Assert.Contains("Qtd. não válida.", Clicar(ecra, "btnConfirmar"))
             Assert.Equal(DialogResult.None, ecra.DialogResult)
+            CType(Campo(ecra, "txtQtd"), Control).Text = ""
+            Assert.Contains("Qtd. não válida.", Clicar(ecra, "btnConfirmar"))
             CType(Campo(ecra, "txtQtd"), Control).Text = "4"
             Clicar(ecra, "btnConfirmar")
             Assert.Equal(DialogResult.OK, ecra.DialogResult)
@@ -270,6 +273,9 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
                 g.EditValue = If(nome = "glueEstados", CObj(99), "XX")
                 Assert.Equal(valor, g.EditValue)
             Next
+            Glue(ecra, "glueDocsDestino").EditValue = "ECL26/0001.1"
+            Glue(ecra, "glueArtigos").EditValue = "PA01"
+            Assert.Equal(6, Vista(ecra, "gc_gvArtigos").RowCount)
         End Using
     End Sub
 

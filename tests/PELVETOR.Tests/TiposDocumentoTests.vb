@@ -125,6 +125,12 @@ Public Class TiposDocumentoTests
             Focar(ecra, "col_descricao", "Novo")
             Responder(MsgBoxResult.Yes, Sub() ecra.sbEliminar.PerformClick())
             Assert.False(CBool(Escalar("SELECT bitEliminado FROM Tbl_TiposDocumentos_Estados WHERE strTipoDoc = 'TDE' AND strEstado = 'Novo'")))
+
+            ' No histórico de uma requisição: em uso, não se elimina
+            Escalar("INSERT INTO Mov_RequisicoesPedidoCotacao_Estados (strNumDoc, intIdEstado) VALUES ('RTDE1', " & IdEstado("TDE", "Expedida") & ")")
+            Focar(ecra, "col_descricao", "Expedida")
+            Responder(MsgBoxResult.Yes, Sub() ecra.sbEliminar.PerformClick())
+            Assert.False(CBool(Escalar("SELECT bitEliminado FROM Tbl_TiposDocumentos_Estados WHERE strTipoDoc = 'TDE' AND strEstado = 'Expedida'")))
         End Using
     End Sub
 
