@@ -350,11 +350,11 @@ Partial Public Class Class_SolretorOrdemFabrico
 
             End Function
             ''' <summary>
-            ''' Reads updateStamp by order key only, without strComponente. When the order has
-            ''' several lines, the scalar is the first row the server returns. Returns Nothing when
-            ''' there is no row or on any error.
+            ''' Reads updateStamp by order key, and by strComponente only when componente is given.
+            ''' Without it, when the order has several lines, the scalar is the first row the server
+            ''' returns. Returns Nothing when there is no row or on any error.
             ''' </summary>
-            Public Shared Function GetTimeStamp(ByVal codEmp As String, ByVal tipoDoc As String, ByVal ano As String, ByVal numero_Int As Integer) As Byte()
+            Public Shared Function GetTimeStamp(ByVal codEmp As String, ByVal tipoDoc As String, ByVal ano As String, ByVal numero_Int As Integer, Optional componente As String = Nothing) As Byte()
                 GetTimeStamp = Nothing
                 Dim conn As New SqlClient.SqlConnection(Class_SolretorGlobais.conexao)
                 Dim cmd As New SqlClient.SqlCommand
@@ -363,12 +363,14 @@ Partial Public Class Class_SolretorOrdemFabrico
                     cmd.Connection = conn
                     With cmd
                         .CommandText = "SELECT updateStamp FROM Mov_OrdensFabrico_Formula " &
-                            "WHERE strCodEmp = @CodEmp AND strTipoDoc = @TipoDoc AND strAno = @Ano AND intNumero = @Numero"
+                            "WHERE strCodEmp = @CodEmp AND strTipoDoc = @TipoDoc AND strAno = @Ano AND intNumero = @Numero" &
+                            If(componente Is Nothing, "", " AND strComponente = @Componente")
 
                         .Parameters.Add("@CodEmp", SqlDbType.VarChar).Value = If(codEmp, "")
                         .Parameters.Add("@TipoDoc", SqlDbType.VarChar).Value = If(tipoDoc, "")
                         .Parameters.Add("@Ano", SqlDbType.VarChar).Value = If(ano, "")
                         .Parameters.Add("@Numero", SqlDbType.Int).Value = numero_Int
+                        If componente IsNot Nothing Then .Parameters.Add("@Componente", SqlDbType.VarChar).Value = componente
                     End With
                     GetTimeStamp = CType(cmd.ExecuteScalar, Byte())
 
@@ -383,30 +385,7 @@ Partial Public Class Class_SolretorOrdemFabrico
             ''' Uses this line's full key, Componente included.
             ''' </summary>
             Public Function GetTimeStamp() As Byte()
-                GetTimeStamp = Nothing
-                Dim conn As New SqlClient.SqlConnection(Class_SolretorGlobais.conexao)
-                Dim cmd As New SqlClient.SqlCommand
-                Try
-                    conn.Open()
-                    cmd.Connection = conn
-                    With cmd
-                        .CommandText = "SELECT updateStamp FROM Mov_OrdensFabrico_Formula " &
-                            "WHERE strCodEmp = @CodEmp AND strTipoDoc = @TipoDoc AND strAno = @Ano AND intNumero = @Numero AND strComponente = @Componente"
-
-                        .Parameters.Add("@CodEmp", SqlDbType.VarChar).Value = If(_CodEmp, "")
-                        .Parameters.Add("@TipoDoc", SqlDbType.VarChar).Value = If(_TipoDoc, "")
-                        .Parameters.Add("@Ano", SqlDbType.VarChar).Value = If(_Ano, "")
-                        .Parameters.Add("@Numero", SqlDbType.Int).Value = _Numero
-                        .Parameters.Add("@Componente", SqlDbType.VarChar).Value = If(_Componente, "")
-                    End With
-                    GetTimeStamp = CType(cmd.ExecuteScalar, Byte())
-
-                Catch ex As Exception
-                Finally
-                    conn.Close()
-                    cmd = Nothing
-                    conn = Nothing
-                End Try
+                Return GetTimeStamp(_CodEmp, _TipoDoc, _Ano, _Numero, If(_Componente, ""))
             End Function
             ''' <summary>
             ''' Returns True when no row exists for the five-part key. Any query error is passed
