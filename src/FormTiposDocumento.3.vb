@@ -499,16 +499,16 @@ Partial Public Class FormTiposDocumento
     End Sub
 
     ''' <summary>
-    ''' This enables Gravar and Eliminar without looking at criar, alterar or eliminar. It therefore
-    ''' overrides what CarregarPermissoes set. For deletion, the gate that still holds is the
-    ''' eliminar check in MenuContexto_Eliminar.
+    ''' This enables Gravar with alterar or criar, as the save checks the one it needs, and
+    ''' Eliminar with eliminar. For deletion, MenuContexto_Eliminar also checks
+    ''' eliminar.
     ''' </summary>
     Private Sub DesbloquearControlos()
         Me.tlpControlos.Enabled = True
         Me.gbCasasDecimais.Enabled = True
         Me.gbDisponibilidade.Enabled = True
-        Me.sbGravar.Enabled = True
-        Me.sbEliminar.Enabled = True
+        Me.sbGravar.Enabled = Me.alterar OrElse Me.criar
+        Me.sbEliminar.Enabled = Me.eliminar
     End Sub
 
 End Class
