@@ -199,9 +199,12 @@ Partial Public Class FormTiposDocumento
         End Try
 
         Dim get_default As Boolean
-        ' This read is not wrapped in Try. An exception here leaves the method before any field is
-        ' written, unlike the other columns.
-        get_default = CBool(GridView1.GetRowCellValue(linha, GridView1.Columns("col_default")))
+        ' Like the other flag columns, a cell that cannot convert counts as False.
+        Try
+            get_default = CBool(GridView1.GetRowCellValue(linha, GridView1.Columns("col_default")))
+        Catch ex As Exception
+            get_default = False
+        End Try
 
         Dim get_id_entidade As String
         Try
@@ -246,8 +249,7 @@ Partial Public Class FormTiposDocumento
         txtDescricao.Text = get_descricao
 
         ' Only the first true flag is used, checked in this fixed order. Example: encomendas and
-        ' vendas both true gives 1. If no flag is true, EditValue is not assigned and keeps
-        ' whatever the previous row set.
+        ' vendas both true gives 1. If no flag is true, EditValue is set to Nothing.
         If (get_encomendas = True) Then
             rgDisponibilidade.EditValue = 1
         ElseIf (get_compras = True) Then
@@ -262,6 +264,8 @@ Partial Public Class FormTiposDocumento
             rgDisponibilidade.EditValue = 6
         ElseIf (get_pedidos_cotacao = True) Then
             rgDisponibilidade.EditValue = 7
+        Else
+            rgDisponibilidade.EditValue = Nothing
         End If
 
         glueEstadoInicial.EditValue = If(IsNumeric(get_id_estado_inicial), CObj(CInt(get_id_estado_inicial)), Nothing)
@@ -334,6 +338,13 @@ Partial Public Class FormTiposDocumento
         glueEstadoRecTot.EditValue = Nothing
         glueEstadoExpParc.EditValue = Nothing
         glueEstadoExpTot.EditValue = Nothing
+        glueEstadoPlaneado.EditValue = Nothing
+        glueEstadoEmProducao.EditValue = Nothing
+        glueEstadoInterrompido.EditValue = Nothing
+        seCDValorLinha.Value = 2
+        seCDValorTotal.Value = 2
+        seCDQtd.Value = 2
+        seCDPerc.Value = 2
         chkDefault.Checked = False
         glueEntidade.EditValue = Nothing
         chkDefaultIndepOFOM.Checked = False
