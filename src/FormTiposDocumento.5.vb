@@ -71,9 +71,9 @@ Partial Public Class FormTiposDocumento
         'VERIFICA O CÓDIGO
         Try
             Abreviatura = txtAbreviatura.Text
-            ' Only an empty code is rejected here. A code of only spaces passes, but the SQL below
-            ' writes NULL for it because it tests IsNullOrWhiteSpace.
-            If Abreviatura = "" Then
+            ' An empty code or a code of only spaces is rejected here, matching the
+            ' IsNullOrWhiteSpace test in the SQL below.
+            If String.IsNullOrWhiteSpace(Abreviatura) Then
                 Throw New System.Exception()
             End If
         Catch ex As Exception
@@ -95,9 +95,9 @@ Partial Public Class FormTiposDocumento
 
         Try
             ' A value that CInt cannot convert throws and leaves the state as Nothing, which is
-            ' written as SQL NULL. A Nothing EditValue does not throw: CInt turns it into 0. The
+            ' written as SQL NULL. A Nothing EditValue is not converted and also stays Nothing. The
             ' same applies to every state lookup below.
-            glueEstadoInicial_EditValue = CInt(glueEstadoInicial.EditValue)
+            If glueEstadoInicial.EditValue IsNot Nothing Then glueEstadoInicial_EditValue = CInt(glueEstadoInicial.EditValue)
         Catch ex As Exception
         End Try
 
@@ -105,7 +105,7 @@ Partial Public Class FormTiposDocumento
         Dim glueEstadoCancelado_EditValue As Integer? = Nothing
 
         Try
-            glueEstadoCancelado_EditValue = CInt(glueEstadoCancelado.EditValue)
+            If glueEstadoCancelado.EditValue IsNot Nothing Then glueEstadoCancelado_EditValue = CInt(glueEstadoCancelado.EditValue)
         Catch ex As Exception
         End Try
 
@@ -113,7 +113,7 @@ Partial Public Class FormTiposDocumento
         Dim glueEstadoFechado_EditValue As Integer? = Nothing
 
         Try
-            glueEstadoFechado_EditValue = CInt(glueEstadoFechado.EditValue)
+            If glueEstadoFechado.EditValue IsNot Nothing Then glueEstadoFechado_EditValue = CInt(glueEstadoFechado.EditValue)
         Catch ex As Exception
         End Try
 
@@ -121,7 +121,7 @@ Partial Public Class FormTiposDocumento
         Dim glueEstadoRececionadoParcialmente_EditValue As Integer? = Nothing
 
         Try
-            glueEstadoRececionadoParcialmente_EditValue = CInt(glueEstadoRecParc.EditValue)
+            If glueEstadoRecParc.EditValue IsNot Nothing Then glueEstadoRececionadoParcialmente_EditValue = CInt(glueEstadoRecParc.EditValue)
         Catch ex As Exception
         End Try
 
@@ -129,7 +129,7 @@ Partial Public Class FormTiposDocumento
         Dim glueEstadoRececionadoTotalmente_EditValue As Integer? = Nothing
 
         Try
-            glueEstadoRececionadoTotalmente_EditValue = CInt(glueEstadoRecTot.EditValue)
+            If glueEstadoRecTot.EditValue IsNot Nothing Then glueEstadoRececionadoTotalmente_EditValue = CInt(glueEstadoRecTot.EditValue)
         Catch ex As Exception
         End Try
 
@@ -137,7 +137,7 @@ Partial Public Class FormTiposDocumento
         Dim glueEstadoExpedidoParc_EditValue As Integer? = Nothing
 
         Try
-            glueEstadoExpedidoParc_EditValue = CInt(glueEstadoExpParc.EditValue)
+            If glueEstadoExpParc.EditValue IsNot Nothing Then glueEstadoExpedidoParc_EditValue = CInt(glueEstadoExpParc.EditValue)
         Catch ex As Exception
         End Try
 
@@ -145,7 +145,7 @@ Partial Public Class FormTiposDocumento
         Dim glueEstadoExpedidoTot_EditValue As Integer? = Nothing
 
         Try
-            glueEstadoExpedidoTot_EditValue = CInt(glueEstadoExpTot.EditValue)
+            If glueEstadoExpTot.EditValue IsNot Nothing Then glueEstadoExpedidoTot_EditValue = CInt(glueEstadoExpTot.EditValue)
         Catch ex As Exception
         End Try
 
@@ -153,7 +153,7 @@ Partial Public Class FormTiposDocumento
         Dim glueEstadoPlaneado_EditValue As Integer? = Nothing
 
         Try
-            glueEstadoPlaneado_EditValue = CInt(glueEstadoPlaneado.EditValue)
+            If glueEstadoPlaneado.EditValue IsNot Nothing Then glueEstadoPlaneado_EditValue = CInt(glueEstadoPlaneado.EditValue)
         Catch ex As Exception
         End Try
 
@@ -161,7 +161,7 @@ Partial Public Class FormTiposDocumento
         Dim glueEstadoEmProducao_EditValue As Integer? = Nothing
 
         Try
-            glueEstadoEmProducao_EditValue = CInt(glueEstadoEmProducao.EditValue)
+            If glueEstadoEmProducao.EditValue IsNot Nothing Then glueEstadoEmProducao_EditValue = CInt(glueEstadoEmProducao.EditValue)
         Catch ex As Exception
         End Try
 
@@ -169,7 +169,7 @@ Partial Public Class FormTiposDocumento
         Dim glueEstadoInterrompido_EditValue As Integer? = Nothing
 
         Try
-            glueEstadoInterrompido_EditValue = CInt(glueEstadoInterrompido.EditValue)
+            If glueEstadoInterrompido.EditValue IsNot Nothing Then glueEstadoInterrompido_EditValue = CInt(glueEstadoInterrompido.EditValue)
         Catch ex As Exception
         End Try
 
