@@ -420,8 +420,8 @@ Public Class FormArmazens
         glueLocalizacoes.Enabled = True
         glueCodigoERP.Enabled = True
 
-        sbGravar.Enabled = True
-        sbEliminar.Enabled = True
+        sbGravar.Enabled = alterar OrElse criar
+        sbEliminar.Enabled = eliminar
     End Sub
 
     Private Sub PreencheTextBoxs(linha As Integer)

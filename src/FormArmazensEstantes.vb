@@ -522,10 +522,10 @@ Public Class FormArmazensEstantes
             txtCodigo.Enabled = False
         End If
         txtDescricao.Enabled = True
-        ' Both buttons are enabled here whatever the profile permissions are. The click handlers
+        ' Gravar needs alterar or criar, and Eliminar needs eliminar. The click handlers
         ' check criar, alterar and eliminar again before writing.
-        sbGravar.Enabled = True
-        sbEliminar.Enabled = True
+        sbGravar.Enabled = alterar OrElse criar
+        sbEliminar.Enabled = eliminar
 
     End Sub
 

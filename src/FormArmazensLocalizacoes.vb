@@ -391,13 +391,13 @@ Public Class FormArmazensLocalizacoes
     End Sub
 
     ''' <summary>
-    ''' Save is enabled here regardless of profile; sbInserir_Click still checks criar and alterar.
+    ''' Save needs alterar or criar; sbInserir_Click checks the one that the save needs.
     ''' Delete needs both eliminar and alterar.
     ''' </summary>
     Private Sub DesbloquearControlos()
         txtDimensoes.Enabled = True
         chkPushBack.Enabled = True
-        sbGravar.Enabled = True
+        sbGravar.Enabled = alterar OrElse criar
         sbEliminar.Enabled = eliminar And alterar
     End Sub
 

@@ -413,8 +413,8 @@ Public Class FormArmazensPosicoes
         ' keeps its code in the UI.
         txtCodigo.Enabled = String.IsNullOrEmpty(txtId.Text)
         txtDescricao.Enabled = True
-        sbGravar.Enabled = True
-        sbEliminar.Enabled = True
+        sbGravar.Enabled = alterar OrElse criar
+        sbEliminar.Enabled = eliminar
     End Sub
 
     '================================================================================

@@ -509,10 +509,10 @@ Public Class FormCategorias
         ' The code can only be typed for a new item; an existing row keeps its code.
         txtCodigo.Enabled = String.IsNullOrEmpty(txtId.Text)
         txtDescricao.Enabled = True
-        sbGravar.Enabled = True
-        ' These ignore the profile flags; the Gravar and Eliminar handlers check criar, alterar
+        sbGravar.Enabled = alterar OrElse criar
+        ' Gravar needs alterar or criar; the Gravar and Eliminar handlers check criar, alterar
         ' and eliminar again before acting.
-        sbEliminar.Enabled = True
+        sbEliminar.Enabled = eliminar
 
     End Sub
     '############################################################

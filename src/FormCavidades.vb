@@ -208,7 +208,7 @@ Public Class FormCavidades
             txtUtilizado.Enabled = False
         End If
         chkInativo.Enabled = True
-        sbGravar.Enabled = (alterar AndAlso criar)
+        sbGravar.Enabled = alterar OrElse criar
 
     End Sub
 

@@ -733,10 +733,10 @@ Public Class FormEmbalamento
         glueTipos.Enabled = True
         txtObs.Enabled = True
 
-        ' These buttons are enabled here regardless of profile permissions. That is why Gravar and
-        ' MenuContexto_Eliminar check criar, alterar and eliminar again before acting.
-        sbGravar.Enabled = True
-        sbEliminar.Enabled = True
+        ' Gravar needs alterar or criar, and Eliminar needs eliminar. Gravar and
+        ' MenuContexto_Eliminar also check criar, alterar and eliminar before acting.
+        sbGravar.Enabled = alterar OrElse criar
+        sbEliminar.Enabled = eliminar
 
     End Sub
 #End Region

@@ -399,10 +399,9 @@ Public Class FormEquipamentos
         txtCodigo.Enabled = String.IsNullOrEmpty(txtId.Text)
         txtDescricao.Enabled = True
 
-        sbGravar.Enabled = True
-        ' Eliminar is enabled here regardless of permission; MenuContexto_Eliminar checks eliminar
-        ' before acting.
-        sbEliminar.Enabled = True
+        sbGravar.Enabled = alterar OrElse criar
+        ' MenuContexto_Eliminar also checks eliminar before acting.
+        sbEliminar.Enabled = eliminar
     End Sub
 
     Private Sub PreencheTextBoxs(ByVal linha As Integer)

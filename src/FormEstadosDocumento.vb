@@ -548,16 +548,16 @@ Public Class FormEstadosDocumento
     End Sub
 
     ''' <summary>
-    ''' Enables Gravar and Eliminar without looking at criar, alterar or eliminar. Eliminar and
-    ''' Gravar check the flags again.
+    ''' Enables Gravar with alterar or criar, and Eliminar with eliminar.
+    ''' Eliminar and Gravar check the flags again.
     ''' </summary>
     Private Sub DesbloquearControlos()
         Me.txtDescricao.Enabled = True
         Me.chkAtivo.Enabled = True
         Me.txtOrdem.Enabled = True
 
-        Me.sbGravar.Enabled = True
-        Me.sbEliminar.Enabled = True
+        Me.sbGravar.Enabled = alterar OrElse criar
+        Me.sbEliminar.Enabled = eliminar
     End Sub
 
     ''' <summary>

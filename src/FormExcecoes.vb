@@ -195,8 +195,8 @@ Public Class FormExcecoes
         txtDescricao.Enabled = True
         dInicio.Enabled = True
         dFim.Enabled = True
-        btnGravar.Enabled = True
-        btnEliminar.Enabled = True
+        btnGravar.Enabled = alterar OrElse criar
+        btnEliminar.Enabled = eliminar
     End Sub
     Private Sub PreencheTextBoxs(ByVal linha As Integer)
         Dim Codigo As String
@@ -228,8 +228,7 @@ Public Class FormExcecoes
         GridView1.FocusInvalidRow()
     End Sub
     Private Sub EliminarExcecao()
-        ' DesbloquearControlos enables the buttons without looking at permissions, so the right is
-        ' checked again here.
+        ' The right is checked again here.
         If Not eliminar Then
             MsgBox(msg_sem_perm_eliminar, vbCritical + vbOKOnly, "CYBEZO")
             Return

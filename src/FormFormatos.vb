@@ -416,11 +416,11 @@ Public Class FormFormatos
         txtCodigo.Enabled = String.IsNullOrEmpty(txtId.Text)
         txtDescricao.Enabled = True
         pbImagem.Enabled = True
-        ' Gravar and Eliminar are enabled here regardless of the permission flags, so
-        ' btnGravar_Click and MenuContexto_Eliminar check the flags again.
-        btnGravar.Enabled = True
+        ' Gravar and Eliminar follow the permission flags; btnGravar_Click and
+        ' MenuContexto_Eliminar check the flags again.
+        btnGravar.Enabled = alterar OrElse criar
 
-        btnEliminar.Enabled = True
+        btnEliminar.Enabled = eliminar
 
     End Sub
 

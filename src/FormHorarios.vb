@@ -268,8 +268,8 @@ Public Class FormHorarios
         txtCodigo.Enabled = String.IsNullOrEmpty(txtId.Text) OrElse CInt(txtId.Text) = 0
         txtDescricao.Enabled = True
         gbTurnos.Enabled = True
-        btnGravar.Enabled = True
-        btnEliminar.Enabled = True
+        btnGravar.Enabled = alterar OrElse criar
+        btnEliminar.Enabled = eliminar
 
     End Sub
     Private Sub PreencheTextBoxs(ByVal linha As Integer)

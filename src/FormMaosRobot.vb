@@ -208,8 +208,8 @@ Public Class FormMaosRobot
         ' empty or 0. Existing records keep their code.
         txtCodigo.Enabled = (String.IsNullOrEmpty(txtId.Text) Or CInt(txtId.Text) = 0)
         txtDescricao.Enabled = True
-        sbGravar.Enabled = (alterar AndAlso criar)
-        sbEliminar.Enabled = True
+        sbGravar.Enabled = alterar OrElse criar
+        sbEliminar.Enabled = eliminar
 
     End Sub
 
@@ -242,8 +242,8 @@ Public Class FormMaosRobot
         txtCodigo.Text = maoRobot.codigo
         txtDescricao.Text = maoRobot.descricao
 
-        ' This enables Eliminar whatever CarregarPermissoes set, and Gravar only with both rights.
-        ' From here on, permission is enforced by the checks inside the click handlers.
+        ' This enables Eliminar with its right, and Gravar with alterar or criar.
+        ' The click handlers also check the rights.
         DesbloquearControlos()
 
         'limpa a seleçao da grelha

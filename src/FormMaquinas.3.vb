@@ -44,8 +44,8 @@ Partial Public Class FormMaquinas
         rgTipo.Enabled = True
         gbHorarios.Enabled = True
 
-        sbGravar.Enabled = True
-        sbEliminar.Enabled = True
+        sbGravar.Enabled = alterar OrElse criar
+        sbEliminar.Enabled = eliminar
     End Sub
 
     Private Sub PreencheTextBoxs(ByVal linha As Integer)

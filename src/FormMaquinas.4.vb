@@ -259,14 +259,14 @@ Partial Public Class FormMaquinas
         PreencheTextBoxs(e.FocusedRowHandle)
 
         Dim eliminado As Boolean = False
-        ' If the flag cannot be read, the row counts as active and delete stays enabled.
+        ' If the flag cannot be read, the row counts as active and delete follows the eliminar right.
         Try
             eliminado = GridView1.GetRowCellValue(e.FocusedRowHandle, GridView1.Columns("col_eliminado"))
         Catch ex As Exception
 
         End Try
 
-        sbEliminar.Enabled = Not eliminado
+        sbEliminar.Enabled = eliminar AndAlso Not eliminado
 
     End Sub
 

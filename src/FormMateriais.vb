@@ -364,8 +364,8 @@ Public Class FormMateriais
         ' fixed.
         txtCodigo.Enabled = String.IsNullOrEmpty(txtId.Text)
         txtDescricao.Enabled = True
-        btnGravar.Enabled = True
-        btnEliminar.Enabled = True
+        btnGravar.Enabled = alterar OrElse criar
+        btnEliminar.Enabled = eliminar
     End Sub
     Private Sub PreencheTextBoxs(ByVal linha As Integer)
         Dim rowId As Integer?

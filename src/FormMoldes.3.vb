@@ -518,7 +518,7 @@ Partial Public Class FormMoldes
         txtCodigo.Enabled = String.IsNullOrEmpty(txtId.Text)
         LayoutControlGroup1.Enabled = True
 
-        sbGravar.Enabled = True
-        sbEliminar.Enabled = True
+        sbGravar.Enabled = alterar OrElse criar
+        sbEliminar.Enabled = eliminar
     End Sub
 End Class

@@ -473,8 +473,8 @@ Public Class FormOperacoes
         txtTempoSetup.Enabled = True
         txtQtdMinRentavel.Enabled = True
 
-        sbGravar.Enabled = True
-        sbEliminar.Enabled = True
+        sbGravar.Enabled = alterar OrElse criar
+        sbEliminar.Enabled = eliminar
 
     End Sub
 

@@ -452,8 +452,8 @@ Public Class FormTiposCiclo
         ' The code is editable only for records without an ID (new ones).
         txtCodigo.Enabled = String.IsNullOrEmpty(txtId.Text)    ' só permitir editar código em registos novos (id = null)
         txtDescricao.Enabled = True
-        sbGravar.Enabled = True
-        sbEliminar.Enabled = True
+        sbGravar.Enabled = alterar OrElse criar
+        sbEliminar.Enabled = eliminar
     End Sub
 
     Private Sub PreencheTextBoxs(linha As Integer)

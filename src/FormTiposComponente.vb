@@ -488,8 +488,8 @@ Public Class FormTiposComponente
         Me.chkMatPrima.Enabled = True
         Me.chkPercentagem.Enabled = True
         Me.chkEmbalamento.Enabled = True
-        Me.sbGravar.Enabled = True
-        Me.sbEliminar.Enabled = True
+        Me.sbGravar.Enabled = alterar OrElse criar
+        Me.sbEliminar.Enabled = eliminar
     End Sub
 
 #End Region

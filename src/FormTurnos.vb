@@ -368,8 +368,8 @@ Public Class FormTurnos
         txtDescricao.Enabled = True
         tInicio.Enabled = True
         tFim.Enabled = True
-        btnGravar.Enabled = True
-        btnEliminar.Enabled = True
+        btnGravar.Enabled = alterar OrElse criar
+        btnEliminar.Enabled = eliminar
     End Sub
 
     Private Sub PreencheTextBoxs(ByVal linha As Integer)
