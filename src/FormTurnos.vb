@@ -522,6 +522,7 @@ Public Class FormTurnos
         If Not String.IsNullOrWhiteSpace(codigo_inicial) Then
             Dim handle As Integer = GridView1.LocateByValue("col_turnos_codigo", codigo_inicial)
             If GridView1.IsValidRowHandle(handle) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = handle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 ' This is cleared only once the code is found. Until then, each reload tries again
