@@ -82,6 +82,13 @@ Public Class LoginPermissoesTests
                 Assert.True(grelha.Columns.Contains("col_codigo") AndAlso grelha.Columns.Contains("col_descricao"))
                 Assert.False(grelha.Columns.Contains("col_id"))
                 Assert.True(grelha.Rows.Count > 0)
+                ' focar uma linha não liga o Gravar que o perfil não dá
+                ecra.GetType().GetField("podeMudarSelecao", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(ecra, True)
+                Dim gv = CType(Campo(ecra, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
+                gv.FocusInvalidRow()
+                gv.FocusedRowHandle = gv.LocateByValue("col_codigo", "PN1")
+                Assert.Equal("PN1", CType(Campo(ecra, "txtCodigo"), Control).Text)
+                Assert.False(CType(Campo(ecra, "sbGravar"), Control).Enabled)
             End Using
         Finally
             Class_SolretorGlobais.GlobalIdPerfil = 1

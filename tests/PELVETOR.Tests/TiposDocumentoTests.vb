@@ -44,6 +44,8 @@ Public Class TiposDocumentoTests
             Assert.Empty(NovoTipo(ecra, "TDB", 1, 2))
             Assert.Equal(2, CInt(Escalar("SELECT intEntidade FROM Tbl_TiposDocumentos WHERE strAbreviatura = 'TDA'")))
             Assert.True(CBool(Escalar("SELECT bitDispCompras FROM Tbl_TiposDocumentos WHERE strAbreviatura = 'TDB'")))
+            ' sem estado escolhido fica NULL, não o id 0
+            Assert.IsType(Of DBNull)(Escalar("SELECT intIdEstadoInicial FROM Tbl_TiposDocumentos WHERE strAbreviatura = 'TDB'"))
 
             ' Os estados do tipo, no ecrã que o link abre
             Focar(ecra, "col_abreviatura", "TDA")
@@ -70,6 +72,10 @@ Public Class TiposDocumentoTests
             Responder(MsgBoxResult.Yes, Sub() ecra.sbGravar.PerformClick())
             Assert.Equal(IdEstado("TDA", "Fechado"), CInt(Escalar("SELECT intIdEstadoFechado FROM Tbl_TiposDocumentos WHERE strAbreviatura = 'TDA'")))
             Assert.Equal("Encomendas TDA", Escalar("SELECT strDescricao FROM Tbl_TiposDocumentos WHERE strAbreviatura = 'TDA'"))
+
+            ' uma linha nova depois de ver TDA não leva as casas decimais de TDA
+            Assert.Empty(NovoTipo(ecra, "TDD", 1, 3))
+            Assert.Equal(2, CInt(Escalar("SELECT intCasasDecimaisValorLinha FROM Tbl_TiposDocumentos WHERE strAbreviatura = 'TDD'")))
 
             Focar(ecra, "col_abreviatura", "TDB")
             Responder(MsgBoxResult.Yes, Sub() ecra.sbEliminar.PerformClick())
