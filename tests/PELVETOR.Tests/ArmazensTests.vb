@@ -1,19 +1,9 @@
-Imports System.Reflection
-
 ''' <summary>Armazéns e localizações: FormArmazens, FormArmazensEstantes, FormArmazensPosicoes, FormArmazensLocalizacoes e
 ''' FormSelecionaLocalizacao, abertos como o arranque os abre (Traduzir = True).</summary>
 Public Class ArmazensTests
 
     Public Sub New()
         Arranque.Iniciar()
-    End Sub
-
-    ''' <summary>Clica numa célula da linha, como o utilizador (o ecrã só deixa mudar de linha depois de um clique numa célula).</summary>
-    Private Shared Sub Focar(ecra As Form, codigo As String)
-        ecra.GetType().GetField("podeMudarSelecao", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ecra, True)
-        Dim gv = CType(Campo(ecra, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
-        gv.FocusInvalidRow()
-        gv.FocusedRowHandle = gv.LocateByValue("col_codigo", codigo)
     End Sub
 
     Private Shared Function Botao(ecra As Form, nome As String) As DevExpress.XtraEditors.SimpleButton
@@ -43,16 +33,16 @@ Public Class ArmazensTests
             Assert.Equal("A2", Escalar("SELECT strCodigoERP FROM Tbl_Armazens WHERE strCodigo = 'W2'"))
             Assert.True(CBool(Escalar("SELECT bitRececao FROM Tbl_Armazens WHERE strCodigo = 'W1'")))
 
-            Focar(ecra, "W1")
+            Focar(ecra, "col_codigo", "W1")
             ecra.txtDescricao.Text = "Principal"
             Responder(MsgBoxResult.Yes, Sub() ecra.sbGravar.PerformClick())
             Assert.Equal("Principal", Escalar("SELECT strDescricao FROM Tbl_Armazens WHERE strCodigo = 'W1'"))
             ' Depois de responder Não, gravar outra vez volta a pedir a confirmação da alteração
-            Focar(ecra, "W1")
+            Focar(ecra, "col_codigo", "W1")
             Responder(MsgBoxResult.No, Sub() ecra.sbGravar.PerformClick())
             Assert.Single(Responder(MsgBoxResult.Yes, Sub() ecra.sbGravar.PerformClick()))
 
-            Focar(ecra, "W2")
+            Focar(ecra, "col_codigo", "W2")
             Responder(MsgBoxResult.Yes, Sub() ecra.sbEliminar.PerformClick())
             Assert.True(CBool(Escalar("SELECT bitEliminado FROM Tbl_Armazens WHERE strCodigo = 'W2'")))
             Assert.True(ecra.GridView1.LocateByValue("col_codigo", "W2") < 0)
@@ -91,12 +81,12 @@ Public Class ArmazensTests
             Assert.Empty(Novo(ecra, "E2", "Estante 2"))
             Assert.Contains(CStr(Campo(ecra, "msg_exist_item_c_mesmo_codigo")), Novo(ecra, "E1", "Outra").Single())
             Assert.Equal({CStr(Campo(ecra, "msg_cod_n_valido"))}, Novo(ecra, "   ", "Só espaços"))
-            Focar(ecra, "E2")
+            Focar(ecra, "col_codigo", "E2")
             ecra.txtDescricao.Text = "Estante dois"
             Responder(MsgBoxResult.No, Sub() ecra.sbGravar.PerformClick())
             Responder(MsgBoxResult.Yes, Sub() ecra.sbGravar.PerformClick())
             Assert.Equal("Estante dois", Escalar("SELECT strDescricao FROM Tbl_Armazens_Estantes WHERE strCodEstante = 'E2'"))
-            Focar(ecra, "E1")
+            Focar(ecra, "col_codigo", "E1")
             Responder(MsgBoxResult.Yes, Sub() ecra.sbEliminar.PerformClick())
             Assert.True(CBool(Escalar("SELECT bitEliminado FROM Tbl_Armazens_Estantes WHERE strCodEstante = 'E1'")))
             Assert.True(ecra.GridView1.LocateByValue("col_codigo", "E1") < 0)
@@ -108,11 +98,11 @@ Public Class ArmazensTests
             Assert.Empty(Novo(ecra, "Y", "Posição Y"))
             Assert.Contains(CStr(Campo(ecra, "msg_exist_posicao_c_mesmo_codigo")), Novo(ecra, "X", "Outra").Single())
             Assert.Equal({CStr(Campo(ecra, "msg_cod_posicao_n_valido"))}, Novo(ecra, "   ", "Só espaços"))
-            Focar(ecra, "X")
+            Focar(ecra, "col_codigo", "X")
             Responder(MsgBoxResult.Yes, Sub() ecra.sbEliminar.PerformClick())
             Assert.True(CBool(Escalar("SELECT bitEliminado FROM Tbl_Armazens_Posicoes WHERE strCodPosicao = 'X'")))
             ' Depois de eliminar uma, a seguinte também se elimina com o botão
-            Focar(ecra, "Y")
+            Focar(ecra, "col_codigo", "Y")
             Assert.True(ecra.sbEliminar.Enabled)
             ecra.txtDescricao.Text = "Posição Y2"
             Responder(MsgBoxResult.Yes, Sub() ecra.sbGravar.PerformClick())
@@ -146,11 +136,11 @@ Public Class ArmazensTests
             ecra.txtNivel.Text = "1"
             Assert.Contains(CStr(Campo(ecra, "msg_exist_item_c_mesmo_codigo")), Responder(MsgBoxResult.Ok, Sub() ecra.sbGravar.PerformClick()).Single())
 
-            Focar(ecra, "L107K1")
+            Focar(ecra, "col_codigo", "L107K1")
             ecra.txtDimensoes.Text = "3"
             Responder(MsgBoxResult.Yes, Sub() ecra.sbGravar.PerformClick())
             Assert.Equal(3, CInt(Escalar("SELECT intQtdDimensoes FROM Tbl_ArmazensLocalizacoes WHERE strCodigo = 'L107K1'")))
-            Focar(ecra, "L107K2")
+            Focar(ecra, "col_codigo", "L107K2")
             Responder(MsgBoxResult.Yes, Sub() ecra.sbEliminar.PerformClick())
             Assert.True(CBool(Escalar("SELECT bitEliminado FROM Tbl_ArmazensLocalizacoes WHERE strCodigo = 'L107K2'")))
             Assert.True(ecra.GridView1.LocateByValue("col_codigo", "L107K2") < 0)

@@ -92,6 +92,14 @@ Public Module Arranque
         End Try
     End Function
 
+    ''' <summary>Clica numa linha da grelha como o utilizador (só um clique numa célula deixa mudar de linha).</summary>
+    Public Sub Focar(ByVal ecra As Form, ByVal coluna As String, ByVal valor As String)
+        ecra.GetType().GetField("podeMudarSelecao", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ecra, True)
+        Dim gv = CType(Campo(ecra, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
+        gv.FocusInvalidRow()
+        gv.FocusedRowHandle = gv.LocateByValue(coluna, valor)
+    End Sub
+
     ''' <summary>Mostra o ecrã e espera que o seu dicionário (bwDicionario) acabe de carregar.</summary>
     Public Sub Abrir(ByVal ecra As Form)
         ecra.Show()

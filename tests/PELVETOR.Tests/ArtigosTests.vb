@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports DevExpress.XtraEditors
 
 ''' <summary>Dados mestre dos artigos: FormCategorias, FormColoracoes, FormTiposComponente, FormMateriais, FormFormatos,
@@ -22,14 +21,6 @@ Public Class ArtigosTests
         For i = 0 To campos.Length - 1 Step 2
             CType(Campo(ecra, campos(i)), Control).Text = campos(i + 1)
         Next
-    End Sub
-
-    ''' <summary>Clica numa linha da grelha como o utilizador (os ecrãs só mudam de linha depois de um clique numa célula).</summary>
-    Private Shared Sub Focar(ecra As Form, coluna As String, codigo As String)
-        ecra.GetType().GetField("podeMudarSelecao", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ecra, True)
-        Dim gv = CType(Campo(ecra, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
-        gv.FocusInvalidRow()
-        gv.FocusedRowHandle = gv.LocateByValue(coluna, codigo)
     End Sub
 
     <Fact>

@@ -83,10 +83,7 @@ Public Class LoginPermissoesTests
                 Assert.False(grelha.Columns.Contains("col_id"))
                 Assert.True(grelha.Rows.Count > 0)
                 ' focar uma linha não liga o Gravar que o perfil não dá
-                ecra.GetType().GetField("podeMudarSelecao", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(ecra, True)
-                Dim gv = CType(Campo(ecra, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
-                gv.FocusInvalidRow()
-                gv.FocusedRowHandle = gv.LocateByValue("col_codigo", "PN1")
+                Focar(ecra, "col_codigo", "PN1")
                 Assert.Equal("PN1", CType(Campo(ecra, "txtCodigo"), Control).Text)
                 Assert.False(CType(Campo(ecra, "sbGravar"), Control).Enabled)
             End Using

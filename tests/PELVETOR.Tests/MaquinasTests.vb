@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports DevExpress.Utils.Menu
 
 ''' <summary>Máquinas e calendários: FormMaquinas, FormHorarios, FormTurnos, FormExcecoes, FormFolgas e os diálogos
@@ -7,14 +6,6 @@ Public Class MaquinasTests
 
     Public Sub New()
         Arranque.Iniciar()
-    End Sub
-
-    ''' <summary>Clica numa célula da linha da grelha (o ecrã só muda de linha depois de um clique numa célula).</summary>
-    Private Shared Sub Focar(ecra As Form, coluna As String, codigo As String)
-        ecra.GetType().GetField("podeMudarSelecao", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ecra, True)
-        Dim gv = CType(Campo(ecra, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
-        gv.FocusInvalidRow()
-        gv.FocusedRowHandle = gv.LocateByValue(coluna, codigo)
     End Sub
 
     Private Shared Function Turno(codigo As String, inicio As Integer, fim As Integer) As List(Of String)

@@ -9,14 +9,6 @@ Public Class MoldesTests
         Arranque.Iniciar()
     End Sub
 
-    ''' <summary>Foca a linha do código, como um clique numa célula.</summary>
-    Private Shared Sub Focar(ecra As Form, codigo As String)
-        ecra.GetType().GetField("podeMudarSelecao", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ecra, True)
-        Dim gv = CType(Campo(ecra, "GridView1"), GridView)
-        gv.FocusInvalidRow()
-        gv.FocusedRowHandle = gv.LocateByValue("col_codigo", codigo)
-    End Sub
-
     Private Shared Sub Clicar(ecra As Form, botao As String, Optional resposta As MsgBoxResult = MsgBoxResult.Ok)
         Responder(resposta, Sub() CType(Campo(ecra, botao), DevExpress.XtraEditors.SimpleButton).PerformClick())
     End Sub
@@ -46,7 +38,7 @@ Public Class MoldesTests
             Assert.Equal("TMR1", Escalar("SELECT strMaoRobot FROM Tbl_Moldes_MaosRobot WHERE strMolde = 'TM1' AND bitEliminado = 0"))
             Assert.Equal("TMQ1", Escalar("SELECT strMaquina FROM Tbl_Moldes_Maquina WHERE strMolde = 'TM1'"))
 
-            Focar(ecra, "TM1")
+            Focar(ecra, "col_codigo", "TM1")
             CType(Campo(ecra, "gc_gvMaosRobot"), GridView).FocusedRowHandle = 0
             Responder(MsgBoxResult.Yes, Sub() Chamar(ecra, "MenuContextoMR_Eliminar"))
             Assert.True(CBool(Escalar("SELECT bitEliminado FROM Tbl_Moldes_MaosRobot WHERE strMolde = 'TM1' AND strMaoRobot = 'TMR1'")))
@@ -54,7 +46,7 @@ Public Class MoldesTests
             Clicar(ecra, "sbGravar", MsgBoxResult.Yes)
             Assert.Equal("Molde alterado", Escalar("SELECT strDescricao FROM Tbl_Moldes WHERE strCodigo = 'TM1'"))
 
-            Focar(ecra, "TM1")
+            Focar(ecra, "col_codigo", "TM1")
             Clicar(ecra, "sbEliminar", MsgBoxResult.Yes)
             Assert.True(CBool(Escalar("SELECT bitEliminado FROM Tbl_Moldes WHERE strCodigo = 'TM1'")))
         End Using
@@ -79,7 +71,7 @@ Public Class MoldesTests
             Escrever(ecra, "txtCodigo", "TM3")
             Assert.Equal({CStr(Campo(ecra, "msg_sem_perm_criar"))}, Responder(MsgBoxResult.Ok, Sub() ecra.sbGravar.PerformClick()))
             Assert.Equal(0, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Moldes WHERE strCodigo = 'TM3'")))
-            Focar(ecra, "TM2")
+            Focar(ecra, "col_codigo", "TM2")
             Escrever(ecra, "txtDescricao", "Editado sem criar")
             Clicar(ecra, "sbGravar", MsgBoxResult.Yes)
             Assert.Equal("Editado sem criar", Escalar("SELECT strDescricao FROM Tbl_Moldes WHERE strCodigo = 'TM2'"))
@@ -98,7 +90,7 @@ Public Class MoldesTests
             Clicar(ecra, "sbNovalinha")
             Escrever(ecra, "txtCodigo", "TMR2", "txtDescricao", "Repetida")
             Assert.Single(Responder(MsgBoxResult.Ok, Sub() ecra.sbGravar.PerformClick()))
-            Focar(ecra, "TMR3")
+            Focar(ecra, "col_codigo", "TMR3")
             Escrever(ecra, "txtDescricao", "Mão alterada")
             Clicar(ecra, "sbGravar", MsgBoxResult.Yes)
             Assert.Equal("Mão alterada", Escalar("SELECT strDescricao FROM Tbl_MaosRobot WHERE strCodigo = 'TMR3'"))
@@ -110,7 +102,7 @@ Public Class MoldesTests
             Assert.False(ok)
             Assert.Equal(Class_SolretorMaoRobot.Mensagens.msg_associated, mao.message)
             Assert.False(CBool(Escalar("SELECT bitEliminado FROM Tbl_MaosRobot WHERE strCodigo = 'TMR2'")))
-            Focar(ecra, "TMR2")
+            Focar(ecra, "col_codigo", "TMR2")
             Responder(MsgBoxResult.Yes, Sub() ecra.sbEliminar.PerformClick())
             Assert.True(CBool(Escalar("SELECT bitEliminado FROM Tbl_MaosRobot WHERE strCodigo = 'TMR2'")))
             Assert.Equal(0, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Moldes_MaosRobot WHERE strMaoRobot = 'TMR2'")))
@@ -133,7 +125,7 @@ Public Class MoldesTests
             Assert.Single(Responder(MsgBoxResult.Ok, Sub() ecra.sbGravar.PerformClick()))
             Assert.Equal(0, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Cavidades WHERE strCodigo = '9/8'")))
 
-            Focar(ecra, "3/8")
+            Focar(ecra, "col_codigo", "3/8")
             ecra.chkInativo.Checked = True
             Clicar(ecra, "sbGravar")
             Assert.True(CBool(Escalar("SELECT bitInativo FROM Tbl_Cavidades WHERE strCodigo = '3/8'")))
@@ -157,13 +149,13 @@ Public Class MoldesTests
             Next
             Assert.Equal(1, CInt(Escalar("SELECT COUNT(*) FROM " & tabela & " WHERE strCodigo = 'TX1'")))
             If tipo Is GetType(FormOperacoes) Then Escalar("UPDATE Tbl_Operacoes SET intSeccao = 3 WHERE strCodigo = 'TX2'")
-            Focar(ecra, "TX2")
+            Focar(ecra, "col_codigo", "TX2")
             Escrever(ecra, "txtDescricao", "Alterada")
             Clicar(ecra, "sbGravar", MsgBoxResult.No)
             Clicar(ecra, "sbGravar", MsgBoxResult.Yes)
             Assert.Equal("Alterada", Escalar("SELECT strDescricao FROM " & tabela & " WHERE strCodigo = 'TX2'"))
             If tipo Is GetType(FormOperacoes) Then Assert.Equal(3, CInt(Escalar("SELECT intSeccao FROM Tbl_Operacoes WHERE strCodigo = 'TX2'")))
-            Focar(ecra, "TX1")
+            Focar(ecra, "col_codigo", "TX1")
             Clicar(ecra, "sbEliminar", MsgBoxResult.Yes)
             Assert.True(CBool(Escalar("SELECT " & eliminado & " FROM " & tabela & " WHERE strCodigo = 'TX1'")))
         End Using

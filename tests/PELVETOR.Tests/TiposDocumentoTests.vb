@@ -1,19 +1,9 @@
-Imports System.Reflection
-
 ''' <summary>Tipos de documento e os seus estados: FormTiposDocumento, FormEstadosDocumento e FormEstadosDocumentosDuplicar,
 ''' abertos como o arranque os abre (Traduzir = True) ou como o ecrã que os chama.</summary>
 Public Class TiposDocumentoTests
 
     Public Sub New()
         Arranque.Iniciar()
-    End Sub
-
-    ''' <summary>Clica numa linha da grelha como o utilizador (só um clique numa célula deixa mudar de linha).</summary>
-    Private Shared Sub Focar(ecra As Form, coluna As String, valor As String)
-        ecra.GetType().GetField("podeMudarSelecao", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(ecra, True)
-        Dim gv = CType(Campo(ecra, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
-        gv.FocusInvalidRow()
-        gv.FocusedRowHandle = gv.LocateByValue(coluna, valor)
     End Sub
 
     Private Shared Function NovoTipo(ecra As FormTiposDocumento, codigo As String, entidade As Integer, disponibilidade As Integer) As List(Of String)
