@@ -216,7 +216,7 @@ Public Class ProdutoMapasTests
             Assert.Contains("[Num] LIKE 'ECL.2024.7'", CStr(Escalar("SELECT strFiltroAplicado FROM Tbl_Mapas_Vistas WHERE strDescricao = 'Semana' AND strNomeMapa = 'Linhas'")))
             esperar("bwTreeMapas")
 
-            ' A vista reabre com os seus filtros (a vista pendura-se no mapa com o nome dele, FormMapas.4.vb)
+            ' A vista reabre com os seus filtros (a vista pendura-se no mapa com o nome dele, FormMapas.Eventos.vb)
             lc.Controls.Cast(Of Control).First(Function(c) c.Name = "Num").Text = ""
             arvore.FocusedNode = arvore.FindNode(Function(n) CStr(n("col_mapa")) = "Semana")
             Assert.Equal("Linhas", CType(Campo(f, "txtNomeMapa"), TextEdit).Text)

@@ -1,4 +1,0 @@
-Partial Class FormProduto2
-    Inherits System.Windows.Forms.Form
-
-End Class
