@@ -10,7 +10,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim linhas As New List(Of Object())
             For h = 0 To v.RowCount - 1
                 Dim hh = h
-                linhas.Add(cols.Select(Function(c) CObj(v.GetRowCellValue(hh, c))).ToArray())
+                linhas.Add(cols.Select(Function(c) v.GetRowCellValue(hh, c)).ToArray())
             Next
             Return Tuple.Create(cols, linhas)
         End Function

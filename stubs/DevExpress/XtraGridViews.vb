@@ -378,8 +378,7 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Function
 
         Public Function GetDataRow(rowHandle As Integer) As DataRow
-            Dim r = TryCast(GetRow(rowHandle), DataRowView)
-            Return r?.Row
+            Return TryCast(GetRow(rowHandle), DataRowView)?.Row
         End Function
 
         Public Function GetFocusedRow() As Object
@@ -417,8 +416,7 @@ Namespace DevExpress.XtraGrid.Views.Base
                 If Not drv.Row.Table.Columns.Contains(fieldName) OrElse drv.Row.RowState = DataRowState.Deleted Then Return Nothing
                 Return drv(fieldName)
             End If
-            Dim p = TypeDescriptor.GetProperties(r).Find(fieldName, True)
-            Return p?.GetValue(r)
+            Return TypeDescriptor.GetProperties(r).Find(fieldName, True)?.GetValue(r)
         End Function
 
         Public Function GetRowCellValue(rowHandle As Integer, column As GridColumn) As Object
