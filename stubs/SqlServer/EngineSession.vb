@@ -405,7 +405,7 @@ Partial Friend Class Session
                         New SqlServerError(2601, $"Cannot insert duplicate key row in object 'dbo.{table}' with unique index '{k.Name}'."),
                         New SqlServerError(2627, $"Violation of {If(k?.Kind = "UQ", "UNIQUE KEY", "PRIMARY KEY")} constraint '{If(k?.Name, "PK__" & table)}'. Cannot insert duplicate key in object 'dbo.{table}'."))
                 End If
-            ElseIf ex.SqliteErrorCode = 5 OrElse ex.SqliteErrorCode = 6 Then
+            ElseIf ex.SqliteErrorCode = SQLitePCL.raw.SQLITE_BUSY OrElse ex.SqliteErrorCode = SQLitePCL.raw.SQLITE_LOCKED Then
                 err = New SqlServerError(1222, "Lock request time out period exceeded.")
             Else
                 m = Regex.Match(msg, "^(no such table|no such column|ambiguous column name): (.*)$")

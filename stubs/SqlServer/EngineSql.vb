@@ -191,8 +191,8 @@ Partial Friend Class Session
                 Return New X(v, Ty(If(Long.Parse(v) > Integer.MaxValue, "bigint", "int")))
             Case TypeOf e Is NumericLiteral
                 Dim v = CType(e, Literal).Value, dot = v.IndexOf("."c)
-                Dim sc2 = If(dot < 0, 0, v.Length - dot - 1)
-                Return New X(v, Ty("decimal", 17, Math.Max(v.Replace(".", "").TrimStart("0"c).Length, sc2 + 1), sc2))
+                Dim scale = If(dot < 0, 0, v.Length - dot - 1)
+                Return New X(v, Ty("decimal", 17, Math.Max(v.Replace(".", "").TrimStart("0"c).Length, scale + 1), scale))
             Case TypeOf e Is RealLiteral : Return New X(CType(e, Literal).Value, Ty("float"))
             Case TypeOf e Is MoneyLiteral : Return New X(CType(e, Literal).Value.TrimStart("$"c), Ty("money", 8, 19, 4))
             Case TypeOf e Is StringLiteral
