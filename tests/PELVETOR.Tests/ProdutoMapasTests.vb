@@ -45,7 +45,7 @@ Public Class ProdutoMapasTests
             Assert.Equal(1.5, CDbl(Escalar("SELECT fltTempoPeca FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P100' AND strCodComposto = 'T_CORTE' AND intTipo = 1")))
             Assert.Equal("T_MD1", Escalar("SELECT strMolde FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P100' AND strCodComposto = 'T_CORTE'"))
 
-            ' Gravada, a operação passa a ter equipamentos: dois, cada um na sua linha (Class_SolretorComponente.vb:1666)
+            ' Gravada, a operação passa a ter equipamentos: dois, cada um na sua linha (Class_SolretorComponente.Equipamento.isNew)
             Dim equipamentos = CType(CType(Campo(f, "gcEquipamentos"), DevExpress.XtraGrid.GridControl).DataSource, DataTable)
             equipamentos.Rows.Add("T_EQ1", "Serrote", 2D, False, False)
             equipamentos.Rows.Add("T_EQ2", "Rebarbadora", 1D, True, False)
@@ -148,7 +148,7 @@ Public Class ProdutoMapasTests
         Assert.True(mapa.grava(), mapa.message)
         Dim id As Integer = 0
         Class_SolretorMapa.GetId(id, "Testes", "Peças sem árvore")
-        ' Os filtros do mapa e as restantes colunas da vista (a consulta de Class_SolretorMapa.vb:522)
+        ' Os filtros do mapa e as restantes colunas da vista (a consulta de Class_SolretorMapa.GetFiltrosView)
         Dim filtros = Class_SolretorMapa.GetFiltrosView("USR_SOLRETOR3_VIEW_ArtigosEncomendadosSemArvore_SubPosicoes", id)
         Assert.Equal(2, filtros.Select("Selecionado = True").Length)
         Assert.Equal(5, filtros.Rows.Count)

@@ -83,7 +83,7 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
 
     <Fact>
     Public Sub Requisicoes_DeEncomendaEArtigo_LinhasDetalhes_Gravar_Navegar_Estado()
-        Using ecra = CType(CriarEcra("FormRequisicoes", {}), Form)
+        Using ecra = CriarEcra("FormRequisicoes", {})
             ecra.Show()
             Dim gv = Vista(ecra, "gc_gvArtigos"), gd = Vista(ecra, "gc_gvDetalhes")
             Glue(ecra, "glueDocsDestino").EditValue = "ECL26/0001.1"
@@ -148,7 +148,7 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
     <Fact>
     Public Sub PedidosCotacao_Criar_Exportar_ImportarPrecos_Adjudicar_Encomendar()
         Dim req = NovaRequisicao("MP01", "MP02")
-        Using ecra = CType(CriarEcra("FormPedidosCotacao", {}), Form)
+        Using ecra = CriarEcra("FormPedidosCotacao", {})
             ecra.Show()
             Dim gv = Vista(ecra, "gc_gvArtigos")
             Dim tv = CType(Campo(ecra, "gc_tvFornecedores"), DevExpress.XtraGrid.Views.Tile.TileView)
@@ -226,7 +226,7 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
 
     <Fact>
     Public Sub Requisicao_PosicaoDaEncomenda_DevolveValores_RecusaQtdNegativa()
-        Using ecra = CType(CriarEcra("FormRequisicao", {"PA01", "3"}), Form)
+        Using ecra = CriarEcra("FormRequisicao", {"PA01", "3"})
             ecra.Show()
             Chamar(ecra, "glueDocumentos_QueryPopUp", ecra, New ComponentModel.CancelEventArgs)
             Glue(ecra, "glueDocumentos").EditValue = "ECL26/0001.2"
@@ -256,7 +256,7 @@ INSERT INTO Mov_EncomendasCliente_Lin (fltQtd, fltQtdAnulada, strTipoDoc, strAno
         Dim num = NovaRequisicao("MP02")
         Assert.True(Class_SolretorRequisicao.Existe(num))
         Assert.False(Class_SolretorRequisicao.Existe("REQ-1999.0001"))
-        Using ecra = CType(CriarEcra("FormRequisicoes", {}), Form)
+        Using ecra = CriarEcra("FormRequisicoes", {})
             ecra.Show()
             Dim antes = Escalar("SELECT COUNT(*) FROM Mov_RequisicoesPedidoCotacao_Cab")
             Assert.Contains("Impossível gravar documento de requisição sem artigos requisitados.", Clicar(ecra, "btnGuardar"))
