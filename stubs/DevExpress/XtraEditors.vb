@@ -337,8 +337,7 @@ Namespace DevExpress.XtraEditors
                 If Not eb.Visible Then Continue For
                 Dim b As New Button With {.Text = eb.TextoMostrado, .Enabled = eb.Enabled AndAlso Not (bs.ReadOnly AndAlso eb.Kind <> ButtonPredefines.Glyph), .Width = If(eb.Width > 0, eb.Width, 20), .TabStop = False, .Tag = eb, .FlatStyle = FlatStyle.Flat, .Padding = Padding.Empty}
                 If eb.ImageOptions.Image IsNot Nothing Then b.Image = eb.ImageOptions.Image : b.Text = ""
-                Dim botao = eb
-                AddHandler b.Click, Sub() PremirBotao(botao)
+                AddHandler b.Click, Sub() PremirBotao(eb)
                 botoes.Add(b)
                 Controls.Add(b)
             Next

@@ -189,8 +189,7 @@ Namespace DevExpress.XtraEditors
                 Dim i = Array.IndexOf(Posicoes, t)
                 Dim b As New SimpleButton With {.Text = t, .TabStop = False}
                 b.SetBounds(2 + (i Mod 6) * 34, 2 + (i \ 6) * 28, 32, 26)
-                Dim k = t
-                AddHandler b.Click, Sub() Tecla(k)
+                AddHandler b.Click, Sub() Tecla(t)
                 p.Controls.Add(b)
             Next
             Return p
@@ -544,10 +543,9 @@ Namespace DevExpress.XtraEditors
             painel.ColumnCount = cols
             painel.RowCount = CInt(Math.Ceiling(its.Count / cols))
             For Each it In its
-                Dim item = it
                 Dim r As New RadioButton With {.Text = it.Description, .Enabled = it.Enabled, .AutoCheck = False, .AutoSize = True}
                 AddHandler r.Click, Sub()
-                                        If Not _props.ReadOnly Then EditValue = item.Value
+                                        If Not _props.ReadOnly Then EditValue = it.Value
                                     End Sub
                 Encaminhar(r)
                 painel.Controls.Add(r)

@@ -326,9 +326,9 @@ Namespace DevExpress.XtraScheduler
                             barra.Controls.Add(b)
                             Return b
                         End Function
-            botao("<", Sub() Move(-1))
+            botao("<", Sub() Desloca(-1))
             botao("Hoje", Sub() Start = Date.Today)
-            botao(">", Sub() Move(1))
+            botao(">", Sub() Desloca(1))
             barra.Controls.Add(intervalo)
             botao("Novo", AddressOf NovaMarcacao)
             botao("Editar", Sub() EditaMarcacao(Selecionada))
@@ -462,7 +462,7 @@ Namespace DevExpress.XtraScheduler
                 End Select
             End Get
         End Property
-        Private Sub Move(sentido As Integer)
+        Private Sub Desloca(sentido As Integer)
             Select Case _viewType
                 Case SchedulerViewType.Day
                     Start = _start.AddDays(sentido)
