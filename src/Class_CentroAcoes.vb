@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 ''' error the message is shown and the table comes back empty or partly filled.
 ''' </summary>
 Public Class Class_CentroAcoes
-    Private Const Colunas As String = "Select strCodNotificacao AS Código, strDescricao AS Descrição, strFormAcao AS Separador, strTipoAcao AS [Tipo de Ação], strUtilizador AS Utilizador, dtmDate AS Data FROM Tbl_Notificacoes"
+    Private Const SelectNotificacoes As String = "Select strCodNotificacao AS Código, strDescricao AS Descrição, strFormAcao AS Separador, strTipoAcao AS [Tipo de Ação], strUtilizador AS Utilizador, dtmDate AS Data FROM Tbl_Notificacoes"
 
     Private Shared Function Preencher(ByVal cmd As SqlCommand) As DataTable
         Dim dt As New DataTable
@@ -25,14 +25,14 @@ Public Class Class_CentroAcoes
     End Function
 
     Shared Function SelectQuery() As DataTable
-        Return Preencher(New SqlCommand(Colunas & " ORDER BY dtmDate DESC"))
+        Return Preencher(New SqlCommand(SelectNotificacoes & " ORDER BY dtmDate DESC"))
     End Function
 
     ''' <summary>
     ''' Rows whose code, description, separator, action type or user contain the text.
     ''' </summary>
     Shared Function SelectPesquisa(ByVal texto As String) As DataTable
-        Dim cmd As New SqlCommand(Colunas & " WHERE strCodNotificacao LIKE @texto OR strDescricao LIKE @texto OR strFormAcao LIKE @texto OR strTipoAcao LIKE @texto OR strUtilizador LIKE @texto ORDER BY dtmDate DESC")
+        Dim cmd As New SqlCommand(SelectNotificacoes & " WHERE strCodNotificacao LIKE @texto OR strDescricao LIKE @texto OR strFormAcao LIKE @texto OR strTipoAcao LIKE @texto OR strUtilizador LIKE @texto ORDER BY dtmDate DESC")
         cmd.Parameters.Add("@texto", SqlDbType.NVarChar).Value = "%" & texto & "%"
         Return Preencher(cmd)
     End Function

@@ -330,11 +330,11 @@ Public Class FormFormatos
             Dim msg As String = msg_eliminar_item.Replace("[CODIGO]", codigo)
             If MsgBox(msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, "CYBEZO") <> MsgBoxResult.Yes Then Exit Sub
 
-            Dim existeErro As Boolean = False
+            Dim eliminou As Boolean = False
             ' elimina returns True on success; the grid is reloaded either way.
             Dim objEliminar = Class_SolretorFormato.getDados(id)
-            existeErro = objEliminar.elimina()
-            If existeErro Then
+            eliminou = objEliminar.elimina()
+            If eliminou Then
                 BloquearControlos()
             Else
                 MsgBox(objEliminar.message, MsgBoxStyle.Critical, "CYBEZO")

@@ -2,7 +2,7 @@ Imports DevExpress.XtraGrid.Views.Grid
 
 ''' <summary>
 ''' Picks one code from a list. tipo says what is listed (11: equipment); texto is the text the
-''' list starts filtered by; flag also lists the inactive entries.
+''' list starts filtered by; mostrarEliminados also lists the inactive entries.
 ''' </summary>
 Public Class FormSearch
 
@@ -12,14 +12,14 @@ Public Class FormSearch
     Public cod As String = String.Empty
 
     Private tipo As Integer
-    Private flag As Boolean
+    Private mostrarEliminados As Boolean
     Private dados As New DataTable
 
-    Public Sub New(tipo As Integer, texto As String, flag As Boolean)
+    Public Sub New(tipo As Integer, texto As String, mostrarEliminados As Boolean)
         InitializeComponent()
 
         Me.tipo = tipo
-        Me.flag = flag
+        Me.mostrarEliminados = mostrarEliminados
         txtPesquisa.Text = texto
     End Sub
 
@@ -29,7 +29,7 @@ Public Class FormSearch
 
         Select Case tipo
             Case 11
-                For Each eq As Class_SolretorEquipamento In Class_SolretorEquipamento.getLista(flag)
+                For Each eq As Class_SolretorEquipamento In Class_SolretorEquipamento.getLista(mostrarEliminados)
                     dados.Rows.Add(eq.codigo, eq.descricao)
                 Next
         End Select
