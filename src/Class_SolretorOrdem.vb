@@ -72,6 +72,19 @@ Public Class Class_SolretorOrdem
     ''' Filled by GetDados only for a main order, never for an interruption row.
     ''' </summary>
     Public Property Interrupcoes As List(Of Interrupcao) = New List(Of Interrupcao)
+
+    ''' <summary>
+    ''' Duracao holds the net duration; the stored total adds every interruption back.
+    ''' </summary>
+    Protected Function DuracaoComInterrupcoes() As TimeSpan
+        Dim duracaoTotal As TimeSpan = Duracao
+        If Interrupcoes IsNot Nothing Then
+            For Each inter As Interrupcao In Interrupcoes
+                duracaoTotal = duracaoTotal.Add(inter.Duracao)
+            Next
+        End If
+        Return duracaoTotal
+    End Function
     Public Property LinhasConsumo As List(Of Consumo) = New List(Of Consumo)
 
     Public Property TrabalhaFds As Boolean = False

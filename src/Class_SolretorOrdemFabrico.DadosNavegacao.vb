@@ -86,14 +86,7 @@ Partial Public Class Class_SolretorOrdemFabrico
             ' When DataLimite is Nothing, the column is set to NULL.
             command.Parameters.Add("@DataLimite", SqlDbType.Date).Value = If(DataLimite, DBNull.Value)
             ' Stored as 100 ns ticks; for example, 2 h 30 min is 90,000,000,000.
-            ' Duracao holds the net duration, so the interruptions are added back to store the total.
-            Dim duracaoTotal As TimeSpan = Duracao
-            If Interrupcoes IsNot Nothing Then
-                For Each I As Interrupcao In Interrupcoes
-                    duracaoTotal = duracaoTotal.Add(I.Duracao)
-                Next
-            End If
-            command.Parameters.Add("@DuracaoTicks", SqlDbType.BigInt).Value = duracaoTotal.Ticks
+            command.Parameters.Add("@DuracaoTicks", SqlDbType.BigInt).Value = DuracaoComInterrupcoes().Ticks
 
             command.Parameters.Add("@Alteracao_User", SqlDbType.VarChar).Value = Class_SolretorGlobais.GlobalUtilizador
 

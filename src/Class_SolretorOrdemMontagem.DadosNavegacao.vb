@@ -123,13 +123,7 @@ Partial Public Class Class_SolretorOrdemMontagem
             ' Only update writes dtmDataLimite, because insert leaves it out. A missing
             ' deadline is stored as NULL.
             myCommand.Parameters.Add("@DataLimite", SqlDbType.Date).Value = If(Not Me.DataLimite.HasValue, DBNull.Value, Me.DataLimite)
-            Dim duracaoTotal As TimeSpan = Me.Duracao
-            If Me.Interrupcoes IsNot Nothing Then
-                For Each inter As Interrupcao In Me.Interrupcoes
-                    duracaoTotal = duracaoTotal.Add(inter.Duracao)
-                Next
-            End If
-            myCommand.Parameters.Add("@DuracaoTicks", SqlDbType.BigInt).Value = duracaoTotal.Ticks
+            myCommand.Parameters.Add("@DuracaoTicks", SqlDbType.BigInt).Value = Me.DuracaoComInterrupcoes().Ticks
             myCommand.Parameters.Add("@Operadores", SqlDbType.Decimal).Value = Me.Operadores
             myCommand.Parameters.Add("@Alteracao_User", SqlDbType.VarChar).Value = Class_SolretorGlobais.GlobalUtilizador
             myCommand.Parameters.Add("@CodEmp", SqlDbType.VarChar).Value = Me.CodEmp
