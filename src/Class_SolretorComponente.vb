@@ -264,13 +264,12 @@ Public Class Class_SolretorComponente
         End If
 
         Try
-            ' strOperacao = @CodOperacao never matches NULL, and insert stores a blank operation
-            ' as NULL. Passing an empty CodOperacao therefore finds none of the rows saved that
-            ' way.
+            ' insert stores a blank operation as NULL, so an empty CodOperacao finds the rows
+            ' saved that way.
             cmd.CommandText = "SELECT intId FROM Tbl_Artigos_Compostos WHERE " & _
                               "strCodArtigo = @CodArtigo AND " & _
                               "strCodComposto = @CodComponente AND " & _
-                              "strOperacao = @CodOperacao AND bitEliminado = 0"
+                              "ISNULL(strOperacao, '') = @CodOperacao AND bitEliminado = 0"
 
             cmd.Parameters.Add("@CodArtigo", SqlDbType.NVarChar).Value = CodArtigo
             cmd.Parameters.Add("@CodComponente", SqlDbType.NVarChar).Value = CodComponente
@@ -472,7 +471,7 @@ Public Class Class_SolretorComponente
         End If
 
         Try
-            cmd.CommandText = "SELECT CASE WHEN EXISTS (SELECT * FROM Tbl_Artigos_Compostos WHERE strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente AND strOperacao = @CodOperacao) THEN CAST(0 AS BIT)" & _
+            cmd.CommandText = "SELECT CASE WHEN EXISTS (SELECT * FROM Tbl_Artigos_Compostos WHERE strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente AND ISNULL(strOperacao, '') = @CodOperacao) THEN CAST(0 AS BIT)" & _
                                           " ELSE CAST(1 AS BIT)" & _
                                      " END"
 
@@ -670,7 +669,7 @@ Public Class Class_SolretorComponente
                     CodComponente = sdr("strCodComposto")
                     Qtd = sdr("fltQtd")
                     Tipo = sdr("intTipo")
-                    CodOperacao = sdr("strOperacao")
+                    CodOperacao = If(IsDBNull(sdr("strOperacao")), "", sdr("strOperacao"))
                     CodMolde = If(IsDBNull(sdr("strMolde")), "", sdr("strMolde"))
                     PessoasOperacao = sdr("fltPessoas")
                     TempoPecaOperacao = sdr("fltTempoPeca")

@@ -139,7 +139,7 @@ Public Class DialogNovoComponente
             dimensao.Codigo = gc_gvDimensoes.GetRowCellValue(i, "Código")
             dimensao.Descricao = gc_gvDimensoes.GetRowCellValue(i, "Descrição")
             dimensao.Numero = gc_gvDimensoes.GetRowCellValue(i, "Número")
-            dimensao.Valor = gc_gvDimensoes.GetRowCellValue(i, "Valor")
+            dimensao.Valor = If(IsDBNull(gc_gvDimensoes.GetRowCellValue(i, "Valor")), 0, gc_gvDimensoes.GetRowCellValue(i, "Valor"))
             dimensao.Stock = gc_gvDimensoes.GetRowCellValue(i, "Stock")
 
             Dim isvar As Boolean = gc_gvDimensoes.GetRowCellValue(i, "Variável")

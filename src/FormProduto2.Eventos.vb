@@ -272,10 +272,10 @@ Partial Public Class FormProduto2
         Dim idComp As Integer = gc_gvCorte.GetRowCellValue(linha, "ID Componente")
         Dim idDetComp As Integer = gc_gvCorte.GetRowCellValue(linha, "ID")
         Dim codComp As String = gc_tvArtigos.GetFocusedRowCellValue("CodArtigo")
-        Dim codCorte As String = gc_gvCorte.GetFocusedRowCellValue("Código")
+        Dim codCorte As String = gc_gvCorte.GetRowCellValue(linha, "Código")
         ' A DBNull SSCC or requisition number becomes "", and "" means there is none.
-        Dim sscc As String = If(IsDBNull(gc_gvCorte.GetFocusedRowCellValue("SSCC")), "", gc_gvCorte.GetFocusedRowCellValue("SSCC"))
-        Dim numRequisicao As String = If(IsDBNull(gc_gvCorte.GetFocusedRowCellValue("Doc. Requisição")), "", gc_gvCorte.GetFocusedRowCellValue("Doc. Requisição"))
+        Dim sscc As String = If(IsDBNull(gc_gvCorte.GetRowCellValue(linha, "SSCC")), "", gc_gvCorte.GetRowCellValue(linha, "SSCC"))
+        Dim numRequisicao As String = If(IsDBNull(gc_gvCorte.GetRowCellValue(linha, "Doc. Requisição")), "", gc_gvCorte.GetRowCellValue(linha, "Doc. Requisição"))
 
         Dim anularRequisicao As Boolean = False
 
@@ -313,7 +313,7 @@ Partial Public Class FormProduto2
                         ' The amount released is the value in the stock dimension's column times
                         ' the line's pieces. For example, with dimension 2, D2 = 1.2 and 3 pieces,
                         ' 3.6 is released before any conversion.
-                        qtdReservada = gc_gvCorte.GetFocusedRowCellValue("D" & numUsado) * gc_gvCorte.GetFocusedRowCellValue("Qtd.")
+                        qtdReservada = gc_gvCorte.GetRowCellValue(linha, "D" & numUsado) * gc_gvCorte.GetRowCellValue(linha, "Qtd.")
                     Else
                         Throw New Exception("Componente sem dimensão de stock definida")
                     End If
