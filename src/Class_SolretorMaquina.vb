@@ -269,8 +269,9 @@ Public Class Class_SolretorMaquina
         End If
 
         ' A machine with planned or running orders may keep being edited, but its code and type
-        ' may not change and it may not be deleted through grava.
-        Dim existePlaneamento As Boolean = getListaComOrdensPlaneadas().Exists(Function(x As Class_SolretorMaquina) x.Codigo = _Codigo)
+        ' may not change and it may not be deleted through grava. The orders are looked up under
+        ' the code as stored, since _Codigo may already hold a new one.
+        Dim existePlaneamento As Boolean = getListaComOrdensPlaneadas().Exists(Function(x As Class_SolretorMaquina) x.Codigo = GetCodigo(_Id))
         If existePlaneamento Then
             If GetCodigo(_Id) <> _Codigo Then
                 message = Mensagens.msg_tem_planeamento
@@ -550,9 +551,7 @@ Public Class Class_SolretorMaquina
                 Catch ex As Exception
 
                 End Try
-                ' bitEliminado is compared with 1, so only a stored true marks the machine
-                ' deleted.
-                _Eliminado = If(dr("bitEliminado") = 1, True, False)
+                _Eliminado = dr("bitEliminado")
                 Try
                     _DataEliminado = dr("dtmDataEliminado")
                     _UserEliminado = If(IsDBNull(dr("strUserEliminado")), "", dr("strUserEliminado"))
@@ -640,8 +639,11 @@ Public Class Class_SolretorMaquina
         _Horarios.RemoveAll(Function(x As Class_SolretorHorario) x.Eliminado AndAlso Not getHorarios(_Codigo).Exists(Function(y As Class_SolretorHorario) y.Codigo = x.Codigo))
         Dim recalcular As Boolean = False
         For Each h As Class_SolretorHorario In _Horarios
-            ' Every schedule still active in the list must start after today. A start date of
-            ' today or earlier rejects the whole save.
+            ' A link already stored with this start date is saved unchanged (as getData loads it),
+            ' so none of the checks below apply to it.
+            If Not h.Eliminado AndAlso getHorarios(_Codigo).Exists(Function(y As Class_SolretorHorario) y.Codigo = h.Codigo AndAlso y.DataInicio = h.DataInicio) Then Continue For
+            ' Every schedule added in the list must start after today. A start date of today or
+            ' earlier rejects the whole save.
             If h.DataInicio <= Date.Today AndAlso Not h.Eliminado Then
                 message = Mensagens.msg_invalid_data
                 Return False

@@ -68,7 +68,7 @@ Public Class Class_SolretorMotInterrupcao
             ' a 24-hour clock.
             command.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, " &
                                   "strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, " &
-                                  "@descricaoNoti, 'Gestão de Embalamentos', 'Novo tipo de embalamento adicionado', " &
+                                  "@descricaoNoti, 'Gestão de Motivos de Interrupção', 'Novo motivo de interrupção adicionado', " &
                                   "@utilizadorNoti, '" + Format(Now(), "yyyy-MM-dd HH:mm:ss") + "')"
 
             ' The insert's parameters are still on this command, so these names must differ from
@@ -122,7 +122,7 @@ Public Class Class_SolretorMotInterrupcao
 
             command.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, " &
                                   "strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, " &
-                                  "@descricaoNoti, 'Gestão de Embalamentos', 'Atualização de tipo de embalamento', " &
+                                  "@descricaoNoti, 'Gestão de Motivos de Interrupção', 'Atualização de motivo de interrupção', " &
                                   "@utilizadorNoti, '" + Format(Now(), "yyyy-MM-dd HH:mm:ss") + "')"
 
             command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = codigo
@@ -196,8 +196,8 @@ Public Class Class_SolretorMotInterrupcao
 
             command.CommandText = "INSERT INTO Tbl_Notificacoes (strCodNotificacao, strDescricao, " &
                                   "strFormAcao, strTipoAcao, strUtilizador, dtmDate) values (@codigoNoti, " &
-                                  "@descricaoNoti, 'Gestão de Embalamentos', " &
-                                  "'Remoção de tipo de embalamento', @utilizadorNoti, '" +
+                                  "@descricaoNoti, 'Gestão de Motivos de Interrupção', " &
+                                  "'Remoção de motivo de interrupção', @utilizadorNoti, '" +
                                   Format(Now(), "yyyy-MM-dd HH:mm:ss") + "')"
 
             command.Parameters.Add("@codigoNoti", SqlDbType.VarChar).Value = If(codigo, "")

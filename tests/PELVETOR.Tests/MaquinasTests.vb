@@ -132,6 +132,10 @@ Public Class MaquinasTests
             Focar(ecra, "col_codigo", "MQ9")
             Assert.Single(Responder(MsgBoxResult.Ok, Sub() ecra.sbEliminar.PerformClick()))
             Assert.False(CBool(Escalar("SELECT bitEliminado FROM Tbl_Maquinas WHERE strCodigo = 'MQ9'")))
+            ' Nem mudar-lhe o código
+            ecra.txtCodigo.Text = "MQ8"
+            Assert.Contains(Class_SolretorMaquina.Mensagens.msg_tem_planeamento, Responder(MsgBoxResult.Yes, Sub() ecra.sbGravar.PerformClick()))
+            Assert.Equal(1, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Maquinas WHERE strCodigo = 'MQ9'")))
         End Using
     End Sub
 
