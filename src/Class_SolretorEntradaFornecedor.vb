@@ -13,7 +13,7 @@ Public Class Class_SolretorEntradaFornecedor
     ''' <summary>
     ''' Returns strSSCC for every line of the receipt whose header hash is HashCab, skipping lines
     ''' with bitEliminado set. Repeated codes are kept. No match gives an empty list, and an error
-    ''' gives the codes read so far.
+    ''' is passed on to the caller.
     ''' </summary>
     Public Shared Function GetListaSSCCs(HashCab As String) As List(Of String)
         Dim _Lista As New List(Of String)
@@ -37,7 +37,7 @@ Public Class Class_SolretorEntradaFornecedor
                 SQLDataReader.Close()
             End Using
         Catch ex As Exception
-
+            Throw
         Finally
             SQLConn.Close()
         End Try

@@ -181,8 +181,8 @@ Partial Public Class Class_SolretorOrdemFabrico
 
             Using reader As SqlDataReader = command.ExecuteReader()
                 ' The result of Read is not checked. With no matching row, the first field access
-                ' throws and the outer Catch swallows it, so the properties keep their earlier
-                ' values and nothing is reported.
+                ' throws and the outer Catch adds it to message, so the properties keep their earlier
+                ' values.
                 reader.Read()
 
                 Id = reader("intId")
@@ -193,7 +193,8 @@ Partial Public Class Class_SolretorOrdemFabrico
                 Numero_Int = reader("intNumero")
                 Numero_Str = reader("strNumero")
                 ' Only some text columns map NULL to "". Artigo, Molde, MaoRobot and TipoCiclo are
-                ' read directly, so a NULL in one of them throws and ends the load at that point.
+                ' read directly, so a NULL in one of them throws, ends the load at that point and
+                ' adds it to message.
                 Maquina = If(IsDBNull(reader("strMaquina")), "", reader("strMaquina"))
                 NumeroExterno = If(IsDBNull(reader("strNumExterno")), "", reader("strNumExterno"))
 
@@ -276,6 +277,7 @@ Partial Public Class Class_SolretorOrdemFabrico
                 reader.Close()
             End Using
         Catch ex As Exception
+            message = If(String.IsNullOrEmpty(message), "", message & vbNewLine) & "Erro ao ler documento." & vbNewLine & "ERROR: " & ex.Message
         Finally
             connection.Close()
             command = Nothing

@@ -629,10 +629,10 @@ Partial Public Class Class_SolretorOrdemFabrico
 
             If success Then
                 ' Components and packaging are saved only when the main write reported affected
-                ' rows. When both run, the packaging result overwrites the components result.
+                ' rows. Packaging is saved only when the components saved.
                 If Me.afected_rows > 0 Then
                     If Me._Compostos.Count > 0 Then success = TratarCompostos(conn, trans)
-                    If Me._Embalamentos.Rows.Count > 0 Then success = TratarEmbalamentos(conn, trans)
+                    If success AndAlso Me._Embalamentos.Rows.Count > 0 Then success = TratarEmbalamentos(conn, trans)
                 End If
             End If
 

@@ -409,13 +409,13 @@ Partial Public Class Class_SolretorOrdemFabrico
 
             If result Then
                 Call TrataEstado(conn, trans)
-                ' result is True at this point, so each comparison only tests whether that step
-                ' succeeded. A failing step stops the later ones but does not change result; the
-                ' caller sees the failure only through message. The return value of
-                ' TrataLinhasConsumo is not checked.
-                If result = TrataLinhasFormula(conn, trans) Then
-                    If result = TrataLinhas(conn, trans) Then
-                        Call TrataLinhasConsumo(conn, trans)
+                ' Each step's result is kept in result, and a failing step stops the later ones;
+                ' its message says which.
+                result = TrataLinhasFormula(conn, trans)
+                If result Then
+                    result = TrataLinhas(conn, trans)
+                    If result Then
+                        result = TrataLinhasConsumo(conn, trans)
                     End If
                 End If
                 If Me.afected_rows > 0 Then
@@ -546,8 +546,10 @@ Partial Public Class Class_SolretorOrdemFabrico
 
             cmd.Parameters.Add("@Numero_Str", SqlDbType.VarChar).Value = Me.Numero_Str
             cmd.Parameters.Add("@NumeroExt", SqlDbType.VarChar).Value = Me.NumeroExterno
-            ' Each insert stores a new GUID as strHash; this method does not copy it into Me.Hash.
-            cmd.Parameters.Add("@Hash", SqlDbType.VarChar).Value = Guid.NewGuid.ToString
+            ' Each insert gives the order a new GUID as strHash and keeps it in Me.Hash, which the
+            ' state and the lines saved after it are tied to.
+            Me.Hash = Guid.NewGuid.ToString
+            cmd.Parameters.Add("@Hash", SqlDbType.VarChar).Value = Me.Hash
             cmd.Parameters.Add("@Pulmao", SqlDbType.Bit).Value = Me.Pulmao
             cmd.Parameters.Add("@Cliente", SqlDbType.VarChar).Value = If(String.IsNullOrWhiteSpace(Me.Cliente), "", Me.Cliente)
             ' A blank assembly document is stored as NULL, while a blank client, notes or robot
@@ -563,7 +565,7 @@ Partial Public Class Class_SolretorOrdemFabrico
             cmd.Parameters.Add("@Inspecoes", SqlDbType.Int).Value = Me.Inspecoes
             cmd.Parameters.Add("@MaoRobot", SqlDbType.VarChar).Value = If(String.IsNullOrWhiteSpace(Me.MaoRobot), "", Me.MaoRobot)
             cmd.Parameters.Add("@Ciclos", SqlDbType.Int).Value = Me.Ciclos
-            cmd.Parameters.Add("@TempoCiclo", SqlDbType.Int).Value = Me.TempoCiclo
+            cmd.Parameters.Add("@TempoCiclo", SqlDbType.Decimal).Value = Me.TempoCiclo
             cmd.Parameters.Add("@TipoCiclo", SqlDbType.VarChar).Value = If(String.IsNullOrWhiteSpace(Me.TipoCiclo), "", Me.TipoCiclo)
             cmd.Parameters.Add("@Operadores", SqlDbType.Decimal).Value = Me.Operadores
             cmd.Parameters.Add("@Cativo", SqlDbType.Bit).Value = Me.Cativo

@@ -186,7 +186,7 @@ Partial Public Class Class_SolretorOrdemMontagem
 
     ''' <summary>
     ''' Loads the order identified by company, type, year and number into this object, with its
-    ''' lines and interruptions. No error is reported to the caller.
+    ''' lines and interruptions. An error is reported through message.
     ''' </summary>
     Private Sub getdata(Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) Implements ISolretorDocumento.getdata
         Dim myConnection As New SqlClient.SqlConnection(Class_SolretorGlobais.conexao)
@@ -205,7 +205,7 @@ Partial Public Class Class_SolretorOrdemMontagem
 
             Using myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader()
                 ' If no row matches, Read returns False and the first field access throws. The
-                ' outer Catch then returns silently, leaving every property as it was.
+                ' outer Catch then adds it to message, leaving every property as it was.
                 myReader.Read()
 
                 Me.Id = CType(myReader("intId"), Int32)
@@ -295,7 +295,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                 myReader.Close()
             End Using
         Catch ex As Exception
-
+            message = If(String.IsNullOrEmpty(message), "", message & vbNewLine) & "Erro ao ler documento." & vbNewLine & "ERROR: " & ex.Message
         Finally
             myConnection.Close()
             myCommand = Nothing

@@ -13,9 +13,8 @@ Partial Public Class Class_SolretorOrdemMontagem
 
         ''' <summary>
         ''' Loads the lines of one assembly order, keyed by company, document type, year and number.
-        ''' With ApenasSelecionados left True, only lines with bitSelecionada = 1 come back. Any
-        ''' error is swallowed, so the caller gets the lines read before the failure, or an empty
-        ''' list.
+        ''' With ApenasSelecionados left True, only lines with bitSelecionada = 1 come back. On
+        ''' error the exception is passed on to the caller.
         ''' </summary>
         Public Shared Function GetLinhas(codEmp As String, tipoDoc As String, ano As String, numero As Integer, Optional ApenasSelecionados As Boolean = True, Optional conn As SqlConnection = Nothing, Optional trans As SqlTransaction = Nothing) As List(Of Class_SolretorOrdemMontagem.Linha)
             Dim res As New List(Of Class_SolretorOrdemMontagem.Linha)
@@ -90,6 +89,7 @@ Partial Public Class Class_SolretorOrdemMontagem
                     reader.Close()
                 End Using
             Catch ex As Exception
+                Throw
             Finally
                 sqlConn.Close()
                 sqlComm = Nothing

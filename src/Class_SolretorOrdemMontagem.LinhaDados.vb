@@ -295,9 +295,9 @@ Partial Public Class Class_SolretorOrdemMontagem
 
             Dim time_span As TimeSpan = TimeSpan.FromMinutes(tempo_doc)
 
-            ' A duration of 0 minutes makes this division infinity or NaN. New Decimal then throws
-            ' OverflowException, which is not caught here.
-            Dim tempo_real As Double = mTempoTotal / time_span.TotalHours
+            ' A duration of 0 minutes gives a cadence of 0, as for a fabrication order whose cycle
+            ' time is 0.
+            Dim tempo_real As Double = If(tempo_doc = 0, 0, mTempoTotal / time_span.TotalHours)
 
             cadencia = New Decimal(tempo_real)
 
