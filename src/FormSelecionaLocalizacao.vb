@@ -324,7 +324,7 @@ Public Class FormSelecionaLocalizacao
 
             'Armazem
             carregaArmazens()
-            Dim armazemEncontrado As Class_SolretorArmazem = lstArmazens.Find(Function(x) x.codigo = codigoArmazem)
+            Dim armazemEncontrado As Class_SolretorArmazem = lstArmazens.Find(Function(x) x.codigo = codigoArmazem AndAlso (Not rececao OrElse x.rececao))
             codArmazem = If(armazemEncontrado Is Nothing, "", armazemEncontrado.codigo)
             If codArmazem = "" Then Throw New Exception("Armazém inválido")
             For Each btn As Button In flpArmazem.Controls

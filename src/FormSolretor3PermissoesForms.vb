@@ -336,6 +336,7 @@ Public Class FormSolretor3PermissoesForms
 
 
         Catch ex As Exception
+            MsgBox("ERROR: " & ex.Message, MsgBoxStyle.Critical, "CYBEZO")
         Finally
             ' The connection is closed even when the write fails. The grid and the session
             ' dictionaries below are reloaded either way.

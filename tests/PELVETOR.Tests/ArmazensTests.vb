@@ -147,11 +147,11 @@ Public Class ArmazensTests
         End Using
     End Sub
 
-    Private Shared Function Pedir(localizacao As String, escolha As Action(Of FormSelecionaLocalizacao)) As FormSelecionaLocalizacao
+    Private Shared Function Pedir(localizacao As String, escolha As Action(Of FormSelecionaLocalizacao), Optional rececao As Boolean = False) As FormSelecionaLocalizacao
         Escalar("IF NOT EXISTS (SELECT 1 FROM Tbl_Armazens WHERE strCodigo = 'S1') BEGIN " &
-                "INSERT INTO Tbl_Armazens (strCodigo, strDescricao, bitRececao, strCodigoERP) VALUES ('S1', 'Sel', 1, 'A1') " &
-                "INSERT INTO Tbl_ArmazensLocalizacoes (strCodigo, StrCodArmazem, StrEstante, StrPosicao, IntNivel, intQtdDimensoes) VALUES ('S103B4', 'S1', '03', 'B', 4, 1), ('S103B5', 'S1', '03', 'B', 5, 1) END")
-        Dim dlg As New FormSelecionaLocalizacao(localizacao)
+                "INSERT INTO Tbl_Armazens (strCodigo, strDescricao, bitRececao, strCodigoERP) VALUES ('S1', 'Sel', 1, 'A1'), ('S2', 'Sem receção', 0, 'A1') " &
+                "INSERT INTO Tbl_ArmazensLocalizacoes (strCodigo, StrCodArmazem, StrEstante, StrPosicao, IntNivel, intQtdDimensoes) VALUES ('S103B4', 'S1', '03', 'B', 4, 1), ('S103B5', 'S1', '03', 'B', 5, 1), ('S203B4', 'S2', '03', 'B', 4, 1) END")
+        Dim dlg As New FormSelecionaLocalizacao(localizacao, rececao)
         dlg.Show()
         escolha(dlg)
         Return dlg
@@ -183,6 +183,16 @@ Public Class ArmazensTests
             Assert.Contains("Nivel inválido", msgs.Single())
             Assert.Equal(DialogResult.None, dlg.DialogResult)
             Assert.Equal("", dlg.codNivel)
+        End Using
+
+        ' Na receção só servem os armazéns de receção, também escritos no código
+        Using dlg = Pedir("", Sub(d) enter(d, "S103B4"), True)
+            Assert.Equal(DialogResult.OK, dlg.DialogResult)
+        End Using
+        Using dlg = Pedir("", Sub(d) msgs = Responder(MsgBoxResult.Ok, Sub() enter(d, "S203B4")), True)
+            Assert.Contains("Armazém inválido", msgs.Single())
+            Assert.Equal(DialogResult.None, dlg.DialogResult)
+            Assert.Equal("", dlg.codArmazem)
         End Using
     End Sub
 
