@@ -776,6 +776,7 @@ Public Class FormArmazensLocalizacoes
         If Not String.IsNullOrWhiteSpace(codigo_inicial) Then
             Dim rowHandle As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
             If GridView1.IsValidRowHandle(rowHandle) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = rowHandle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 codigo_inicial = String.Empty

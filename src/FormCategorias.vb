@@ -744,6 +744,7 @@ Public Class FormCategorias
 
             If GridView1.IsValidRowHandle(row) Then
 
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = row
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
 

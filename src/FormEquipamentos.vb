@@ -377,9 +377,10 @@ Public Class FormEquipamentos
     End Sub
 
     ''' <summary>
-    ''' Leaving a row is allowed only when the last mouse press was a left click inside a cell. A
-    ''' right click or a click outside a cell sets the flag False, so the focused row stays put and
-    ''' the context menu acts on the row already shown in the text boxes.
+    ''' Leaving a row is allowed only when the last mouse press was a left click inside a cell, or
+    ''' when DataSourceChanged focuses the initial code. A right click or a click outside a cell
+    ''' sets the flag False, so the focused row stays put and the context menu acts on the row
+    ''' already shown in the text boxes.
     ''' </summary>
     Private Sub GridView1_BeforeLeaveRow(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles GridView1.BeforeLeaveRow
         e.Allow = podeMudarSelecao
@@ -570,6 +571,7 @@ Public Class FormEquipamentos
             ' of the data source tries again.
             Dim rowHandle As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
             If GridView1.IsValidRowHandle(rowHandle) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = rowHandle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 codigo_inicial = String.Empty

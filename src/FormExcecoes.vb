@@ -559,9 +559,9 @@ Public Class FormExcecoes
         End If
     End Sub
     ''' <summary>
-    ''' Focus may leave a row only if the last mouse-down in the view hit a row cell. The flag keeps
-    ''' that value until the next mouse-down, so keyboard moves are allowed or refused by where the
-    ''' last click landed.
+    ''' Focus may leave a row only if the last mouse-down in the view hit a row cell, or to focus
+    ''' the initial code. The flag keeps that value until the next mouse-down, so keyboard moves are
+    ''' allowed or refused by where the last click landed.
     ''' </summary>
     Private Sub GridView1_BeforeLeaveRow(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles GridView1.BeforeLeaveRow
         e.Allow = podeMudarSelecao
@@ -572,6 +572,7 @@ Public Class FormExcecoes
         If Not String.IsNullOrWhiteSpace(codigo_inicial) Then
             Dim rowHandle As Integer = GridView1.LocateByValue("col_excecoes_codigo", codigo_inicial)
             If GridView1.IsValidRowHandle(rowHandle) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = rowHandle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 ' The code is cleared only once its row is found, so each reload of the grid tries

@@ -54,7 +54,7 @@ Public Class FormHorarios
 
     ''' <summary>
     ''' Set by MouseDown and read by BeforeLeaveRow, so the focused schedule changes only after a
-    ''' click on a cell.
+    ''' click on a cell, or when DataSourceChanged focuses the initial code.
     ''' </summary>
     Private podeMudarSelecao As Boolean = False
 
@@ -734,8 +734,8 @@ Public Class FormHorarios
         End If
     End Sub
     Private Sub GridView1_BeforeLeaveRow(sender As Object, e As RowAllowEventArgs) Handles GridView1.BeforeLeaveRow
-        ' Any leave not preceded by a press on a row cell is refused, including keyboard
-        ' navigation.
+        ' Any leave not preceded by a press on a row cell, or by the initial-code focus, is
+        ' refused, including keyboard navigation.
         e.Allow = podeMudarSelecao
     End Sub
     Private Sub GridView1_DataSourceChanged(sender As Object, e As EventArgs) Handles GridView1.DataSourceChanged
@@ -745,6 +745,7 @@ Public Class FormHorarios
             Dim rowHandle As Integer = GridView1.LocateByValue("col_horarios_codigo", codigo_inicial)
 
             If GridView1.IsValidRowHandle(rowHandle) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = rowHandle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 ' The code is cleared only once a row matches, so a later reload can still find

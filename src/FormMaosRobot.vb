@@ -581,6 +581,7 @@ Public Class FormMaosRobot
         If Not String.IsNullOrWhiteSpace(codigo_inicial) Then
             Dim rowHandle As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
             If GridView1.IsValidRowHandle(rowHandle) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = rowHandle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 ' The code is cleared only once its row is found, so later reloads do not jump

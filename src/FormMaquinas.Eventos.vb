@@ -295,6 +295,7 @@ Partial Public Class FormMaquinas
 
         Dim rowhandle As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
         If GridView1.IsValidRowHandle(rowhandle) Then
+            podeMudarSelecao = True
             GridView1.FocusedRowHandle = rowhandle
             GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
             codigo_inicial = String.Empty

@@ -56,6 +56,7 @@ Partial Public Class FormMoldes
             Dim rowHandle As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
 
             If GridView1.IsValidRowHandle(rowHandle) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = rowHandle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
 

@@ -423,7 +423,7 @@ Public Class FormTiposCiclo
     ''' <summary>
     ''' Set on every mouse-down in the grid. It is true only for a left click inside a row cell, and
     ''' BeforeLeaveRow reads it, so keyboard moves or clicks elsewhere cannot move the focused row.
-    ''' The flag is not reset after a move.
+    ''' DataSourceChanged sets it to focus the initial code. The flag is not reset after a move.
     ''' </summary>
     Private podeMudarSelecao As Boolean = False
     Private Sub GridView1_MouseDown(sender As Object, e As MouseEventArgs) Handles GridView1.MouseDown
@@ -636,6 +636,7 @@ Public Class FormTiposCiclo
         If Not (String.IsNullOrWhiteSpace(codigo_inicial)) Then
             Dim rowHandle As Integer = GridView1.LocateByValue("col_codigo", codigo_inicial)
             If GridView1.IsValidRowHandle(rowHandle) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = rowHandle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 codigo_inicial = String.Empty

@@ -62,6 +62,7 @@ Partial Public Class FormTiposDocumento
         If Not String.IsNullOrWhiteSpace(codigo_inicial) Then
             Dim rowHandle As Integer = GridView1.LocateByValue("col_abreviatura", codigo_inicial)
             If GridView1.IsValidRowHandle(rowHandle) Then
+                podeMudarSelecao = True
                 GridView1.FocusedRowHandle = rowHandle
                 GridView1.MakeRowVisible(GridView1.FocusedRowHandle)
                 codigo_inicial = String.Empty
