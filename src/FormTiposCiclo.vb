@@ -387,7 +387,7 @@ Public Class FormTiposCiclo
         End If
     End Sub
 
-    Private Sub sbFechar_Click(sender As Object, e As EventArgs) Handles sbFechar.Click
+    Private Sub sbFechar_Click(sender As Object, e As EventArgs) Handles sbFechar.Click, SimpleButton1.Click
         Me.Close()
     End Sub
 #End Region
