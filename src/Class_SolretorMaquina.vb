@@ -271,9 +271,10 @@ Public Class Class_SolretorMaquina
         ' A machine with planned or running orders may keep being edited, but its code and type
         ' may not change and it may not be deleted through grava. The orders are looked up under
         ' the code as stored, since _Codigo may already hold a new one.
-        Dim existePlaneamento As Boolean = getListaComOrdensPlaneadas().Exists(Function(x As Class_SolretorMaquina) x.Codigo = GetCodigo(_Id))
+        Dim codigoGuardado As String = GetCodigo(_Id)
+        Dim existePlaneamento As Boolean = getListaComOrdensPlaneadas().Exists(Function(x As Class_SolretorMaquina) x.Codigo = codigoGuardado)
         If existePlaneamento Then
-            If GetCodigo(_Id) <> _Codigo Then
+            If codigoGuardado <> _Codigo Then
                 message = Mensagens.msg_tem_planeamento
                 Return False
             ElseIf GetTipo(_Id) <> _Tipo Then
@@ -636,12 +637,13 @@ Public Class Class_SolretorMaquina
     Private Function validate_horarios() As Boolean
         ' Schedules flagged for removal that were never stored are dropped first, so no pointless
         ' delete is generated for them.
-        _Horarios.RemoveAll(Function(x As Class_SolretorHorario) x.Eliminado AndAlso Not getHorarios(_Codigo).Exists(Function(y As Class_SolretorHorario) y.Codigo = x.Codigo))
+        Dim guardados As List(Of Class_SolretorHorario) = getHorarios(_Codigo)
+        _Horarios.RemoveAll(Function(x As Class_SolretorHorario) x.Eliminado AndAlso Not guardados.Exists(Function(y As Class_SolretorHorario) y.Codigo = x.Codigo))
         Dim recalcular As Boolean = False
         For Each h As Class_SolretorHorario In _Horarios
             ' A link already stored with this start date is saved unchanged (as getData loads it),
             ' so none of the checks below apply to it.
-            If Not h.Eliminado AndAlso getHorarios(_Codigo).Exists(Function(y As Class_SolretorHorario) y.Codigo = h.Codigo AndAlso y.DataInicio = h.DataInicio) Then Continue For
+            If Not h.Eliminado AndAlso guardados.Exists(Function(y As Class_SolretorHorario) y.Codigo = h.Codigo AndAlso y.DataInicio = h.DataInicio) Then Continue For
             ' Every schedule added in the list must start after today. A start date of today or
             ' earlier rejects the whole save.
             If h.DataInicio <= Date.Today AndAlso Not h.Eliminado Then
