@@ -474,15 +474,17 @@ Public Class FormMateriais
     End Sub
     Private Function GetListaTipos() As List(Of Class_SolretorMaterial.Tipo)
         Dim resultado As New List(Of Class_SolretorMaterial.Tipo)
-        ' RowCount counts only rows the view shows, so types hidden by the auto filter row are not
-        ' in the list.
-        For i = 0 To gc_gvTipos.RowCount - 1
+        ' Every row of the bound table is read, so types hidden by the auto filter row are in the
+        ' list too; Select() leaves out rows deleted in the grid. After Novo no table is bound.
+        Dim tabela As DataTable = gcTipos.DataSource
+        If tabela Is Nothing Then Return resultado
+        For Each linha As DataRow In tabela.Select()
             Dim tipo As New Class_SolretorMaterial.Tipo
             tipo.Material = txtCodigo.Text
-            tipo.Codigo = gc_gvTipos.GetRowCellValue(i, "Código")
-            tipo.Descricao = gc_gvTipos.GetRowCellValue(i, "Descrição")
-            tipo.Densidade = gc_gvTipos.GetRowCellValue(i, "Densidade")
-            tipo.Default = gc_gvTipos.GetRowCellValue(i, "Default")
+            tipo.Codigo = linha("Código")
+            tipo.Descricao = linha("Descrição")
+            tipo.Densidade = linha("Densidade")
+            tipo.Default = If(IsDBNull(linha("Default")), False, linha("Default"))
             resultado.Add(tipo)
         Next
         Return resultado

@@ -118,6 +118,20 @@ Public Class ArtigosTests
             Clicar(ecra, "btnGravar")
             Assert.Equal(0.905, CDbl(Escalar("SELECT fltDensidade FROM Tbl_Materiais_Tipos WHERE strMaterial = 'MPP' AND strCodigo = 'H' AND bitDefault = 1")))
 
+            ' Um tipo escondido pelo filtro da grelha continua gravado.
+            Focar(ecra, "Código", "MPP")
+            gv.AddNewRow()
+            gv.SetRowCellValue(gv.FocusedRowHandle, "Código", "C")
+            gv.SetRowCellValue(gv.FocusedRowHandle, "Descrição", "Copolímero")
+            gv.SetRowCellValue(gv.FocusedRowHandle, "Densidade", 0.9D)
+            gv.UpdateCurrentRow()
+            Clicar(ecra, "btnGravar")
+            Focar(ecra, "Código", "MPP")
+            gv.ActiveFilterString = "StartsWith([Código], 'H')"
+            Assert.Equal(1, gv.RowCount)
+            Clicar(ecra, "btnGravar")
+            Assert.Equal(2, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Materiais_Tipos WHERE strMaterial = 'MPP' AND bitEliminado = 0")))
+
             Dim formatos = Escalar("SELECT COUNT(*) FROM Tbl_Formatos WHERE bitEliminado = 1")
             Focar(ecra, "Código", "MPE")
             Clicar(ecra, "btnEliminar")
