@@ -310,16 +310,16 @@ Public Class FormSolretor3PermissoesForms
             ' @tc, @tt), so @th0 cannot clash with @nh0.
             idx = 0
 
-            ' A translation row is matched by strHash alone. When it exists, its strForm,
+            ' A translation row is matched by strHash and strLingua. When it exists, its strForm,
             ' strCampo, strLingua and strTexto are all overwritten.
             For Each traducao In traducoes
-                sqlCmd = sqlCmd & "IF EXISTS(SELECT intId FROM USR_SOLRETOR3_Dicionario WHERE strHash = @th" & idx & ") " &
+                sqlCmd = sqlCmd & "IF EXISTS(SELECT intId FROM USR_SOLRETOR3_Dicionario WHERE strHash = @th" & idx & " AND strLingua = @lingua) " &
                                 "UPDATE USR_SOLRETOR3_Dicionario " &
                                 "SET strForm = @tf" & idx & ", " &
                                 "strCampo = @tc" & idx & ", " &
                                 "strLingua = @lingua, " &
                                 "strTexto = @tt" & idx & " " &
-                                "WHERE strHash = @th" & idx & " " &
+                                "WHERE strHash = @th" & idx & " AND strLingua = @lingua " &
                                 "ELSE " &
                                 "INSERT USR_SOLRETOR3_Dicionario " &
                                 "(strHash, strForm, strCampo, strLingua, strTexto) " &

@@ -96,6 +96,8 @@ Public Class LoginPermissoesTests
 
     <Fact>
     Public Sub Traducoes_GravarTextoDeUmCampo_EcraMostraONovoTexto()
+        ' o campo já tem tradução noutra língua, que a gravação em PT não pode tocar
+        Escalar("INSERT INTO USR_SOLRETOR3_Dicionario (strHash, strForm, strCampo, strLingua, strTexto) VALUES ('FormCategorias.lblCodigo', 'FormCategorias', 'lblCodigo', 'EN', 'Code EN')")
         Using ecra As New FormSolretor3PermissoesForms()
             ecra.Show()
             Dim formularios = CType(Campo(ecra, "gc_gvFormularios"), DevExpress.XtraGrid.Views.Grid.GridView)
@@ -120,6 +122,7 @@ Public Class LoginPermissoesTests
         End Using
         Assert.Equal("Code", Escalar("SELECT strTexto FROM USR_SOLRETOR3_Dicionario WHERE strHash = 'FormCategorias.lblCodigo' AND strLingua = 'PT'"))
         Assert.Equal("Code", Class_SolretorDicionario.UpdateText("FormCategorias", "lblCodigo"))
+        Assert.Equal("Code EN", Escalar("SELECT strTexto FROM USR_SOLRETOR3_Dicionario WHERE strHash = 'FormCategorias.lblCodigo' AND strLingua = 'EN'"))
     End Sub
 
     <Fact>
