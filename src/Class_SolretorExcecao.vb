@@ -107,15 +107,16 @@ Public Class Class_SolretorExcecao
         Try
             conn.Open()
             comm.Connection = conn
-            comm.CommandText = "SELECT strCodigo, strDescricao, dtmDataInicio, dtmDataFim FROM Tbl_Excecoes"
+            comm.CommandText = "SELECT intId, strCodigo, strDescricao, dtmDataInicio, dtmDataFim FROM Tbl_Excecoes"
             leitor = comm.ExecuteReader()
 
             ' A row that fails to convert, for example with a NULL date, is left out of the list.
-            ' Id is not selected, so every item has Id 0.
+            ' Id is read too, so grava and elimina act on the listed row.
             While leitor.Read()
 
                 Dim excecao = New Class_SolretorExcecao
                 Try
+                    excecao.Id = leitor("intId")
                     excecao.Codigo = leitor("strCodigo")
                     excecao.Descricao = leitor("strDescricao")
                     excecao.DataInicio = leitor("dtmDataInicio")

@@ -201,6 +201,13 @@ Public Class MaquinasTests
             Responder(MsgBoxResult.Yes, Sub() ecra.btnEliminar.PerformClick())
             Assert.Equal(0, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Excecoes WHERE strCodigo = 'EX2'")))
 
+            ' Um item da lista grava-se como alteração, não como código repetido
+            Dim daLista = Class_SolretorExcecao.GetLista().Find(Function(x) x.Codigo = "EX1")
+            daLista.Descricao = "Manutenção"
+            Assert.True(daLista.grava(), daLista.message)
+            Assert.Equal("Manutenção", Escalar("SELECT strDescricao FROM Tbl_Excecoes WHERE strCodigo = 'EX1'"))
+            Assert.Equal(1, CInt(Escalar("SELECT COUNT(*) FROM Tbl_Excecoes WHERE strCodigo = 'EX1'")))
+
             ' Uma máquina que já a tem não impede as seguintes
             Escalar("INSERT INTO Tbl_Maquina_Excecao (strCod_Maq, strCod_Excecao) VALUES ('MX1', 'EX1')")
             Assert.Empty(Responder(MsgBoxResult.Ok, Sub() Chamar(ecra, "AtribuirMaqs", New DXMenuItem With {.Tag = "EX1"}, EventArgs.Empty)))
