@@ -570,12 +570,12 @@ Public Class Class_SolretorComponente
             cmd.Transaction = trans
         End If
         Try
-            ' Matches on article and component only. Every row of the pair is rewritten,
-            ' strOperacao included, and any soft-deleted one is revived. The deletion date and
-            ' user are left as they were.
+            ' Matches on article, component and operation, as isNew does; a blank operation
+            ' matches the rows saved with a NULL strOperacao. A soft-deleted match is revived.
+            ' The deletion date and user are left as they were.
             cmd.CommandText = "UPDATE Tbl_Artigos_Compostos SET fltQtd = @Qtd, intTipo = @Tipo, strOperacao = @CodOperacao, strMolde = @CodMolde," & _
                               " fltPessoas = @Pessoas, fltTempoPeca = @TempoPeca, fltCiclos = @Ciclos, fltPeso = @Peso, intCavidades = @Cavidades, fltPrecoUnitario = @Preco, strMaoRobot = @MaoRobot, strTipoCiclo = @Tipociclo, bitExterno = @Externa, intTempoSetup = @TempoSetup, fltQtdMinRentavel = @QtdMinRent, fltQtdPercentagem = @QtdPerc, fltPesoMoldacao = @PesoMoldacao, bitEstufa = @Estufa, fltEstufaTemperatura = @EstufaTemperatura, intEstufaTempo = @EstufaTempo, strObservacoes = @Observacoes, fltPesoArtigoPorCavidade = @PesoArtigoCavidade, fltPesoJitoPorCavidade = @PesoJitoCavidade, intQtdPecas = @QtdPecas, strRep = @Rep, dtmDataAlteracao = GETDATE(), strUserAlteracao = @User, bitEliminado = 0 WHERE" & _
-                              " strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente"
+                              " strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente AND ISNULL(strOperacao, '') = ISNULL(@CodOperacao, '')"
 
             cmd.Parameters.Add("@CodArtigo", SqlDbType.VarChar).Value = CodArtigo
             cmd.Parameters.Add("@CodComponente", SqlDbType.VarChar).Value = CodComponente
@@ -636,7 +636,7 @@ Public Class Class_SolretorComponente
 
     ''' <summary>
     ''' Selects by the article/component pair or by Id, so it works both before Id is known (Id 0)
-    ''' and after. Only the first row returned is read.
+    ''' and after. Only the first row returned is read: the row with this Id, else one of this operation.
     ''' </summary>
     Private Sub getData(Optional conn As SqlClient.SqlConnection = Nothing,
                          Optional trans As SqlClient.SqlTransaction = Nothing)
@@ -650,11 +650,12 @@ Public Class Class_SolretorComponente
         End If
 
         Try
-            cmd.CommandText = "SELECT intId, strCodArtigo, strCodComposto, fltQtd, intTipo, strOperacao, strMolde, fltPessoas, fltTempoPeca, fltCiclos, fltPeso, intCavidades, fltPrecoUnitario, strMaoRobot, strTipoCiclo, bitExterno, intTempoSetup, fltQtdMinRentavel, fltQtdPercentagem, fltPesoMoldacao, bitEstufa, fltEstufaTemperatura, intEstufaTempo, strObservacoes, fltPesoArtigoPorCavidade, fltPesoJitoPorCavidade, intQtdPecas, strRep, dtmDataRegisto, strUserRegisto, dtmDataAlteracao, strUserAlteracao, bitEliminado, dtmDataEliminado, strUserEliminado FROM Tbl_Artigos_Compostos WHERE (strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente) OR intId = @Id"
+            cmd.CommandText = "SELECT intId, strCodArtigo, strCodComposto, fltQtd, intTipo, strOperacao, strMolde, fltPessoas, fltTempoPeca, fltCiclos, fltPeso, intCavidades, fltPrecoUnitario, strMaoRobot, strTipoCiclo, bitExterno, intTempoSetup, fltQtdMinRentavel, fltQtdPercentagem, fltPesoMoldacao, bitEstufa, fltEstufaTemperatura, intEstufaTempo, strObservacoes, fltPesoArtigoPorCavidade, fltPesoJitoPorCavidade, intQtdPecas, strRep, dtmDataRegisto, strUserRegisto, dtmDataAlteracao, strUserAlteracao, bitEliminado, dtmDataEliminado, strUserEliminado FROM Tbl_Artigos_Compostos WHERE (strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente) OR intId = @Id ORDER BY CASE WHEN intId = @Id THEN 0 WHEN ISNULL(strOperacao, '') = ISNULL(@CodOperacao, '') THEN 1 ELSE 2 END"
 
             cmd.Parameters.Add("@CodArtigo", SqlDbType.VarChar).Value = CodArtigo
             cmd.Parameters.Add("@CodComponente", SqlDbType.VarChar).Value = CodComponente
             cmd.Parameters.Add("@Id", SqlDbType.Int).Value = Id
+            cmd.Parameters.Add("@CodOperacao", SqlDbType.NVarChar).Value = If(Not String.IsNullOrWhiteSpace(CodOperacao), CodOperacao, DBNull.Value)
 
             Using sdr As SqlClient.SqlDataReader = cmd.ExecuteReader()
                 ' The return of Read is not checked. With no row, the first field access throws,
@@ -2193,6 +2194,7 @@ Public Class Class_SolretorComponente
                 Dim componente As New Class_SolretorComponente
                 componente.CodArtigo = CodArtigo
                 componente.CodComponente = CodComponente
+                componente.Id = IdComponente
                 componente.getData(conn, trans)
                 ' Pieces drop by the line's Qtd, for example from 10 to 6. CInt rounds a
                 ' fractional result half to even.

@@ -127,6 +127,29 @@ Public Class ProdutoMapasTests
     End Sub
 
     <Fact>
+    Public Sub Produto_MesmoComponenteEmDuasOperacoes_GravarUmaMantemAOutra()
+        Escalar("IF NOT EXISTS (SELECT * FROM Tbl_Operacoes WHERE strCodigo = 'T_SOLDA') INSERT INTO Tbl_Operacoes (strCodOperacao, strCodigo, strDescricao, bitEliminado) VALUES ('T_SOLDA', 'T_SOLDA', 'Solda', 0)")
+        ' O ecrã grava o componente sob a operação focada: o mesmo componente numa linha por operação
+        Dim corte As New Class_SolretorComponente With {.CodArtigo = "T_P300", .CodComponente = "T_CHAPA", .Qtd = 4, .QtdPecas = 2, .CodOperacao = "T_CORTE"}
+        Assert.True(corte.grava(), corte.message)
+        Dim solda As New Class_SolretorComponente With {.CodArtigo = "T_P300", .CodComponente = "T_CHAPA", .Qtd = 1, .QtdPecas = 1, .CodOperacao = "T_SOLDA"}
+        Assert.True(solda.grava(), solda.message)
+        Assert.Equal("T_SOLDA", solda.CodOperacao)
+        ' Alterar a linha do corte (update) deixa a da solda como estava
+        corte.Qtd = 6
+        Assert.True(corte.grava(), corte.message)
+        Assert.Equal(6.0, CDbl(Escalar("SELECT fltQtd FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P300' AND strCodComposto = 'T_CHAPA' AND strOperacao = 'T_CORTE'")))
+        Assert.Equal(1.0, CDbl(Escalar("SELECT fltQtd FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P300' AND strCodComposto = 'T_CHAPA' AND strOperacao = 'T_SOLDA'")))
+        ' Remover uma linha de corte da solda tira as peças à linha da solda, não à do corte
+        Dim linha As New Class_SolretorComponente.Detalhe With {.IdComponente = solda.Id, .CodArtigo = "T_P300", .CodComponente = "T_CHAPA", .Qtd = 1}
+        linha.DadosCorte.NumEncomenda = "T_ENC" : linha.DadosCorte.PosEncomenda = 1 : linha.DadosCorte.DataLimite = Date.Today
+        Assert.True(linha.grava(), linha.message)
+        Assert.True(linha.elimina(), linha.message)
+        Assert.Equal(0, CInt(Escalar("SELECT intQtdPecas FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P300' AND strCodComposto = 'T_CHAPA' AND strOperacao = 'T_SOLDA'")))
+        Assert.Equal(2, CInt(Escalar("SELECT intQtdPecas FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P300' AND strCodComposto = 'T_CHAPA' AND strOperacao = 'T_CORTE'")))
+    End Sub
+
+    <Fact>
     Public Sub NovoComponente_EscolherMaterialSemFamiliasCarregadas_NaoFalha()
         Escalar("IF NOT EXISTS (SELECT * FROM Tbl_Materiais WHERE strCodigo = 'T_AL') INSERT INTO Tbl_Materiais (strCodigo, strDescricao, bitEliminado) VALUES ('T_AL', 'Alumínio', 0)")
         Using d As New DialogNovoComponente(False)
