@@ -753,10 +753,10 @@ Public Class Class_SolretorComponente
     End Function
 
     ''' <summary>
-    ''' Writes only fltQtd and the alteration stamp, with no validation. Every row of the pair
-    ''' changes, and the result is True when at least one did.
+    ''' Writes only fltQtd and the alteration stamp, with no validation, on the component row
+    ''' IdComponente. The result is True when it changed.
     ''' </summary>
-    Public Shared Function SetQtd(CodArtigo As String, CodComponente As String, Qtd As Decimal, Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) As Boolean
+    Public Shared Function SetQtd(CodArtigo As String, CodComponente As String, IdComponente As Integer, Qtd As Decimal, Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) As Boolean
         SetQtd = False
         Dim cn As New SqlClient.SqlConnection(conexao)
         Dim cmd As New SqlClient.SqlCommand
@@ -768,10 +768,11 @@ Public Class Class_SolretorComponente
         End If
 
         Try
-            cmd.CommandText = "UPDATE Tbl_Artigos_Compostos SET fltQtd = @Qtd, dtmDataAlteracao = GETDATE(), strUserAlteracao = @User WHERE strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente"
+            cmd.CommandText = "UPDATE Tbl_Artigos_Compostos SET fltQtd = @Qtd, dtmDataAlteracao = GETDATE(), strUserAlteracao = @User WHERE strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente AND intId = @IdComponente"
 
             cmd.Parameters.Add("@CodArtigo", SqlDbType.VarChar).Value = CodArtigo
             cmd.Parameters.Add("@CodComponente", SqlDbType.VarChar).Value = CodComponente
+            cmd.Parameters.Add("@IdComponente", SqlDbType.Int).Value = IdComponente
             cmd.Parameters.Add("@Qtd", SqlDbType.Decimal).Value = Qtd
             cmd.Parameters.Add("@User", SqlDbType.VarChar).Value = GlobalUtilizador
 
@@ -789,7 +790,7 @@ Public Class Class_SolretorComponente
     ''' <summary>
     ''' Same as SetQtd, for intQtdPecas; the decimal is sent through an Int parameter.
     ''' </summary>
-    Public Shared Function SetQtdPecas(CodArtigo As String, CodComponente As String, Qtd As Decimal, Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) As Boolean
+    Public Shared Function SetQtdPecas(CodArtigo As String, CodComponente As String, IdComponente As Integer, Qtd As Decimal, Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) As Boolean
         SetQtdPecas = False
         Dim cn As New SqlClient.SqlConnection(conexao)
         Dim cmd As New SqlClient.SqlCommand
@@ -801,10 +802,11 @@ Public Class Class_SolretorComponente
         End If
 
         Try
-            cmd.CommandText = "UPDATE Tbl_Artigos_Compostos SET intQtdPecas = @Qtd, dtmDataAlteracao = GETDATE(), strUserAlteracao = @User WHERE strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente"
+            cmd.CommandText = "UPDATE Tbl_Artigos_Compostos SET intQtdPecas = @Qtd, dtmDataAlteracao = GETDATE(), strUserAlteracao = @User WHERE strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente AND intId = @IdComponente"
 
             cmd.Parameters.Add("@CodArtigo", SqlDbType.VarChar).Value = CodArtigo
             cmd.Parameters.Add("@CodComponente", SqlDbType.VarChar).Value = CodComponente
+            cmd.Parameters.Add("@IdComponente", SqlDbType.Int).Value = IdComponente
             cmd.Parameters.Add("@Qtd", SqlDbType.Int).Value = Qtd
             cmd.Parameters.Add("@User", SqlDbType.VarChar).Value = GlobalUtilizador
 
@@ -2091,7 +2093,7 @@ Public Class Class_SolretorComponente
         ''' numDim picks which fltDim column holds the stock dimension. A value of -1 is returned as
         ''' the result without querying.
         ''' </summary>
-        Public Shared Function GetSumQtdDimensoes(CodArtigo As String, CodComponente As String, Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) As Decimal
+        Public Shared Function GetSumQtdDimensoes(CodArtigo As String, CodComponente As String, IdComponente As Integer, Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) As Decimal
             GetSumQtdDimensoes = Nothing
 
             Dim numDim As Integer = Class_SolretorArtigo.Dimensao.GetNumDimStock(CodComponente, conn, trans)
@@ -2113,9 +2115,10 @@ Public Class Class_SolretorComponente
                 ' For example, with stock dimension 2, lines of Qtd 3 × D2 1.5 and Qtd 2 × D2 0.75
                 ' sum to 4.5 + 1.5 = 6. With no lines SUM is NULL, the conversion fails in the
                 ' Try, and 0 is returned.
-                cmd.CommandText = "SELECT SUM(fltQtd * fltDim" & numDim & ") FROM Tbl_Artigos_Compostos_Dimensoes WHERE strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente"
+                cmd.CommandText = "SELECT SUM(fltQtd * fltDim" & numDim & ") FROM Tbl_Artigos_Compostos_Dimensoes WHERE strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente AND intIdComposto = @IdComponente"
                 cmd.Parameters.Add("@CodArtigo", SqlDbType.NVarChar).Value = CodArtigo
                 cmd.Parameters.Add("@CodComponente", SqlDbType.NVarChar).Value = CodComponente
+                cmd.Parameters.Add("@IdComponente", SqlDbType.Int).Value = IdComponente
                 GetSumQtdDimensoes = cmd.ExecuteScalar()
             Catch ex As Exception
 
@@ -2126,7 +2129,7 @@ Public Class Class_SolretorComponente
             End Try
         End Function
 
-        Public Shared Function GetSumQtdDetalhes(CodArtigo As String, CodComponente As String, Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) As Decimal
+        Public Shared Function GetSumQtdDetalhes(CodArtigo As String, CodComponente As String, IdComponente As Integer, Optional conn As SqlClient.SqlConnection = Nothing, Optional trans As SqlClient.SqlTransaction = Nothing) As Decimal
             GetSumQtdDetalhes = Nothing
 
             Dim cn As New SqlClient.SqlConnection(conexao)
@@ -2139,9 +2142,10 @@ Public Class Class_SolretorComponente
             End If
 
             Try
-                cmd.CommandText = "SELECT SUM(fltQtd) FROM Tbl_Artigos_Compostos_Dimensoes WHERE strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente"
+                cmd.CommandText = "SELECT SUM(fltQtd) FROM Tbl_Artigos_Compostos_Dimensoes WHERE strCodArtigo = @CodArtigo AND strCodComposto = @CodComponente AND intIdComposto = @IdComponente"
                 cmd.Parameters.Add("@CodArtigo", SqlDbType.NVarChar).Value = CodArtigo
                 cmd.Parameters.Add("@CodComponente", SqlDbType.NVarChar).Value = CodComponente
+                cmd.Parameters.Add("@IdComponente", SqlDbType.Int).Value = IdComponente
                 ' With no lines the NULL sum fails to convert, which leaves 0.
                 GetSumQtdDetalhes = cmd.ExecuteScalar()
             Catch ex As Exception

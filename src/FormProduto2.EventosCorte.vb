@@ -197,18 +197,18 @@ Partial Public Class FormProduto2
                 CarregarGrelhaCorte(CodArtigo, codOperacao, cn, tr)
 
                 '[ATUALIZAR QTD DO COMPONENTE SUM(QtdDimsIguais)]
-                Dim QtdComponente As Decimal = Class_SolretorComponente.Detalhe.GetSumQtdDimensoes(.CodArtigo, .CodComponente, cn, tr)
+                Dim QtdComponente As Decimal = Class_SolretorComponente.Detalhe.GetSumQtdDimensoes(.CodArtigo, .CodComponente, .IdComponente, cn, tr)
                 ' The component quantity becomes the sum over all its details, not an increment.
                 ' Adding the same detail twice counts it twice.
-                If Not Class_SolretorComponente.SetQtd(.CodArtigo, .CodComponente, QtdComponente, cn, tr) Then
+                If Not Class_SolretorComponente.SetQtd(.CodArtigo, .CodComponente, .IdComponente, QtdComponente, cn, tr) Then
                     Throw New Exception("Ocorreu um erro ao tentar atualizar a qtd. do componente")
                 End If
 
                 '[ATUALIZAR QTD PECAS DO COMPONENTE SUM(QtdPecas)]
-                Dim QtdPecasComponente As Integer = Convert.ToInt32(Class_SolretorComponente.Detalhe.GetSumQtdDetalhes(.CodArtigo, .CodComponente, cn, tr))
+                Dim QtdPecasComponente As Integer = Convert.ToInt32(Class_SolretorComponente.Detalhe.GetSumQtdDetalhes(.CodArtigo, .CodComponente, .IdComponente, cn, tr))
                 ' Convert.ToInt32 on a Decimal rounds to the nearest integer, with ties to even. A
                 ' sum of 2.5 pieces is stored as 2.
-                If Not Class_SolretorComponente.SetQtdPecas(.CodArtigo, .CodComponente, QtdPecasComponente, cn, tr) Then
+                If Not Class_SolretorComponente.SetQtdPecas(.CodArtigo, .CodComponente, .IdComponente, QtdPecasComponente, cn, tr) Then
                     Throw New Exception("Ocorreu um erro ao tentar atualizar a qtd. do componente")
                 End If
 

@@ -58,6 +58,7 @@ Public Class ProdutoMapasTests
 
     <Fact>
     Public Sub Produto_DetalheDeCorteReservaSSCCouRequisitaNumaTransacao()
+        Escalar("IF NOT EXISTS (SELECT * FROM Tbl_Operacoes WHERE strCodigo = 'T_SOLDA') INSERT INTO Tbl_Operacoes (strCodOperacao, strCodigo, strDescricao, bitEliminado) VALUES ('T_SOLDA', 'T_SOLDA', 'Solda', 0)")
         Escalar("INSERT INTO Tbl_Formatos (strCodigo, strDescricao, bitEliminado) VALUES ('T_CH', 'Chapa', 0); " &
                 "INSERT INTO Tbl_Formatos_Dimensoes (strCodDimensao, intNumDimensao, strDescDimensao, strCodFormato) VALUES ('COMP', 1, 'Comprimento', 'T_CH'), ('LARG', 2, 'Largura', 'T_CH'); " &
                 "INSERT INTO Tbl_TiposDocumentos_Estados (strTipoDoc, strEstado, bitAtivo, intOrdem, bitEliminado) VALUES ('TRQ', 'Aberta', 1, 1, 0); " &
@@ -114,6 +115,24 @@ Public Class ProdutoMapasTests
             ResponderMensagens(DialogResult.None)
             Assert.Equal(0.0, CDbl(Escalar("SELECT fltQtdReservada FROM Mov_SSCC_Cab WHERE strIA_00_SSCC = 'T_SSCC1'")))
             Assert.Equal(0, CType(Campo(f, "gc_gvCorteGeral"), GridView).RowCount)
+
+            ' O mesmo material noutra operação fica na linha de componente dessa operação, e só ela conta as suas peças
+            operacoes.FocusedRowHandle = operacoes.LocateByValue("Código", "T_SOLDA")
+            formatos.FocusedRowHandle = formatos.LocateByValue("Código", "T_CH")
+            Chamar(f, "AtualizarNomesDimensoes")
+            CType(Campo(f, "XtraTabControl1"), DevExpress.XtraTab.XtraTabControl).SelectedTabPage = CType(Campo(f, "tnpCorte"), DevExpress.XtraTab.XtraTabPage)
+            CType(Campo(f, "lblComponente"), LabelControl).Text = "MT_CH"
+            Chamar(f, "CarregarGrelhaDimensoes")
+            Chamar(f, "CarregarGrelhaStocks", "MT_CH-2000X1000", Nothing, Nothing)
+            CType(Campo(f, "txtQtdPecas"), CalcEdit).Value = 1
+            CType(Campo(f, "txtD1_Corte"), CalcEdit).Value = 500
+            CType(Campo(f, "txtD2_Corte"), CalcEdit).Value = 300
+            CType(Campo(f, "rgStock"), RadioGroup).EditValue = "STOCK"
+            Assert.Empty(Responder(MsgBoxResult.Ok, Sub() CType(Campo(f, "btnAdicionarDetalhe"), SimpleButton).PerformClick()))
+            Dim solda = CInt(Escalar("SELECT intId FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P200' AND strOperacao = 'T_SOLDA'"))
+            Assert.Equal(solda, CInt(Escalar("SELECT intIdComposto FROM Tbl_Artigos_Compostos_Dimensoes WHERE strCodArtigo = 'T_P200'")))
+            Assert.Equal(1, CInt(Escalar("SELECT intQtdPecas FROM Tbl_Artigos_Compostos WHERE intId = " & solda)))
+            Assert.Equal(0, CInt(Escalar("SELECT intQtdPecas FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P200' AND strOperacao = 'T_CORTE'")))
         End Using
     End Sub
 
