@@ -56,6 +56,23 @@ Public Class ProdutoMapasTests
         End Using
     End Sub
 
+    ''' <summary>Prepara no separador de corte uma linha de stock de 500 x 300 da chapa MT_CH sob a operação dada.</summary>
+    Private Shared Sub CorteDeStock(f As FormProduto2, operacao As String, pecas As Integer)
+        Dim operacoes = CType(Campo(f, "gc_tvOperacoes"), TileView)
+        operacoes.FocusedRowHandle = operacoes.LocateByValue("Código", operacao)
+        Dim formatos = CType(Campo(f, "gc_tvFormatos"), TileView)
+        formatos.FocusedRowHandle = formatos.LocateByValue("Código", "T_CH")
+        Chamar(f, "AtualizarNomesDimensoes")
+        CType(Campo(f, "XtraTabControl1"), DevExpress.XtraTab.XtraTabControl).SelectedTabPage = CType(Campo(f, "tnpCorte"), DevExpress.XtraTab.XtraTabPage)
+        CType(Campo(f, "lblComponente"), LabelControl).Text = "MT_CH"
+        Chamar(f, "CarregarGrelhaDimensoes")
+        Chamar(f, "CarregarGrelhaStocks", "MT_CH-2000X1000", Nothing, Nothing)
+        CType(Campo(f, "txtQtdPecas"), CalcEdit).Value = pecas
+        CType(Campo(f, "txtD1_Corte"), CalcEdit).Value = 500
+        CType(Campo(f, "txtD2_Corte"), CalcEdit).Value = 300
+        CType(Campo(f, "rgStock"), RadioGroup).EditValue = "STOCK"
+    End Sub
+
     <Fact>
     Public Sub Produto_DetalheDeCorteReservaSSCCouRequisitaNumaTransacao()
         Escalar("IF NOT EXISTS (SELECT * FROM Tbl_Operacoes WHERE strCodigo = 'T_SOLDA') INSERT INTO Tbl_Operacoes (strCodOperacao, strCodigo, strDescricao, bitEliminado) VALUES ('T_SOLDA', 'T_SOLDA', 'Solda', 0)")
@@ -72,19 +89,7 @@ Public Class ProdutoMapasTests
             f.Show()
             Dim artigos = CType(Campo(f, "gc_tvArtigos"), TileView)
             artigos.FocusedRowHandle = artigos.LocateByValue("CodArtigo", "T_P200")
-            Dim operacoes = CType(Campo(f, "gc_tvOperacoes"), TileView)
-            operacoes.FocusedRowHandle = operacoes.LocateByValue("Código", "T_CORTE")
-            Dim formatos = CType(Campo(f, "gc_tvFormatos"), TileView)
-            formatos.FocusedRowHandle = formatos.LocateByValue("Código", "T_CH")
-            Chamar(f, "AtualizarNomesDimensoes")
-            CType(Campo(f, "XtraTabControl1"), DevExpress.XtraTab.XtraTabControl).SelectedTabPage = CType(Campo(f, "tnpCorte"), DevExpress.XtraTab.XtraTabPage)
-            CType(Campo(f, "lblComponente"), LabelControl).Text = "MT_CH"
-            Chamar(f, "CarregarGrelhaDimensoes")
-            Chamar(f, "CarregarGrelhaStocks", "MT_CH-2000X1000", Nothing, Nothing)
-            CType(Campo(f, "txtQtdPecas"), CalcEdit).Value = 4
-            CType(Campo(f, "txtD1_Corte"), CalcEdit).Value = 500
-            CType(Campo(f, "txtD2_Corte"), CalcEdit).Value = 300
-            CType(Campo(f, "rgStock"), RadioGroup).EditValue = "STOCK"
+            CorteDeStock(f, "T_CORTE", 4)
             ResponderMensagens(DialogResult.OK)
             CType(Campo(f, "btnAdicionarDetalhe"), SimpleButton).PerformClick()
             Assert.Equal("", String.Join("|", Mensagens))
@@ -117,17 +122,7 @@ Public Class ProdutoMapasTests
             Assert.Equal(0, CType(Campo(f, "gc_gvCorteGeral"), GridView).RowCount)
 
             ' O mesmo material noutra operação fica na linha de componente dessa operação, e só ela conta as suas peças
-            operacoes.FocusedRowHandle = operacoes.LocateByValue("Código", "T_SOLDA")
-            formatos.FocusedRowHandle = formatos.LocateByValue("Código", "T_CH")
-            Chamar(f, "AtualizarNomesDimensoes")
-            CType(Campo(f, "XtraTabControl1"), DevExpress.XtraTab.XtraTabControl).SelectedTabPage = CType(Campo(f, "tnpCorte"), DevExpress.XtraTab.XtraTabPage)
-            CType(Campo(f, "lblComponente"), LabelControl).Text = "MT_CH"
-            Chamar(f, "CarregarGrelhaDimensoes")
-            Chamar(f, "CarregarGrelhaStocks", "MT_CH-2000X1000", Nothing, Nothing)
-            CType(Campo(f, "txtQtdPecas"), CalcEdit).Value = 1
-            CType(Campo(f, "txtD1_Corte"), CalcEdit).Value = 500
-            CType(Campo(f, "txtD2_Corte"), CalcEdit).Value = 300
-            CType(Campo(f, "rgStock"), RadioGroup).EditValue = "STOCK"
+            CorteDeStock(f, "T_SOLDA", 1)
             Assert.Empty(Responder(MsgBoxResult.Ok, Sub() CType(Campo(f, "btnAdicionarDetalhe"), SimpleButton).PerformClick()))
             Dim solda = CInt(Escalar("SELECT intId FROM Tbl_Artigos_Compostos WHERE strCodArtigo = 'T_P200' AND strOperacao = 'T_SOLDA'"))
             Assert.Equal(solda, CInt(Escalar("SELECT intIdComposto FROM Tbl_Artigos_Compostos_Dimensoes WHERE strCodArtigo = 'T_P200'")))
