@@ -13,7 +13,9 @@ iniciar_sqlserver "$(realpath $B)/tests.db"
 trap 'kill $SQLSERVER_PID 2>/dev/null' EXIT
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 set +e
-timeout 1800 xvfb-run -a mono "$RUNNER" $B/art/bin/PELVETOR.Tests/debug/PELVETOR.Tests.dll -noshadow -parallel none -xml $B/tests.xml "$@" | tee $B/tests.log
+# the tests run in the runner's own domain and the timeout stops mono itself: unloading a test domain can crash Mono
+# at the end, and a crashed runner must not hold the pipe open
+xvfb-run -a timeout -k 30 1800 mono "$RUNNER" $B/art/bin/PELVETOR.Tests/debug/PELVETOR.Tests.dll -noshadow -noappdomain -parallel none -xml $B/tests.xml "$@" | tee $B/tests.log
 set -e
 B=$B python3 - <<'PY'
 import xml.etree.ElementTree as ET, sys, os
